@@ -1,0 +1,60 @@
+Partial Class DepositsControl
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents PresTentImageList As System.Windows.Forms.ImageList
+    Friend WithEvents TabDeposits As System.Windows.Forms.TabPage
+    Friend WithEvents lblstatus As System.Windows.Forms.Label
+    Friend WithEvents CuentasToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripLabel2 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents busquedaComboBox As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents txtBuscadoToolStrip As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents buscarPrestamoToolStrip As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ClieteCuotasToolStripB As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cuetnasButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TodoConToolStripB As System.Windows.Forms.ToolStripButton
+    Friend WithEvents CongeladasToolStrip As System.Windows.Forms.ToolStripButton
+    Friend WithEvents CuentasAnuladas As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents transaccionesBox As System.Windows.Forms.GroupBox
+    Friend WithEvents ListTransacciones As System.Windows.Forms.ListView
+    Friend WithEvents listTransaccionID As System.Windows.Forms.ColumnHeader
+    Friend WithEvents listFecha As System.Windows.Forms.ColumnHeader
+    Friend WithEvents listDeposito As System.Windows.Forms.ColumnHeader
+    Friend WithEvents listBalance As System.Windows.Forms.ColumnHeader
+    Friend WithEvents CuentasBox As System.Windows.Forms.GroupBox
+    Friend WithEvents ListCuentas As System.Windows.Forms.ListView
+    Friend WithEvents listPrestamosCodigo As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ProgressBar As System.Windows.Forms.ProgressBar
+    Friend WithEvents TabLoanTech As System.Windows.Forms.TabControl
+    Friend WithEvents GruoposPrestamosToolStripBox As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents garantiaListArticulo As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GarantiaListValor As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GarantiaGaranteValor As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GarantiaListGaranteArticulo As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GarantiaListGaranteValor As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GarantiaGaranteArticulo As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GarantiaGaranteeValor As System.Windows.Forms.ColumnHeader
+    Friend WithEvents garantiaListtValor As System.Windows.Forms.ColumnHeader
+    Friend WithEvents DepositoControlToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents listTipo As System.Windows.Forms.ColumnHeader
+    Friend WithEvents listRetiro As System.Windows.Forms.ColumnHeader
+    Friend WithEvents lnkRetiros As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkDepositos As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkPrevias As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkRecientes As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkFirst As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkLast As System.Windows.Forms.LinkLabel
+    Friend WithEvents CrearCuentaToolButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents listRelacionado As System.Windows.Forms.ColumnHeader
+    Friend WithEvents listNumero As System.Windows.Forms.ColumnHeader
+    Friend WithEvents cuentaContextMenu As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents EditarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AnotacionesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TituladoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+
+End Class

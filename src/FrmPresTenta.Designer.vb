@@ -1,0 +1,56 @@
+Partial Class frmPresTent
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader4 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CuadrarCajeroToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AprobarPréstamoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents InformeDeCobroDeGrupoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SeguimientosDeGrupoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MensajesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TextosDeVozToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TextosDeSMSToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TextosDeEmailToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MantenimientosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AlertasSMSToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PresTentToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PlanCorrienteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OtrosPlanesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DemostracionesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AñadirRecursosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AñadirClienteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator31 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ManejarSolicitudToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator32 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents EmitirPréstamoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ManejarPréstamosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AnalizarPréstamosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ManejarNotificacionesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ActosLegalesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ManejarCostosLegalesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator33 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ManejarCobrosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ManejarRecursosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CrearReportesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator34 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ManejarSeguimientosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InformeParaCobrosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents infoCobrosComboBox As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents CalcularPréstamosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator35 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ActivarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AutomatizaciónDeOfficeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CobradosPorEmpleadoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SegDeCarterasComboBox As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents AutorizacionesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CambiarUsuarioToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BorrarUsuarioToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,52 @@
+Partial Class LoanControl
+    Inherits CoreBase.coreCredits
+
+    Friend WithEvents GarantiaListGaranteArticulo As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GarantiaListGaranteValor As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GarantiaGaranteArticulo As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GarantiaGaranteeValor As System.Windows.Forms.ColumnHeader
+    Friend WithEvents garantiaListtValor As System.Windows.Forms.ColumnHeader
+    Friend WithEvents RectificarPagoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lnkGaratiasDeGarante As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkGarantiasDeCliente As System.Windows.Forms.LinkLabel
+    Friend WithEvents txtGraciaMoratoriaCuota As System.Windows.Forms.TextBox
+    Friend WithEvents lnkCalcular As System.Windows.Forms.LinkLabel
+    Friend WithEvents TerminosMoratoriosBox As System.Windows.Forms.GroupBox
+    Friend WithEvents txtMontoMesMoratorio As System.Windows.Forms.TextBox
+    Friend WithEvents txtGraciaMoratoria As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents GarantiaArticulo As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GarantiaValor As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GarantiaArticulollll As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GarantiaValorllll As System.Windows.Forms.ColumnHeader
+    Friend WithEvents EnGarantíaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents txtIntereses As System.Windows.Forms.TextBox
+    Friend WithEvents txtTermino As System.Windows.Forms.TextBox
+    Friend WithEvents NuevoPrestamoButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cbxTestigoSegundo As System.Windows.Forms.ComboBox
+    Friend WithEvents cbxTestigoPrimero As System.Windows.Forms.ComboBox
+    Friend WithEvents cbxSucursal As System.Windows.Forms.ComboBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents VerCopiaDeReciboToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents lnkActo As System.Windows.Forms.LinkLabel
+    Friend WithEvents LoanControlToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents PagaréNotarialToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ActoNotarialToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ActoHipotecarioToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContratoPrendarioToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContratoDePréstamoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContratoSimpleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator34 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator51 As ToolStripSeparator
+    Friend WithEvents ManejoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ReasignarRepToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents ReasignarToolStrip As ToolStripComboBox
+    Friend WithEvents ReasignarEncargadosToolStrip As ToolStripComboBox
+    Friend WithEvents AsignarNotarioToolStrip As ToolStripComboBox
+    Friend WithEvents ToolStripSeparator47 As ToolStripSeparator
+    Friend WithEvents DaciónEnPagoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ActoDeVentaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents GerentesEjecutivosToolStripMenuItem As ToolStripMenuItem
+End Class

@@ -1,0 +1,56 @@
+Partial Class LoanControl
+    Inherits CoreBase.coreCredits
+
+    Friend WithEvents OfertaDeSaldoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CertificaciónDeDescuentoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator52 As ToolStripSeparator
+    Friend WithEvents RegisraciónDeActoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CompulsaDePagareNotarialToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CalcularSaldoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MorasToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator53 As ToolStripSeparator
+    Friend WithEvents CobrarToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents txtPorcentageMoratorio As TextBox
+    Friend WithEvents lnkCalcularMoras As LinkLabel
+    Friend WithEvents cmdAnotaciones As Button
+    Friend WithEvents ReactivarGarantíasToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents DemandaDePagoSimpleToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator28 As ToolStripSeparator
+    Friend WithEvents cmdCobros As Button
+    Friend WithEvents DescuentoManualToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ReAmortizarToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AsignarAbogadoComboBox As ToolStripComboBox
+    Friend WithEvents AsignarAlguacilComboBox As ToolStripComboBox
+    Friend WithEvents ToolStripSeparator54 As ToolStripSeparator
+    Friend WithEvents ClienteToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents TodosLosPréstamosToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MásInformaciónToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CoDeudorToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TodosLosPréstamosToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents MásInformaciónToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents AnotacionesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CostoLegalToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CertificadoDeCargasToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MensajeDeTextoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MoratorioToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents PagosAtrasadosToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator57 As ToolStripSeparator
+    Friend WithEvents DescripciónMoratoriaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ReciboPorEmailToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator59 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator60 As ToolStripSeparator
+    Friend WithEvents ActoDeVentaCondicionalToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator61 As ToolStripSeparator
+    Friend WithEvents AsignarAlguacilToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ReasignarRepresentanteToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ReasignarCobradorToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AsignarNotarioToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AsignarFirmaLegalOAbogadoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MostrarGrupoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MostrarGrupoToolStripComboBox3 As ToolStripComboBox
+    Friend WithEvents FacturasRelacionadasToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CoDeudorToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator62 As ToolStripSeparator
+    Friend WithEvents listCuotaTipoDeCobro As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ApartarToolStripSplitButton As System.Windows.Forms.ToolStripSplitButton
+End Class

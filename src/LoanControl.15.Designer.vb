@@ -1,0 +1,49 @@
+Partial Class LoanControl
+    Inherits CoreBase.coreCredits
+
+    Friend WithEvents ToolStripMenuItem42 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator71 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents VerCopiaDeSolicitudToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VerCopiaDeSolicitudToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ModificarTérminoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator72 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator73 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MostrarGarantíasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator74 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MostrarGarantíasToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RefinanciarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem43 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReporteDeGarantíasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator76 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ModificarPagosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lnkCodigoDePrestamo As System.Windows.Forms.LinkLabel
+    Friend WithEvents AgregarCuotasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FechaDeVencimientoCortaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FechaDeSaldoCortaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator35 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ModificarMontoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator77 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ExpedienteDelPréstamoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator81 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AgregarCopiaDeContratoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VerCopiasDeContratosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AgregarDocumentosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VerCopiasDeDocumentosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator78 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents VerDocumentosDeGarantíasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VerImágenesDeGarantíaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VerImágenesDeGarantíaToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VerDocumentosDeGarantíasToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VerCopiaDeDocumentoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AgregarDocumentoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator80 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator82 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents txtMontoCuotaMoratoria As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents listCuotaMoras As System.Windows.Forms.ColumnHeader
+    Friend WithEvents DesgloseMoratorioToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DesgloseDeRecibosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DesgloseDeRecibosToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RecalcularMontosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NotificacionesPorEmailToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,49 @@
+Partial Class LoanControl
+    Inherits CoreBase.coreCredits
+
+    Friend WithEvents mnuNotificacionPorEmail As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAdvertenciaPorEmail As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator46 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents NotificaciónManualToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AlertaDeAtrasoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AlertaDeAtrasoPorEmailMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SuspenderToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents FechasEnCuotasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ModificarEstadoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AnularToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CancelarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReactivarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator75 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RetirarComoPerdidoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RetirarPerdiendoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RetirarPorBancaRotaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RefinanciarManualmenteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RenegociarManualmenteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VerCopiaDeChequeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RecursoHumanoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RecursoHumanoComboBox As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents PagaréSimpleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GaranteToolStripButton As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents PrimeroCoDeudorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SegundoCoDeudorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TramitarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AprobarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AprobarYDesembolsarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DesembolsarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator84 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RevisarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeclinarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator85 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SegundoCoDeudorToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MostrarPréstamosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MásInformaciónToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator86 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MostrarGarantíasToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VerImágenesDeGarantíasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VerDocumentosDeGarantíasToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReporteDeGarantíasToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator87 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents VerCopiaDeSolicitudToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator88 As System.Windows.Forms.ToolStripSeparator
+End Class

@@ -1,0 +1,49 @@
+Partial Class LoanControl
+    Inherits CoreBase.coreCredits
+
+    Friend WithEvents VerCopiaDeDocumentoToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AgregarDocumentoToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EliminarMoraToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImprimirReciboToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CambiarFechaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lnkCostosDeTramites As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkOpcionesMoratorias As System.Windows.Forms.LinkLabel
+    Friend WithEvents ToolStripSeparator89 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TipoDePréstamoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MétodoDeCálculoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lnkFormaDePago As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkSeguros As System.Windows.Forms.LinkLabel
+    Friend WithEvents FormaDePagoContextMenu As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents DiarioToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SemanalToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator90 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DecenalToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents QuincenalToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MensualToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator91 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BimestralToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TrimestralToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SemestralToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator92 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AnualToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txtSeguros As System.Windows.Forms.TextBox
+    Friend WithEvents listCuotaSeguro As System.Windows.Forms.ColumnHeader
+    Friend WithEvents listCuotaTotal As System.Windows.Forms.ColumnHeader
+    Friend WithEvents BiSemanalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator93 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BiSemanalToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator94 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BiMestralToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TriMestralToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SemestralToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator95 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AnualToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AgregarSeguroToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents lnkCuotaInicial As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkFormula As System.Windows.Forms.LinkLabel
+    Friend WithEvents FormulasContextMenu As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents AmortizadoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AmortizaciónCmptaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

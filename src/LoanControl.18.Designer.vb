@@ -1,0 +1,49 @@
+Partial Class LoanControl
+    Inherits CoreBase.coreCredits
+
+    Friend WithEvents SóloAInterésToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LinearToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AnularCuotaDeSeguroToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EliminarCostoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EliminarPagoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lnkMoneda As System.Windows.Forms.LinkLabel
+    Friend WithEvents MonedasContextMenu As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents MonedaNacionalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MonedaExtrangeraToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdTipoDeMoneda As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents cmdMonedaNacional As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdMonedaExtragera As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RevolverToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CambiarASaldadoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents chkAutoLoad As System.Windows.Forms.CheckBox
+    Friend WithEvents EditarPréstamoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator96 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ReacreditarCuotaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator97 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents EliminarSegurosActivosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator100 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents InsolutoCapitalIgualInterésDescendienteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator99 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents lnkTipoDePrestamos As System.Windows.Forms.LinkLabel
+    Friend WithEvents cuotasNuevasBox As System.Windows.Forms.GroupBox
+    Friend WithEvents listCuotasNuevas As System.Windows.Forms.ListView
+    Friend WithEvents listCuotaNuevaNumero As System.Windows.Forms.ColumnHeader
+    Friend WithEvents listCuotaNuevaPagos As System.Windows.Forms.ColumnHeader
+    Friend WithEvents listCuotaNuevaVencimiento As System.Windows.Forms.ColumnHeader
+    Friend WithEvents listCuotaNuevaCapital As System.Windows.Forms.ColumnHeader
+    Friend WithEvents listCuotaNuevaIntereses As System.Windows.Forms.ColumnHeader
+    Friend WithEvents txtPagos As System.Windows.Forms.TextBox
+    Friend WithEvents lnkSwitchCuotas As System.Windows.Forms.LinkLabel
+    Friend WithEvents InterdiarioToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DocumentosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EstadoDePréstamosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CalendarioDePagosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DescripciónDePréstamoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator58 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CertificaciónDeSaldoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SeleccionarTodosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExcluirDíasFeriadosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CambiarTipoDePréstamoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReasignarSucursalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

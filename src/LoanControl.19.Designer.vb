@@ -1,0 +1,49 @@
+Partial Class LoanControl
+    Inherits CoreBase.coreCredits
+
+    Friend WithEvents ResumenDePréstamoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InformeDeCobrosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SeguimientosDePréstamosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator55 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator56 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator98 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator101 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AgregarCopiaDeDocumentoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VerCopiasDeDocumentosToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator79 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ItinerarioDePagosSimpleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator102 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PagaréSimpleCapitalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EstadoDePréstamoYDesgloseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EstadoDePréstamosEnToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator103 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents EstadoDePréstamosYDesgloseEnToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents estiloDeImportesContextMenu As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents PrestadoEstimadoCobradoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator106 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PrestadoCorrienteVencidoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator104 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PrestadoVencidoCobradoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator105 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents lnkDetallesDeImportes As System.Windows.Forms.LinkLabel
+    Friend WithEvents PrestadoVencidoAtrasado90CobradoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator107 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PrestadoVencidoCapital90Costos90Seguros90CobradoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator108 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents EtapaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EtapaToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ActivosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InactivosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaldadosToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VigentesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator109 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DesactivarGastoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PrestadoVencidoCapitalCostosVencidosCobradoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator110 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator111 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CerrarPorDaciónEnPagoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator112 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator113 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PasarALegalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReporteDeCobrosActivosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

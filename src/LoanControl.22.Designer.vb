@@ -1,0 +1,51 @@
+Partial Class LoanControl
+    Inherits CoreBase.coreCredits
+
+    Friend WithEvents Label50 As Label
+    Friend WithEvents Label51 As Label
+    Friend WithEvents Label52 As Label
+    Friend WithEvents Label53 As Label
+    Friend WithEvents Label54 As Label
+    Friend WithEvents Label35 As Label
+    Friend WithEvents lblAtrassadoCapital As Label
+    Friend WithEvents Label55 As Label
+    Friend WithEvents btnManejarPrestamos As Button
+    Friend WithEvents btnGestionarPrestamos As Button
+    Friend WithEvents btnOffColor As Button
+    Friend WithEvents btnOnColor As Button
+    Friend WithEvents lnkDetallesDeSaldos As LinkLabel
+    Friend WithEvents txtDesembolsoTrans As TextBox
+    Friend WithEvents lnkFormaDesembolso As LinkLabel
+    Friend WithEvents Label20 As Label
+    Friend WithEvents Label22 As Label
+    Friend WithEvents CopiadeTransToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CartaDeRutaToolStripMenuItem44 As ToolStripMenuItem
+    Friend WithEvents CartaRecuperacionVehiculoToolStripMenuItem44 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator122 As ToolStripSeparator
+    Friend WithEvents DocumentoPersonalizadoUnoToolStripMenuItem44 As ToolStripMenuItem
+    Friend WithEvents DocumentoPersonalizadoDosToolStripMenuItem44 As ToolStripMenuItem
+    Friend WithEvents DocumentoPersonalizadoTresToolStripMenuItem44 As ToolStripMenuItem
+    Friend WithEvents ContratoPersonalizadoUnoToolStripMenuItem44 As ToolStripMenuItem
+    Friend WithEvents ContratoPersonalizadoDosToolStripMenuItem44 As ToolStripMenuItem
+    Friend WithEvents ContratoPersonalizadoTresToolStripMenuItem44 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator123 As ToolStripSeparator
+    Friend WithEvents ActoPersonalizadoUnoToolStripMenuItem44 As ToolStripMenuItem
+    Friend WithEvents ActoPersonalizadoDosToolStripMenuItem45 As ToolStripMenuItem
+    Friend WithEvents ActoPersonalizadoTresToolStripMenuItem46 As ToolStripMenuItem
+    Friend WithEvents ActoPersonalizadoCuatroToolStripMenuItem47 As ToolStripMenuItem
+    Friend WithEvents ActoPersonalizadoCincoToolStripMenuItem48 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator124 As ToolStripSeparator
+    Friend WithEvents ContratoDeAlquilerToolStripMenuItem44 As ToolStripMenuItem
+    Friend WithEvents SubscripcionToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents administrarPrestamoGarantiaMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator125 As ToolStripSeparator
+    Friend WithEvents ArrendamientoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator126 As ToolStripSeparator
+    Friend WithEvents PrestadoPendienteAtrasado90PromedioCp180ToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents chkExcluirDiasFestivos As CheckBox
+    Friend WithEvents mnuWhatsApp As ToolStripMenuItem
+    Friend WithEvents MnuWhatsAppPagoAtrasado As ToolStripMenuItem
+    Friend WithEvents MnuWhatsAppEstadoPrestamo As ToolStripMenuItem
+    Friend WithEvents MnuWhatsAppSaldosCorrietes As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator128 As ToolStripSeparator
+End Class

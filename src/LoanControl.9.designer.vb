@@ -1,0 +1,57 @@
+Partial Class LoanControl
+    Inherits CoreBase.coreCredits
+
+    Friend WithEvents PrestamoToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents ClienteToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents toolStripSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CalcularToolStripBtn As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TerminosBox As System.Windows.Forms.GroupBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txtMontoTotal As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txtCuotas As System.Windows.Forms.TextBox
+    Friend WithEvents txtMontoAprobado As System.Windows.Forms.TextBox
+    Friend WithEvents Label71 As System.Windows.Forms.Label
+    Friend WithEvents txtMontoPrestamo As System.Windows.Forms.TextBox
+    Friend WithEvents txtCostoDeCierre As System.Windows.Forms.TextBox
+    Friend WithEvents Label76 As System.Windows.Forms.Label
+    Friend WithEvents lblTermino As System.Windows.Forms.Label
+    Friend WithEvents Label66 As System.Windows.Forms.Label
+    Friend WithEvents cbxPresRepresentante As System.Windows.Forms.ComboBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents cbxPresEncargado As System.Windows.Forms.ComboBox
+    Friend WithEvents Label64 As System.Windows.Forms.Label
+    Friend WithEvents ContextMenuGarantia As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CondiciónToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EstadoToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ActivaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InactivaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator49 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents EmbargadaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SubastadaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExcelenteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MuyBuenaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator50 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BuenaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MediaBuenaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AcabadaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GarantiaClienteBox As System.Windows.Forms.GroupBox
+    Public WithEvents garantiaList As System.Windows.Forms.ListView
+    Friend WithEvents garantiaListGarantiaID As System.Windows.Forms.ColumnHeader
+    Friend WithEvents garantiaListUnidad As System.Windows.Forms.ColumnHeader
+    Friend WithEvents garantiaListArticulo As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GarantiaListCondicion As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GarantiaListValor As System.Windows.Forms.ColumnHeader
+    Friend WithEvents garantiaListTotal As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GarantiaGaranteBox As System.Windows.Forms.GroupBox
+    Public WithEvents garantiaListGarante As System.Windows.Forms.ListView
+    Friend WithEvents garantiaGaranteGarantiaID As System.Windows.Forms.ColumnHeader
+    Friend WithEvents garantiaGaranteUnidad As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GarantiaGaranteCondicion As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GarantiaGaranteValor As System.Windows.Forms.ColumnHeader
+    Friend WithEvents garantiaGaranteTotal As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ManejarGarantíaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class frmPresTent
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,54 @@
+Partial Class frmPresTent
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GeneralesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SucusalesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EncargadoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator41 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SaldadosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GeneralesToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SucursalesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EncargadoToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DesgloseDeCobrosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PorRecibosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GeneralToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SucursalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EmpleadoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator42 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PorPréstamosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GeneralToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SucursalToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EmpleadoToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator43 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TodosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GeneralesToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SucursalesToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EncargadoToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CompartirGrupoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CopiarGrupoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ManageLoan As GarveLin.LoanControl
+    Public WithEvents oRecursosControl As ProBase.RecursosControl
+    Friend WithEvents CambiarTamañoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator44 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TabCuentas As System.Windows.Forms.TabPage
+    Friend WithEvents RegistrarPresTentToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ActualizarPresTentToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator45 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DeCuentasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator46 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RecibosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GeneralToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TransaccionesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator47 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CuentasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SucursalToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TransaccionesToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator48 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CuentasToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CajeroToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TransaccionesToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DesEncapsularToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PorCuentasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SociosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AhorrosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

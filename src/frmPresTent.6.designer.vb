@@ -1,0 +1,51 @@
+Partial Class frmPresTent
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents CajasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator57 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator58 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ManejarCréditosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator59 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MonedasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator60 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MontosAlCorteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TabContabilidad As System.Windows.Forms.TabPage
+    Friend WithEvents oContabilidadControl As CoreBase.ContabilidadControl
+    Friend WithEvents ContabilidadToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TransaccionesDesglosadasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TransaccionesResumidasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DatosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RespaldarDatosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RestaurarDatosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportarDatosMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CajaMaestraToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VendedoresToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ClientesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator67 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PrestamosToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CobrarCuotasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator66 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ReasignarSuperiorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents reportarDataCredito As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NóminaGobiernoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConfirmarNóminaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ldrTimer As System.Windows.Forms.Timer
+    Friend WithEvents RespaldosCreadosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ArchivosGuardadosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AyudaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VideosDeEntrenamientosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ManualDeUsoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AsistenciaRemotaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContactarnosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ParticiparEnMejorarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ACercaDeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ServiciosWebToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblHistorialAlertasInformativas As System.Windows.Forms.Label
+    Friend WithEvents tmrMessages As System.Windows.Forms.Timer
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BalancesCorrietnesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BalancesEnToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
