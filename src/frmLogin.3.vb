@@ -573,7 +573,7 @@ Partial Public Class frmLogin
 
     End Sub
 
-    Private Sub txtPassWord_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txtPassWord_KeyDown(sender As Object, e As KeyEventArgs) Handles txtPassWord.KeyDown
 
         Try
             ' Only Enter signs in; exceptions thrown by authenticate land in the Catch below.

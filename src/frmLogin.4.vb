@@ -7,7 +7,6 @@ Imports CoreBase
 Imports CoreDB
 Imports CoreTypes
 Imports PresTion
-Imports config = Config.Config
 Imports ProBase
 Imports Debug
 Partial Public Class frmLogin
@@ -15,7 +14,7 @@ Partial Public Class frmLogin
 
     Private WithEvents autoOffice As CoreBase.frmAutoOffice
 
-    Private Sub OnPrepareConnections()
+    Private Sub OnPrepareConnections() Handles Me.PrepareConnections
         Try
             threadLoadConnections = New Thread(AddressOf loadConnections)
             threadLoadConnections.Start()
@@ -29,7 +28,7 @@ Partial Public Class frmLogin
 
     End Sub
 
-    Private Sub frm_Shown(sender As Object, e As EventArgs)
+    Private Sub frm_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Try
             picRemoteServer.Visible = Not oDataBase.oConfig.isCurDataBaseLocal
             If curConf.memoryWarning() Then
@@ -127,7 +126,7 @@ Partial Public Class frmLogin
 
     End Sub
 
-    Private Sub updateRegs()
+    Private Sub updateRegs() Handles Me.doUpdateRegs
         Try
 
             If curConf.transReg = False Then
@@ -158,7 +157,7 @@ Partial Public Class frmLogin
         End Try
     End Sub
 
-    Private Sub infoUpdate()
+    Private Sub infoUpdate() Handles Me.updateInfo
         Dim frmEmpresa As frmEmpresa = Nothing
 
         Try
@@ -234,7 +233,7 @@ Partial Public Class frmLogin
         End Try
     End Sub
 
-    Private Sub frmLogin_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub frmLogin_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         Try
             Me.TopMost = False
             If e.KeyCode = Keys.F9 Then
@@ -294,7 +293,7 @@ Partial Public Class frmLogin
         End Try
     End Sub
 
-    Private Sub frmLogin_Enter(sender As Object, e As EventArgs)
+    Private Sub frmLogin_Enter(sender As Object, e As EventArgs) Handles Me.Enter
         Try
 
         Catch ex As Exception
@@ -355,7 +354,7 @@ Partial Public Class frmLogin
         End Try
     End Sub
 
-    Private Sub credencialBox_MouseDoubleClick(sender As Object, e As MouseEventArgs)
+    Private Sub credencialBox_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles credencialBox.MouseDoubleClick
         Try
 
         Catch ex As Exception
@@ -429,7 +428,7 @@ Partial Public Class frmLogin
         End Try
     End Sub
 
-    Private Sub EntrenamientoGratisToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub EntrenamientoGratisToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EntrenamientoGratisToolStripMenuItem.Click
         Try
             Shell("Explorer.exe https://lending-software.example/DemoVirtual.aspx", vbNormalFocus)
         Catch ex As Exception

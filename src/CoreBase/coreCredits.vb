@@ -1,0 +1,11 @@
+Namespace Global.CoreBase
+
+    ''' <summary>Base del control de préstamos: cálculo de los términos de un préstamo.</summary>
+    Public Class coreCredits
+        Inherits System.Windows.Forms.UserControl
+
+        Protected components As System.ComponentModel.IContainer
+
+    End Class
+
+End Namespace

@@ -1,0 +1,312 @@
+' Typed DataSet PresTentDS: tables and rows of the company database (see schema.sql).
+Namespace Global.CoreDB
+
+    Partial Public Class PresTentDS
+        Inherits Global.System.Data.DataSet
+
+        Public Sub New()
+            Tables.Add(New spParametrosDataTable)
+            Tables.Add(New spInstalacionDataTable)
+            Tables.Add(New spUsuariosDataTable)
+            Tables.Add(New spVersionesDataTable)
+            Tables.Add(New spDebugDataTable)
+        End Sub
+
+        Partial Public Class spParametrosDataTable
+            Inherits TablaTipada(Of spParametrosRow)
+
+            Public Sub New()
+                TableName = "spParametros"
+                Columns.Add("ParametroID", GetType(Integer))
+                Columns.Add("Valor", GetType(String))
+                PrimaryKey = New DataColumn() {Columns("ParametroID")}
+            End Sub
+
+            Public Function FindByParametroID(ParametroID As Integer) As spParametrosRow
+                Return CType(Rows.Find(New Object() {ParametroID}), spParametrosRow)
+            End Function
+
+            Public Function NewspParametrosRow() As spParametrosRow
+                Return CType(NewRow(), spParametrosRow)
+            End Function
+
+            Public Sub AddspParametrosRow(row As spParametrosRow)
+                Rows.Add(row)
+            End Sub
+
+        End Class
+
+        Partial Public Class spParametrosRow
+            Inherits Global.System.Data.DataRow
+
+            Friend Sub New(builder As DataRowBuilder)
+                MyBase.New(builder)
+            End Sub
+
+            Public Property ParametroID As Integer
+                Get
+                    Return If(IsDBNull(Me("ParametroID")), Nothing, CType(Me("ParametroID"), Integer))
+                End Get
+                Set(value As Integer)
+                    Me("ParametroID") = value
+                End Set
+            End Property
+
+            Public Property Valor As String
+                Get
+                    Return If(IsDBNull(Me("Valor")), Nothing, CType(Me("Valor"), String))
+                End Get
+                Set(value As String)
+                    Me("Valor") = value
+                End Set
+            End Property
+
+        End Class
+
+        Partial Public Class spInstalacionDataTable
+            Inherits TablaTipada(Of spInstalacionRow)
+
+            Public Sub New()
+                TableName = "spInstalacion"
+                Columns.Add("InstalacionID", GetType(String))
+                Columns.Add("Pais", GetType(String))
+                Columns.Add("Fecha", GetType(Date))
+                PrimaryKey = New DataColumn() {Columns("InstalacionID")}
+            End Sub
+
+            Public Function FindByInstalacionID(InstalacionID As String) As spInstalacionRow
+                Return CType(Rows.Find(New Object() {InstalacionID}), spInstalacionRow)
+            End Function
+
+            Public Function NewspInstalacionRow() As spInstalacionRow
+                Return CType(NewRow(), spInstalacionRow)
+            End Function
+
+            Public Sub AddspInstalacionRow(row As spInstalacionRow)
+                Rows.Add(row)
+            End Sub
+
+        End Class
+
+        Partial Public Class spInstalacionRow
+            Inherits Global.System.Data.DataRow
+
+            Friend Sub New(builder As DataRowBuilder)
+                MyBase.New(builder)
+            End Sub
+
+            Public Property InstalacionID As String
+                Get
+                    Return If(IsDBNull(Me("InstalacionID")), Nothing, CType(Me("InstalacionID"), String))
+                End Get
+                Set(value As String)
+                    Me("InstalacionID") = value
+                End Set
+            End Property
+
+            Public Property Pais As String
+                Get
+                    Return If(IsDBNull(Me("Pais")), Nothing, CType(Me("Pais"), String))
+                End Get
+                Set(value As String)
+                    Me("Pais") = value
+                End Set
+            End Property
+
+            Public Property Fecha As Date
+                Get
+                    Return If(IsDBNull(Me("Fecha")), Nothing, CType(Me("Fecha"), Date))
+                End Get
+                Set(value As Date)
+                    Me("Fecha") = value
+                End Set
+            End Property
+
+        End Class
+
+        Partial Public Class spUsuariosDataTable
+            Inherits TablaTipada(Of spUsuariosRow)
+
+            Public Sub New()
+                TableName = "spUsuarios"
+                Columns.Add("Usuario", GetType(String))
+                Columns.Add("Clave", GetType(String))
+                Columns.Add("EmpleadoID", GetType(Integer))
+                Columns.Add("Correo", GetType(String))
+                PrimaryKey = New DataColumn() {Columns("Usuario")}
+            End Sub
+
+            Public Function FindByUsuario(Usuario As String) As spUsuariosRow
+                Return CType(Rows.Find(New Object() {Usuario}), spUsuariosRow)
+            End Function
+
+            Public Function NewspUsuariosRow() As spUsuariosRow
+                Return CType(NewRow(), spUsuariosRow)
+            End Function
+
+            Public Sub AddspUsuariosRow(row As spUsuariosRow)
+                Rows.Add(row)
+            End Sub
+
+        End Class
+
+        Partial Public Class spUsuariosRow
+            Inherits Global.System.Data.DataRow
+
+            Friend Sub New(builder As DataRowBuilder)
+                MyBase.New(builder)
+            End Sub
+
+            Public Property Usuario As String
+                Get
+                    Return If(IsDBNull(Me("Usuario")), Nothing, CType(Me("Usuario"), String))
+                End Get
+                Set(value As String)
+                    Me("Usuario") = value
+                End Set
+            End Property
+
+            Public Property Clave As String
+                Get
+                    Return If(IsDBNull(Me("Clave")), Nothing, CType(Me("Clave"), String))
+                End Get
+                Set(value As String)
+                    Me("Clave") = value
+                End Set
+            End Property
+
+            Public Property EmpleadoID As Integer
+                Get
+                    Return If(IsDBNull(Me("EmpleadoID")), Nothing, CType(Me("EmpleadoID"), Integer))
+                End Get
+                Set(value As Integer)
+                    Me("EmpleadoID") = value
+                End Set
+            End Property
+
+            Public Property Correo As String
+                Get
+                    Return If(IsDBNull(Me("Correo")), Nothing, CType(Me("Correo"), String))
+                End Get
+                Set(value As String)
+                    Me("Correo") = value
+                End Set
+            End Property
+
+        End Class
+
+        Partial Public Class spVersionesDataTable
+            Inherits TablaTipada(Of spVersionesRow)
+
+            Public Sub New()
+                TableName = "spVersiones"
+                Columns.Add("VersionID", GetType(Integer))
+                Columns.Add("PresTechVersion", GetType(Integer))
+                PrimaryKey = New DataColumn() {Columns("VersionID")}
+            End Sub
+
+            Public Function FindByVersionID(VersionID As Integer) As spVersionesRow
+                Return CType(Rows.Find(New Object() {VersionID}), spVersionesRow)
+            End Function
+
+            Public Function NewspVersionesRow() As spVersionesRow
+                Return CType(NewRow(), spVersionesRow)
+            End Function
+
+            Public Sub AddspVersionesRow(row As spVersionesRow)
+                Rows.Add(row)
+            End Sub
+
+        End Class
+
+        Partial Public Class spVersionesRow
+            Inherits Global.System.Data.DataRow
+
+            Friend Sub New(builder As DataRowBuilder)
+                MyBase.New(builder)
+            End Sub
+
+            Public Property VersionID As Integer
+                Get
+                    Return If(IsDBNull(Me("VersionID")), Nothing, CType(Me("VersionID"), Integer))
+                End Get
+                Set(value As Integer)
+                    Me("VersionID") = value
+                End Set
+            End Property
+
+            Public Property PresTechVersion As Integer
+                Get
+                    Return If(IsDBNull(Me("PresTechVersion")), Nothing, CType(Me("PresTechVersion"), Integer))
+                End Get
+                Set(value As Integer)
+                    Me("PresTechVersion") = value
+                End Set
+            End Property
+
+        End Class
+
+        Partial Public Class spDebugDataTable
+            Inherits TablaTipada(Of spDebugRow)
+
+            Public Sub New()
+                TableName = "spDebug"
+                Columns.Add("DebugID", GetType(Integer))
+                Columns.Add("Fecha", GetType(Date))
+                Columns.Add("Mensaje", GetType(String))
+                PrimaryKey = New DataColumn() {Columns("DebugID")}
+            End Sub
+
+            Public Function FindByDebugID(DebugID As Integer) As spDebugRow
+                Return CType(Rows.Find(New Object() {DebugID}), spDebugRow)
+            End Function
+
+            Public Function NewspDebugRow() As spDebugRow
+                Return CType(NewRow(), spDebugRow)
+            End Function
+
+            Public Sub AddspDebugRow(row As spDebugRow)
+                Rows.Add(row)
+            End Sub
+
+        End Class
+
+        Partial Public Class spDebugRow
+            Inherits Global.System.Data.DataRow
+
+            Friend Sub New(builder As DataRowBuilder)
+                MyBase.New(builder)
+            End Sub
+
+            Public Property DebugID As Integer
+                Get
+                    Return If(IsDBNull(Me("DebugID")), Nothing, CType(Me("DebugID"), Integer))
+                End Get
+                Set(value As Integer)
+                    Me("DebugID") = value
+                End Set
+            End Property
+
+            Public Property Fecha As Date
+                Get
+                    Return If(IsDBNull(Me("Fecha")), Nothing, CType(Me("Fecha"), Date))
+                End Get
+                Set(value As Date)
+                    Me("Fecha") = value
+                End Set
+            End Property
+
+            Public Property Mensaje As String
+                Get
+                    Return If(IsDBNull(Me("Mensaje")), Nothing, CType(Me("Mensaje"), String))
+                End Get
+                Set(value As String)
+                    Me("Mensaje") = value
+                End Set
+            End Property
+
+        End Class
+
+    End Class
+
+End Namespace

@@ -1,0 +1,77 @@
+Imports Config
+Imports CoreDB
+
+''' <summary>El primer inicio crea la empresa y su usuario; ese usuario entra al sistema.</summary>
+Public Class InicioTests
+
+    ''' <summary>Primer inicio desde la ventana de acceso: modo servidor y datos de la empresa.</summary>
+    Private Function primerInicio(usuario As String, clave As String) As GarveLin.frmLogin
+        Prueba.nuevaEmpresa()
+        Dim oLogin As New GarveLin.frmLogin
+        Using Prueba.contestar(Function(oForm)
+                                   If TypeOf oForm Is GarveLin.frmModoInicial Then
+                                       CType(oForm, GarveLin.frmModoInicial).cmdAceptar.PerformClick()
+                                   ElseIf TypeOf oForm Is frmEmpresa Then
+                                       Dim oEmpresa As frmEmpresa = CType(oForm, frmEmpresa)
+                                       oEmpresa.txtEmpresa.Text = "Financiera Prueba"
+                                       oEmpresa.txtNombre.Text = "Ana"
+                                       oEmpresa.txtApellido.Text = "Pérez"
+                                       oEmpresa.txtCorreo.Text = "ana@example.com"
+                                       oEmpresa.txtUsuario.Text = usuario
+                                       oEmpresa.txtClave.Text = clave
+                                       oEmpresa.cmdGuardar.PerformClick()
+                                   Else
+                                       Return False
+                                   End If
+                                   Return True
+                               End Function)
+            oLogin.Show()
+        End Using
+        Return oLogin
+    End Function
+
+    <Fact>
+    Public Sub PrimerInicioCreaLaEmpresaYSuUsuario()
+        Dim oLogin As GarveLin.frmLogin = primerInicio("ana", "secreta")
+        Try
+            Assert.False(curConf.firstLoad)
+            Assert.NotNull(oLogin.oDataBase.oConfig.InstalacionID)
+            Assert.Equal("Financiera Prueba", oLogin.oDataBase.spParametrosTA.spParametroID(coreTypes.ParametrosSistemaEnum.spPresTentEmpresaRes))
+            Assert.Equal("Pérez", oLogin.oDataBase.spParametrosTA.spParametroID(coreTypes.ParametrosSistemaEnum.spPresTentEmpresaApellido))
+            Dim oUsuario = oLogin.oDataBase.spUsuariosTA.spUsuario("ana")(0)
+            Assert.Equal("secreta", oUsuario.Clave)
+            Assert.Equal(1, oLogin.oDataBase.spEmpleadosTA.spEmpleadoID(oUsuario.EmpleadoID)(0).Cargo)
+            Assert.Equal("ana", oLogin.txtUserName.Text)
+        Finally
+            oLogin.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ElUsuarioEntraYLaClaveErradaSeRechaza()
+        Dim oLogin As GarveLin.frmLogin = primerInicio("luis", "clave1")
+        Try
+            Prueba.mensajes.Clear()
+            oLogin.txtPassWord.Text = "otra"
+            Using Prueba.contestar(Function(oForm) False)
+                oLogin.cmdEntrar.PerformClick()
+            End Using
+            Assert.Null(oLogin.PTent)
+            Assert.Contains(Prueba.mensajes, Function(m) m.Contains("no es correcto"))
+            Assert.Equal("", oLogin.txtPassWord.Text)
+
+            oLogin.txtPassWord.Text = "clave1"
+            oLogin.cmdEntrar.PerformClick()
+            Assert.NotNull(oLogin.PTent)
+            Assert.True(oLogin.PTent.Visible)
+            Assert.False(oLogin.Visible)
+            Assert.Same(oLogin, oLogin.PTent.oLogin)
+            Assert.Equal("luis", curConf.curUsuario)
+            Assert.Equal(1, curConf.curEmpleadoCargo)
+            oLogin.PTent.Dispose()
+        Finally
+            oLogin.Dispose()
+        End Try
+    End Sub
+
+End Class

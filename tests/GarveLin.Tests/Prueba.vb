@@ -1,0 +1,63 @@
+Imports Config
+
+''' <summary>
+''' Ayuda de las pruebas: una empresa de prueba con su propia llave de configuraciones y su propia
+''' base de datos, y un contestador que atiende las ventanas modales que el programa abre.
+''' </summary>
+Public Module Prueba
+
+    ''' <summary>Pone la configuración en una empresa nueva, en el servidor de las pruebas.</summary>
+    Public Sub nuevaEmpresa()
+        Dim nombre As String = "prueba" & Guid.NewGuid().ToString("N").Substring(0, 12)
+        curConf.softwareRegRoot = "Software\GarveLinPruebas\" & nombre
+        curConf.puertoDB = CInt(If(Environment.GetEnvironmentVariable("GARVELIN_PGPORT"), "5432"))
+        curConf.baseDeDatos = nombre
+        curConf.dataDir = IO.Path.Combine(IO.Path.GetTempPath(), nombre)
+    End Sub
+
+    ''' <summary>Los mensajes que el programa mostró y el contestador cerró.</summary>
+    Public mensajes As New List(Of String)
+
+    ''' <summary>
+    ''' Mientras dure, cada ventana modal nueva se pasa a responder (o se cierra si responder
+    ''' devuelve False); los MessageBox se cierran y su texto queda en mensajes.
+    ''' </summary>
+    Public Function contestar(responder As Func(Of Form, Boolean)) As IDisposable
+        Return New Contestador(responder)
+    End Function
+
+    Private Class Contestador
+        Implements IDisposable
+
+        Private WithEvents oTimer As New Timer With {.Interval = 100}
+        Private responder As Func(Of Form, Boolean)
+        Private atendidas As New HashSet(Of Form)
+
+        Public Sub New(responder As Func(Of Form, Boolean))
+            Me.responder = responder
+            oTimer.Start()
+        End Sub
+
+        Private Sub oTimer_Tick(sender As Object, e As EventArgs) Handles oTimer.Tick
+            For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                If Not oForm.Modal OrElse atendidas.Contains(oForm) Then Continue For
+                atendidas.Add(oForm)
+                If oForm.GetType().Name.Contains("MessageBox") Then
+                    ' El MessageBox de Mono dibuja su texto, guardado en el campo msgbox_text.
+                    Dim oCampo = oForm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    mensajes.Add(If(oCampo Is Nothing, oForm.Text, CStr(oCampo.GetValue(oForm))))
+                    oForm.Close()
+                ElseIf Not responder(oForm) Then
+                    oForm.Close()
+                End If
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            oTimer.Stop()
+            oTimer.Dispose()
+        End Sub
+
+    End Class
+
+End Module
