@@ -35,7 +35,7 @@ Namespace Global.CoreDB
         End Class
 
         Partial Public Class spCuentasRow
-            Inherits Global.System.Data.DataRow
+            Inherits FilaTipada
 
             Friend Sub New(builder As DataRowBuilder)
                 MyBase.New(builder)
@@ -43,7 +43,7 @@ Namespace Global.CoreDB
 
             Public Property CuentaID As String
                 Get
-                    Return If(IsDBNull(Me("CuentaID")), Nothing, CType(Me("CuentaID"), String))
+                    Return valor(Of String)("CuentaID")
                 End Get
                 Set(value As String)
                     Me("CuentaID") = value
@@ -52,7 +52,7 @@ Namespace Global.CoreDB
 
             Public Property ClienteID As Integer
                 Get
-                    Return If(IsDBNull(Me("ClienteID")), Nothing, CType(Me("ClienteID"), Integer))
+                    Return valor(Of Integer)("ClienteID")
                 End Get
                 Set(value As Integer)
                     Me("ClienteID") = value
@@ -61,7 +61,7 @@ Namespace Global.CoreDB
 
             Public Property Estado As Short
                 Get
-                    Return If(IsDBNull(Me("Estado")), Nothing, CType(Me("Estado"), Short))
+                    Return valor(Of Short)("Estado")
                 End Get
                 Set(value As Short)
                     Me("Estado") = value
@@ -97,7 +97,7 @@ Namespace Global.CoreDB
         End Class
 
         Partial Public Class spTransaccionesRow
-            Inherits Global.System.Data.DataRow
+            Inherits FilaTipada
 
             Friend Sub New(builder As DataRowBuilder)
                 MyBase.New(builder)
@@ -105,7 +105,7 @@ Namespace Global.CoreDB
 
             Public Property TransaccionID As Long
                 Get
-                    Return If(IsDBNull(Me("TransaccionID")), Nothing, CType(Me("TransaccionID"), Long))
+                    Return valor(Of Long)("TransaccionID")
                 End Get
                 Set(value As Long)
                     Me("TransaccionID") = value
@@ -114,7 +114,7 @@ Namespace Global.CoreDB
 
             Public Property CuentaID As String
                 Get
-                    Return If(IsDBNull(Me("CuentaID")), Nothing, CType(Me("CuentaID"), String))
+                    Return valor(Of String)("CuentaID")
                 End Get
                 Set(value As String)
                     Me("CuentaID") = value
@@ -123,7 +123,7 @@ Namespace Global.CoreDB
 
             Public Property Monto As Decimal
                 Get
-                    Return If(IsDBNull(Me("Monto")), Nothing, CType(Me("Monto"), Decimal))
+                    Return valor(Of Decimal)("Monto")
                 End Get
                 Set(value As Decimal)
                     Me("Monto") = value
@@ -132,7 +132,7 @@ Namespace Global.CoreDB
 
             Public Property Estado As Short
                 Get
-                    Return If(IsDBNull(Me("Estado")), Nothing, CType(Me("Estado"), Short))
+                    Return valor(Of Short)("Estado")
                 End Get
                 Set(value As Short)
                     Me("Estado") = value

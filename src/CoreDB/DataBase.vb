@@ -58,7 +58,7 @@ Namespace Global.CoreDB
                     oConfig.curPais = oInstalacion(0).Pais
                 End If
             Catch ex As NpgsqlException
-            Catch ex As Exception When TypeOf ex.InnerException Is NpgsqlException OrElse TypeOf ex Is IOException
+                ' Sin servidor o sin base de datos todavía: es una instalación nueva.
             End Try
         End Sub
 

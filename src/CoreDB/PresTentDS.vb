@@ -37,7 +37,7 @@ Namespace Global.CoreDB
         End Class
 
         Partial Public Class spParametrosRow
-            Inherits Global.System.Data.DataRow
+            Inherits FilaTipada
 
             Friend Sub New(builder As DataRowBuilder)
                 MyBase.New(builder)
@@ -45,7 +45,7 @@ Namespace Global.CoreDB
 
             Public Property ParametroID As Integer
                 Get
-                    Return If(IsDBNull(Me("ParametroID")), Nothing, CType(Me("ParametroID"), Integer))
+                    Return valor(Of Integer)("ParametroID")
                 End Get
                 Set(value As Integer)
                     Me("ParametroID") = value
@@ -54,7 +54,7 @@ Namespace Global.CoreDB
 
             Public Property Valor As String
                 Get
-                    Return If(IsDBNull(Me("Valor")), Nothing, CType(Me("Valor"), String))
+                    Return valor(Of String)("Valor")
                 End Get
                 Set(value As String)
                     Me("Valor") = value
@@ -89,7 +89,7 @@ Namespace Global.CoreDB
         End Class
 
         Partial Public Class spInstalacionRow
-            Inherits Global.System.Data.DataRow
+            Inherits FilaTipada
 
             Friend Sub New(builder As DataRowBuilder)
                 MyBase.New(builder)
@@ -97,7 +97,7 @@ Namespace Global.CoreDB
 
             Public Property InstalacionID As String
                 Get
-                    Return If(IsDBNull(Me("InstalacionID")), Nothing, CType(Me("InstalacionID"), String))
+                    Return valor(Of String)("InstalacionID")
                 End Get
                 Set(value As String)
                     Me("InstalacionID") = value
@@ -106,7 +106,7 @@ Namespace Global.CoreDB
 
             Public Property Pais As String
                 Get
-                    Return If(IsDBNull(Me("Pais")), Nothing, CType(Me("Pais"), String))
+                    Return valor(Of String)("Pais")
                 End Get
                 Set(value As String)
                     Me("Pais") = value
@@ -115,7 +115,7 @@ Namespace Global.CoreDB
 
             Public Property Fecha As Date
                 Get
-                    Return If(IsDBNull(Me("Fecha")), Nothing, CType(Me("Fecha"), Date))
+                    Return valor(Of Date)("Fecha")
                 End Get
                 Set(value As Date)
                     Me("Fecha") = value
@@ -151,7 +151,7 @@ Namespace Global.CoreDB
         End Class
 
         Partial Public Class spUsuariosRow
-            Inherits Global.System.Data.DataRow
+            Inherits FilaTipada
 
             Friend Sub New(builder As DataRowBuilder)
                 MyBase.New(builder)
@@ -159,7 +159,7 @@ Namespace Global.CoreDB
 
             Public Property Usuario As String
                 Get
-                    Return If(IsDBNull(Me("Usuario")), Nothing, CType(Me("Usuario"), String))
+                    Return valor(Of String)("Usuario")
                 End Get
                 Set(value As String)
                     Me("Usuario") = value
@@ -168,7 +168,7 @@ Namespace Global.CoreDB
 
             Public Property Clave As String
                 Get
-                    Return If(IsDBNull(Me("Clave")), Nothing, CType(Me("Clave"), String))
+                    Return valor(Of String)("Clave")
                 End Get
                 Set(value As String)
                     Me("Clave") = value
@@ -177,7 +177,7 @@ Namespace Global.CoreDB
 
             Public Property EmpleadoID As Integer
                 Get
-                    Return If(IsDBNull(Me("EmpleadoID")), Nothing, CType(Me("EmpleadoID"), Integer))
+                    Return valor(Of Integer)("EmpleadoID")
                 End Get
                 Set(value As Integer)
                     Me("EmpleadoID") = value
@@ -186,7 +186,7 @@ Namespace Global.CoreDB
 
             Public Property Correo As String
                 Get
-                    Return If(IsDBNull(Me("Correo")), Nothing, CType(Me("Correo"), String))
+                    Return valor(Of String)("Correo")
                 End Get
                 Set(value As String)
                     Me("Correo") = value
@@ -220,7 +220,7 @@ Namespace Global.CoreDB
         End Class
 
         Partial Public Class spVersionesRow
-            Inherits Global.System.Data.DataRow
+            Inherits FilaTipada
 
             Friend Sub New(builder As DataRowBuilder)
                 MyBase.New(builder)
@@ -228,7 +228,7 @@ Namespace Global.CoreDB
 
             Public Property VersionID As Integer
                 Get
-                    Return If(IsDBNull(Me("VersionID")), Nothing, CType(Me("VersionID"), Integer))
+                    Return valor(Of Integer)("VersionID")
                 End Get
                 Set(value As Integer)
                     Me("VersionID") = value
@@ -237,7 +237,7 @@ Namespace Global.CoreDB
 
             Public Property PresTechVersion As Integer
                 Get
-                    Return If(IsDBNull(Me("PresTechVersion")), Nothing, CType(Me("PresTechVersion"), Integer))
+                    Return valor(Of Integer)("PresTechVersion")
                 End Get
                 Set(value As Integer)
                     Me("PresTechVersion") = value
@@ -272,7 +272,7 @@ Namespace Global.CoreDB
         End Class
 
         Partial Public Class spDebugRow
-            Inherits Global.System.Data.DataRow
+            Inherits FilaTipada
 
             Friend Sub New(builder As DataRowBuilder)
                 MyBase.New(builder)
@@ -280,7 +280,7 @@ Namespace Global.CoreDB
 
             Public Property DebugID As Integer
                 Get
-                    Return If(IsDBNull(Me("DebugID")), Nothing, CType(Me("DebugID"), Integer))
+                    Return valor(Of Integer)("DebugID")
                 End Get
                 Set(value As Integer)
                     Me("DebugID") = value
@@ -289,7 +289,7 @@ Namespace Global.CoreDB
 
             Public Property Fecha As Date
                 Get
-                    Return If(IsDBNull(Me("Fecha")), Nothing, CType(Me("Fecha"), Date))
+                    Return valor(Of Date)("Fecha")
                 End Get
                 Set(value As Date)
                     Me("Fecha") = value
@@ -298,7 +298,7 @@ Namespace Global.CoreDB
 
             Public Property Mensaje As String
                 Get
-                    Return If(IsDBNull(Me("Mensaje")), Nothing, CType(Me("Mensaje"), String))
+                    Return valor(Of String)("Mensaje")
                 End Get
                 Set(value As String)
                     Me("Mensaje") = value

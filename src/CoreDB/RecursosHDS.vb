@@ -38,7 +38,7 @@ Namespace Global.CoreDB
         End Class
 
         Partial Public Class spEmpleadosRow
-            Inherits Global.System.Data.DataRow
+            Inherits FilaTipada
 
             Friend Sub New(builder As DataRowBuilder)
                 MyBase.New(builder)
@@ -46,7 +46,7 @@ Namespace Global.CoreDB
 
             Public Property EmpleadoID As Integer
                 Get
-                    Return If(IsDBNull(Me("EmpleadoID")), Nothing, CType(Me("EmpleadoID"), Integer))
+                    Return valor(Of Integer)("EmpleadoID")
                 End Get
                 Set(value As Integer)
                     Me("EmpleadoID") = value
@@ -55,7 +55,7 @@ Namespace Global.CoreDB
 
             Public Property Nombre As String
                 Get
-                    Return If(IsDBNull(Me("Nombre")), Nothing, CType(Me("Nombre"), String))
+                    Return valor(Of String)("Nombre")
                 End Get
                 Set(value As String)
                     Me("Nombre") = value
@@ -64,7 +64,7 @@ Namespace Global.CoreDB
 
             Public Property Apellido As String
                 Get
-                    Return If(IsDBNull(Me("Apellido")), Nothing, CType(Me("Apellido"), String))
+                    Return valor(Of String)("Apellido")
                 End Get
                 Set(value As String)
                     Me("Apellido") = value
@@ -73,7 +73,7 @@ Namespace Global.CoreDB
 
             Public Property Cargo As Integer
                 Get
-                    Return If(IsDBNull(Me("Cargo")), Nothing, CType(Me("Cargo"), Integer))
+                    Return valor(Of Integer)("Cargo")
                 End Get
                 Set(value As Integer)
                     Me("Cargo") = value
@@ -82,7 +82,7 @@ Namespace Global.CoreDB
 
             Public Property OficinaID As Integer
                 Get
-                    Return If(IsDBNull(Me("OficinaID")), Nothing, CType(Me("OficinaID"), Integer))
+                    Return valor(Of Integer)("OficinaID")
                 End Get
                 Set(value As Integer)
                     Me("OficinaID") = value
@@ -91,7 +91,7 @@ Namespace Global.CoreDB
 
             Public Property Correo As String
                 Get
-                    Return If(IsDBNull(Me("Correo")), Nothing, CType(Me("Correo"), String))
+                    Return valor(Of String)("Correo")
                 End Get
                 Set(value As String)
                     Me("Correo") = value
@@ -100,7 +100,7 @@ Namespace Global.CoreDB
 
             Public Property Estado As Short
                 Get
-                    Return If(IsDBNull(Me("Estado")), Nothing, CType(Me("Estado"), Short))
+                    Return valor(Of Short)("Estado")
                 End Get
                 Set(value As Short)
                     Me("Estado") = value

@@ -33,3 +33,22 @@ Namespace Global.CoreDB
     End Class
 
 End Namespace
+
+Namespace Global.CoreDB
+
+    ''' <summary>Base de las filas tipadas: un valor nulo se lee como Nothing.</summary>
+    Public MustInherit Class FilaTipada
+        Inherits Global.System.Data.DataRow
+
+        Protected Sub New(builder As Global.System.Data.DataRowBuilder)
+            MyBase.New(builder)
+        End Sub
+
+        Protected Function valor(Of T)(columna As String) As T
+            If IsDBNull(Me(columna)) Then Return Nothing
+            Return CType(Me(columna), T)
+        End Function
+
+    End Class
+
+End Namespace

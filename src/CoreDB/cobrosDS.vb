@@ -35,7 +35,7 @@ Namespace Global.CoreDB
         End Class
 
         Partial Public Class spAbonosRow
-            Inherits Global.System.Data.DataRow
+            Inherits FilaTipada
 
             Friend Sub New(builder As DataRowBuilder)
                 MyBase.New(builder)
@@ -43,7 +43,7 @@ Namespace Global.CoreDB
 
             Public Property AbonoID As Long
                 Get
-                    Return If(IsDBNull(Me("AbonoID")), Nothing, CType(Me("AbonoID"), Long))
+                    Return valor(Of Long)("AbonoID")
                 End Get
                 Set(value As Long)
                     Me("AbonoID") = value
@@ -52,7 +52,7 @@ Namespace Global.CoreDB
 
             Public Property CuotaID As Long
                 Get
-                    Return If(IsDBNull(Me("CuotaID")), Nothing, CType(Me("CuotaID"), Long))
+                    Return valor(Of Long)("CuotaID")
                 End Get
                 Set(value As Long)
                     Me("CuotaID") = value
@@ -61,7 +61,7 @@ Namespace Global.CoreDB
 
             Public Property Abono As Decimal
                 Get
-                    Return If(IsDBNull(Me("Abono")), Nothing, CType(Me("Abono"), Decimal))
+                    Return valor(Of Decimal)("Abono")
                 End Get
                 Set(value As Decimal)
                     Me("Abono") = value
@@ -70,7 +70,7 @@ Namespace Global.CoreDB
 
             Public Property Estado As Short
                 Get
-                    Return If(IsDBNull(Me("Estado")), Nothing, CType(Me("Estado"), Short))
+                    Return valor(Of Short)("Estado")
                 End Get
                 Set(value As Short)
                     Me("Estado") = value

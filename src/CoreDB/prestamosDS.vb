@@ -43,7 +43,7 @@ Namespace Global.CoreDB
         End Class
 
         Partial Public Class spPrestamosRow
-            Inherits Global.System.Data.DataRow
+            Inherits FilaTipada
 
             Friend Sub New(builder As DataRowBuilder)
                 MyBase.New(builder)
@@ -51,7 +51,7 @@ Namespace Global.CoreDB
 
             Public Property PrestamoID As String
                 Get
-                    Return If(IsDBNull(Me("PrestamoID")), Nothing, CType(Me("PrestamoID"), String))
+                    Return valor(Of String)("PrestamoID")
                 End Get
                 Set(value As String)
                     Me("PrestamoID") = value
@@ -60,7 +60,7 @@ Namespace Global.CoreDB
 
             Public Property ClienteID As Integer
                 Get
-                    Return If(IsDBNull(Me("ClienteID")), Nothing, CType(Me("ClienteID"), Integer))
+                    Return valor(Of Integer)("ClienteID")
                 End Get
                 Set(value As Integer)
                     Me("ClienteID") = value
@@ -69,7 +69,7 @@ Namespace Global.CoreDB
 
             Public Property OficinaID As Integer
                 Get
-                    Return If(IsDBNull(Me("OficinaID")), Nothing, CType(Me("OficinaID"), Integer))
+                    Return valor(Of Integer)("OficinaID")
                 End Get
                 Set(value As Integer)
                     Me("OficinaID") = value
@@ -78,7 +78,7 @@ Namespace Global.CoreDB
 
             Public Property Etapa As Short
                 Get
-                    Return If(IsDBNull(Me("Etapa")), Nothing, CType(Me("Etapa"), Short))
+                    Return valor(Of Short)("Etapa")
                 End Get
                 Set(value As Short)
                     Me("Etapa") = value
@@ -87,7 +87,7 @@ Namespace Global.CoreDB
 
             Public Property Estado As Short
                 Get
-                    Return If(IsDBNull(Me("Estado")), Nothing, CType(Me("Estado"), Short))
+                    Return valor(Of Short)("Estado")
                 End Get
                 Set(value As Short)
                     Me("Estado") = value
@@ -121,7 +121,7 @@ Namespace Global.CoreDB
         End Class
 
         Partial Public Class spTiposDePrestamosRow
-            Inherits Global.System.Data.DataRow
+            Inherits FilaTipada
 
             Friend Sub New(builder As DataRowBuilder)
                 MyBase.New(builder)
@@ -129,7 +129,7 @@ Namespace Global.CoreDB
 
             Public Property TipoDePrestamoID As Short
                 Get
-                    Return If(IsDBNull(Me("TipoDePrestamoID")), Nothing, CType(Me("TipoDePrestamoID"), Short))
+                    Return valor(Of Short)("TipoDePrestamoID")
                 End Get
                 Set(value As Short)
                     Me("TipoDePrestamoID") = value
@@ -138,7 +138,7 @@ Namespace Global.CoreDB
 
             Public Property TipoDePrestamo As String
                 Get
-                    Return If(IsDBNull(Me("TipoDePrestamo")), Nothing, CType(Me("TipoDePrestamo"), String))
+                    Return valor(Of String)("TipoDePrestamo")
                 End Get
                 Set(value As String)
                     Me("TipoDePrestamo") = value
@@ -173,7 +173,7 @@ Namespace Global.CoreDB
         End Class
 
         Partial Public Class spGarantiasRow
-            Inherits Global.System.Data.DataRow
+            Inherits FilaTipada
 
             Friend Sub New(builder As DataRowBuilder)
                 MyBase.New(builder)
@@ -181,7 +181,7 @@ Namespace Global.CoreDB
 
             Public Property GarantiaID As Long
                 Get
-                    Return If(IsDBNull(Me("GarantiaID")), Nothing, CType(Me("GarantiaID"), Long))
+                    Return valor(Of Long)("GarantiaID")
                 End Get
                 Set(value As Long)
                     Me("GarantiaID") = value
@@ -190,7 +190,7 @@ Namespace Global.CoreDB
 
             Public Property ClienteID As Integer
                 Get
-                    Return If(IsDBNull(Me("ClienteID")), Nothing, CType(Me("ClienteID"), Integer))
+                    Return valor(Of Integer)("ClienteID")
                 End Get
                 Set(value As Integer)
                     Me("ClienteID") = value
@@ -199,7 +199,7 @@ Namespace Global.CoreDB
 
             Public Property Estado As Short
                 Get
-                    Return If(IsDBNull(Me("Estado")), Nothing, CType(Me("Estado"), Short))
+                    Return valor(Of Short)("Estado")
                 End Get
                 Set(value As Short)
                     Me("Estado") = value
@@ -233,7 +233,7 @@ Namespace Global.CoreDB
         End Class
 
         Partial Public Class spOtrosParametersRow
-            Inherits Global.System.Data.DataRow
+            Inherits FilaTipada
 
             Friend Sub New(builder As DataRowBuilder)
                 MyBase.New(builder)
@@ -241,7 +241,7 @@ Namespace Global.CoreDB
 
             Public Property ParameterID As Integer
                 Get
-                    Return If(IsDBNull(Me("ParameterID")), Nothing, CType(Me("ParameterID"), Integer))
+                    Return valor(Of Integer)("ParameterID")
                 End Get
                 Set(value As Integer)
                     Me("ParameterID") = value
@@ -250,7 +250,7 @@ Namespace Global.CoreDB
 
             Public Property Valor As String
                 Get
-                    Return If(IsDBNull(Me("Valor")), Nothing, CType(Me("Valor"), String))
+                    Return valor(Of String)("Valor")
                 End Get
                 Set(value As String)
                     Me("Valor") = value

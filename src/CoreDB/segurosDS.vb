@@ -33,7 +33,7 @@ Namespace Global.CoreDB
         End Class
 
         Partial Public Class spSegurosRow
-            Inherits Global.System.Data.DataRow
+            Inherits FilaTipada
 
             Friend Sub New(builder As DataRowBuilder)
                 MyBase.New(builder)
@@ -41,7 +41,7 @@ Namespace Global.CoreDB
 
             Public Property SeguroID As Long
                 Get
-                    Return If(IsDBNull(Me("SeguroID")), Nothing, CType(Me("SeguroID"), Long))
+                    Return valor(Of Long)("SeguroID")
                 End Get
                 Set(value As Long)
                     Me("SeguroID") = value
@@ -50,7 +50,7 @@ Namespace Global.CoreDB
 
             Public Property PrestamoID As String
                 Get
-                    Return If(IsDBNull(Me("PrestamoID")), Nothing, CType(Me("PrestamoID"), String))
+                    Return valor(Of String)("PrestamoID")
                 End Get
                 Set(value As String)
                     Me("PrestamoID") = value
