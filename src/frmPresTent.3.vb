@@ -20,7 +20,7 @@ Partial Public Class frmPresTent
 
     WithEvents confirmGData As frmConfirmDatos
 
-    Private Sub oLoans_OnModificarPrestamo(prestamoID As String)
+    Private Sub oLoans_OnModificarPrestamo(prestamoID As String) Handles oLoans.OnModificarPrestamo
         Try
             ManageLoan.updatePrestamoList(prestamoID)
         Catch ex As Exception
@@ -28,7 +28,7 @@ Partial Public Class frmPresTent
         End Try
     End Sub
 
-    Private Sub oLoans_prestamoGuardado()
+    Private Sub oLoans_prestamoGuardado() Handles oLoans.prestamoGuardado
         Try
             ManageLoan.lnkCodigoDePrestamo.Enabled = False
             ManageLoan.isCodigoManual = False
@@ -79,7 +79,7 @@ Partial Public Class frmPresTent
         End Try
     End Function
 
-    Private Sub frmPresTent_Activated(sender As Object, e As EventArgs)
+    Private Sub frmPresTent_Activated(sender As Object, e As EventArgs) Handles Me.Activated
         Try
             ' Nothing is saved before progLoaded is set. Load records the first position itself.
             If progLoaded Then Config.curConf.presTentPos = CStr(Me.Left) & "|" & CStr(Me.Top)
@@ -88,10 +88,10 @@ Partial Public Class frmPresTent
         End Try
     End Sub
 
-    Private Sub frmPresTent_Deactivate(sender As Object, e As EventArgs)
+    Private Sub frmPresTent_Deactivate(sender As Object, e As EventArgs) Handles Me.Deactivate
     End Sub
 
-    Private Sub frmPresTent_Enter(sender As Object, e As EventArgs)
+    Private Sub frmPresTent_Enter(sender As Object, e As EventArgs) Handles Me.Enter
         Try
             If progLoaded Then Config.curConf.presTentPos = CStr(Me.Left) & "|" & CStr(Me.Top)
         Catch ex As Exception
@@ -188,7 +188,7 @@ Partial Public Class frmPresTent
         End Try
     End Sub
 
-    Private Sub frmPresTent_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub frmPresTent_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             ' The update check runs in the background and closing goes on without waiting for it.
             ' It may end the whole process through End at any time.
@@ -240,7 +240,7 @@ Partial Public Class frmPresTent
         End Try
     End Sub
 
-    Private Sub frmPresTent_Load(sender As Object, e As EventArgs)
+    Private Sub frmPresTent_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim datos() As Byte
         Dim codificador As New UTF8Encoding
         Try

@@ -195,7 +195,7 @@ Partial Public Class frmPresTent
 
     End Sub
 
-    Private Sub frmPresTent_LocationChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmPresTent_LocationChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.LocationChanged
         Try
             ' The position is stored as "Left|Top", for example "120|80", and whatever reads it
             ' back must split on the pipe.
@@ -386,7 +386,7 @@ Partial Public Class frmPresTent
         End Try
     End Sub
 
-    Private Sub frmPresTent_ResizeEnd(sender As Object, e As System.EventArgs)
+    Private Sub frmPresTent_ResizeEnd(sender As Object, e As System.EventArgs) Handles Me.ResizeEnd
         Try
             ' Uses the same "Left|Top" format as the LocationChanged handler so that either one
             ' can save the position.

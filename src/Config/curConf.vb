@@ -222,6 +222,393 @@ Namespace Global.Config
             End Set
         End Property
 
+        Public Shared Property decimalPlaces As Integer
+            Get
+                Return CInt(leerValor("decimalPlaces", 2))
+            End Get
+            Set(value As Integer)
+                guardarValor("decimalPlaces", value)
+            End Set
+        End Property
+
+        Public Shared Property curConsumidor As String
+            Get
+                Return CStr(leerValor("curConsumidor", "Cliente"))
+            End Get
+            Set(value As String)
+                guardarValor("curConsumidor", value)
+            End Set
+        End Property
+
+        Public Shared Property curConsumidores As String
+            Get
+                Return CStr(leerValor("curConsumidores", "Clientes"))
+            End Get
+            Set(value As String)
+                guardarValor("curConsumidores", value)
+            End Set
+        End Property
+
+        Public Shared Property presTentPos As String
+            Get
+                Return CStr(leerValor("presTentPos", ""))
+            End Get
+            Set(value As String)
+                guardarValor("presTentPos", value)
+            End Set
+        End Property
+
+        Public Shared Property formSize As String
+            Get
+                Return CStr(leerValor("formSize", ""))
+            End Get
+            Set(value As String)
+                guardarValor("formSize", value)
+            End Set
+        End Property
+
+        Public Shared Property dateFormat As String
+            Get
+                Return CStr(leerValor("dateFormat", "dd/MM/yyyy"))
+            End Get
+            Set(value As String)
+                guardarValor("dateFormat", value)
+            End Set
+        End Property
+
+        Public Shared Property ofinaIDFormat As String
+            Get
+                Return CStr(leerValor("ofinaIDFormat", "000"))
+            End Get
+            Set(value As String)
+                guardarValor("ofinaIDFormat", value)
+            End Set
+        End Property
+
+        Public Shared Property prestamoIDFormat As String
+            Get
+                Return CStr(leerValor("prestamoIDFormat", "000000"))
+            End Get
+            Set(value As String)
+                guardarValor("prestamoIDFormat", value)
+            End Set
+        End Property
+
+        Public Shared Property cuentaIDFormat As String
+            Get
+                Return CStr(leerValor("cuentaIDFormat", "000000"))
+            End Get
+            Set(value As String)
+                guardarValor("cuentaIDFormat", value)
+            End Set
+        End Property
+
+        Public Shared Property transaccionIDFormat As String
+            Get
+                Return CStr(leerValor("transaccionIDFormat", "0000000000"))
+            End Get
+            Set(value As String)
+                guardarValor("transaccionIDFormat", value)
+            End Set
+        End Property
+
+        Public Shared Property autoSolicitudFormat As String
+            Get
+                Return CStr(leerValor("autoSolicitudFormat", "000000"))
+            End Get
+            Set(value As String)
+                guardarValor("autoSolicitudFormat", value)
+            End Set
+        End Property
+
+        Public Shared Property PrestamoSerieNombre As String
+            Get
+                Return CStr(leerValor("PrestamoSerieNombre", "Serie"))
+            End Get
+            Set(value As String)
+                guardarValor("PrestamoSerieNombre", value)
+            End Set
+        End Property
+
+        Public Shared Property PrestamoPlacaNombre As String
+            Get
+                Return CStr(leerValor("PrestamoPlacaNombre", "Placa"))
+            End Get
+            Set(value As String)
+                guardarValor("PrestamoPlacaNombre", value)
+            End Set
+        End Property
+
+        Public Shared Property InteresPredeterminado As Decimal
+            Get
+                Return CDec(leerValor("InteresPredeterminado", 0D))
+            End Get
+            Set(value As Decimal)
+                guardarValor("InteresPredeterminado", value)
+            End Set
+        End Property
+
+        Public Shared Property estaEncapsulado As Boolean
+            Get
+                Return CBool(leerValor("estaEncapsulado", False))
+            End Get
+            Set(value As Boolean)
+                guardarValor("estaEncapsulado", value)
+            End Set
+        End Property
+
+        Public Shared Property encapsular As Boolean
+            Get
+                Return CBool(leerValor("encapsular", False))
+            End Get
+            Set(value As Boolean)
+                guardarValor("encapsular", value)
+            End Set
+        End Property
+
+        Public Shared Property defaultSearchTermIndex As Integer
+            Get
+                Return CInt(leerValor("defaultSearchTermIndex", 0))
+            End Get
+            Set(value As Integer)
+                guardarValor("defaultSearchTermIndex", value)
+            End Set
+        End Property
+
+        Public Shared Property defaultCuentasSearchTermIndex As Integer
+            Get
+                Return CInt(leerValor("defaultCuentasSearchTermIndex", 0))
+            End Get
+            Set(value As Integer)
+                guardarValor("defaultCuentasSearchTermIndex", value)
+            End Set
+        End Property
+
+        Public Shared Property PresTentVersion As String
+            Get
+                Return CStr(leerValor("PresTentVersion", Application.ProductVersion))
+            End Get
+            Set(value As String)
+                guardarValor("PresTentVersion", value)
+            End Set
+        End Property
+
+        Public Shared Property IncurrimientoIndex As Integer
+            Get
+                Return CInt(leerValor("IncurrimientoIndex", 0))
+            End Get
+            Set(value As Integer)
+                guardarValor("IncurrimientoIndex", value)
+            End Set
+        End Property
+
+        Public Shared Property FrecuenciaDePagoIndex As Integer
+            Get
+                Return CInt(leerValor("FrecuenciaDePagoIndex", 0))
+            End Get
+            Set(value As Integer)
+                guardarValor("FrecuenciaDePagoIndex", value)
+            End Set
+        End Property
+
+        Public Shared Property defaultTipoDeDesembolso As String
+            Get
+                Return CStr(leerValor("defaultTipoDeDesembolso", "1|Efectivo"))
+            End Get
+            Set(value As String)
+                guardarValor("defaultTipoDeDesembolso", value)
+            End Set
+        End Property
+
+        Public Shared Property deletrearCifrasEnContratos As Boolean
+            Get
+                Return CBool(leerValor("deletrearCifrasEnContratos", True))
+            End Get
+            Set(value As Boolean)
+                guardarValor("deletrearCifrasEnContratos", value)
+            End Set
+        End Property
+
+        Public Shared Property costoEmbargo As Decimal
+            Get
+                Return CDec(leerValor("costoEmbargo", 25000D))
+            End Get
+            Set(value As Decimal)
+                guardarValor("costoEmbargo", value)
+            End Set
+        End Property
+
+        Public Shared Property autoCargarPrestamos As Boolean
+            Get
+                Return CBool(leerValor("autoCargarPrestamos", True))
+            End Get
+            Set(value As Boolean)
+                guardarValor("autoCargarPrestamos", value)
+            End Set
+        End Property
+
+        Public Shared Property ejecutarPresTentTray As Boolean
+            Get
+                Return CBool(leerValor("ejecutarPresTentTray", False))
+            End Get
+            Set(value As Boolean)
+                guardarValor("ejecutarPresTentTray", value)
+            End Set
+        End Property
+
+        Public Shared Property closePresTent As Boolean
+            Get
+                Return CBool(leerValor("closePresTent", False))
+            End Get
+            Set(value As Boolean)
+                guardarValor("closePresTent", value)
+            End Set
+        End Property
+
+        Public Shared Property closefinconTray As Boolean
+            Get
+                Return CBool(leerValor("closefinconTray", False))
+            End Get
+            Set(value As Boolean)
+                guardarValor("closefinconTray", value)
+            End Set
+        End Property
+
+        Public Shared Property closePreStatus As Boolean
+            Get
+                Return CBool(leerValor("closePreStatus", False))
+            End Get
+            Set(value As Boolean)
+                guardarValor("closePreStatus", value)
+            End Set
+        End Property
+
+        Public Shared Property curMoneda As String
+            Get
+                Return CStr(leerValor("curMoneda", Globalization.CultureInfo.CurrentCulture.Name))
+            End Get
+            Set(value As String)
+                guardarValor("curMoneda", value)
+            End Set
+        End Property
+
+        Public Shared Property listCuotaNumeroDisplayIndex As Integer
+            Get
+                Return CInt(leerValor("listCuotaNumeroDisplayIndex", -1))
+            End Get
+            Set(value As Integer)
+                guardarValor("listCuotaNumeroDisplayIndex", value)
+            End Set
+        End Property
+
+        Public Shared Property listCuotaMontoDisplayIndex As Integer
+            Get
+                Return CInt(leerValor("listCuotaMontoDisplayIndex", -1))
+            End Get
+            Set(value As Integer)
+                guardarValor("listCuotaMontoDisplayIndex", value)
+            End Set
+        End Property
+
+        Public Shared Property listCuotaVenceDisplayIndex As Integer
+            Get
+                Return CInt(leerValor("listCuotaVenceDisplayIndex", -1))
+            End Get
+            Set(value As Integer)
+                guardarValor("listCuotaVenceDisplayIndex", value)
+            End Set
+        End Property
+
+        Public Shared Property listCuotaMorasDisplayIndex As Integer
+            Get
+                Return CInt(leerValor("listCuotaMorasDisplayIndex", -1))
+            End Get
+            Set(value As Integer)
+                guardarValor("listCuotaMorasDisplayIndex", value)
+            End Set
+        End Property
+
+        Public Shared Property listCuotaSaldadaDisplayIndex As Integer
+            Get
+                Return CInt(leerValor("listCuotaSaldadaDisplayIndex", -1))
+            End Get
+            Set(value As Integer)
+                guardarValor("listCuotaSaldadaDisplayIndex", value)
+            End Set
+        End Property
+
+        Public Shared Property listReciboDisplayIndex As Integer
+            Get
+                Return CInt(leerValor("listReciboDisplayIndex", -1))
+            End Get
+            Set(value As Integer)
+                guardarValor("listReciboDisplayIndex", value)
+            End Set
+        End Property
+
+        Public Shared Property listCuotaSeguroDisplayIndex As Integer
+            Get
+                Return CInt(leerValor("listCuotaSeguroDisplayIndex", -1))
+            End Get
+            Set(value As Integer)
+                guardarValor("listCuotaSeguroDisplayIndex", value)
+            End Set
+        End Property
+
+        Public Shared Property listCuotaTotalDisplayIndex As Integer
+            Get
+                Return CInt(leerValor("listCuotaTotalDisplayIndex", -1))
+            End Get
+            Set(value As Integer)
+                guardarValor("listCuotaTotalDisplayIndex", value)
+            End Set
+        End Property
+
+        Public Shared Property listCuotaDescuentoDisplayIndex As Integer
+            Get
+                Return CInt(leerValor("listCuotaDescuentoDisplayIndex", -1))
+            End Get
+            Set(value As Integer)
+                guardarValor("listCuotaDescuentoDisplayIndex", value)
+            End Set
+        End Property
+
+        Public Shared Property listCuotaPrincipalDisplayIndex As Integer
+            Get
+                Return CInt(leerValor("listCuotaPrincipalDisplayIndex", -1))
+            End Get
+            Set(value As Integer)
+                guardarValor("listCuotaPrincipalDisplayIndex", value)
+            End Set
+        End Property
+
+        Public Shared Property listCuotaInteresesDisplayIndex As Integer
+            Get
+                Return CInt(leerValor("listCuotaInteresesDisplayIndex", -1))
+            End Get
+            Set(value As Integer)
+                guardarValor("listCuotaInteresesDisplayIndex", value)
+            End Set
+        End Property
+
+        Public Shared Property listCuotaCobradoDisplayIndex As Integer
+            Get
+                Return CInt(leerValor("listCuotaCobradoDisplayIndex", -1))
+            End Get
+            Set(value As Integer)
+                guardarValor("listCuotaCobradoDisplayIndex", value)
+            End Set
+        End Property
+
+        Public Shared Property urlDeParches As String
+            Get
+                Return CStr(leerValor("urlDeParches", "http://127.0.0.1/parches/"))
+            End Get
+            Set(value As String)
+                guardarValor("urlDeParches", value)
+            End Set
+        End Property
+
         ''' <summary>La carpeta de datos: documentos, registros y copias.</summary>
         Public Shared Property dataDir As String
             Get
@@ -281,6 +668,10 @@ Namespace Global.Config
 #End Region
 
 #Region "Sesión"
+        ''' <summary>La fecha que eligió el calendario (frmCalendar) y el texto que muestra arriba.</summary>
+        Public Shared Property selectedDate As Date = Today
+        Public Shared Property selectedaDate As Boolean = False
+        Public Shared Property calendarTopText As String = ""
         Public Shared Property curUsuario As String = ""
         Public Shared Property curEmpleadoID As Integer = 0
         Public Shared Property curEmpleadoCargo As Integer = 0
@@ -318,6 +709,73 @@ Namespace Global.Config
         Public Shared Function memoryWarning() As Boolean
             Return New Microsoft.VisualBasic.Devices.ComputerInfo().AvailablePhysicalMemory < 64UL * 1024UL * 1024UL
         End Function
+
+#Region "Formatos"
+        ''' <summary>Convierte un texto con moneda, separadores o por ciento en Decimal.</summary>
+        Public Shared Function toDecimal(texto As String, Optional esPorcentaje As Boolean = False, Optional redondear As Boolean = False) As Decimal
+            Dim oFormato As Globalization.NumberFormatInfo = Globalization.CultureInfo.CurrentCulture.NumberFormat
+            Dim limpio As String = CStr(texto).Replace(oFormato.CurrencySymbol, "").Replace("%", "").Replace(oFormato.NumberGroupSeparator, "").Trim
+            Dim valor As Decimal = 0
+            If limpio <> "" Then valor = Decimal.Parse(limpio, Globalization.NumberStyles.Any, oFormato)
+            If esPorcentaje Then valor /= 100
+            If redondear Then valor = Math.Round(valor, decimalPlaces)
+            Return valor
+        End Function
+
+        ''' <summary>Sólo los dígitos del texto.</summary>
+        Public Shared Function toDigits(texto As String) As String
+            Return New String(CStr(texto).Where(Function(c) Char.IsDigit(c)).ToArray())
+        End Function
+
+        ''' <summary>Un nombre como "cuotaPagadaPorMora" en palabras: "Cuota pagada por mora".</summary>
+        Public Shared Function toPhrase(nombre As String) As String
+            Dim frase As String = Text.RegularExpressions.Regex.Replace(CStr(nombre).Replace("_", " "), "(?<=[a-záéíóúñ])(?=[A-ZÁÉÍÓÚÑ])", " ").ToLower.Trim
+            If frase = "" Then Return frase
+            Return Char.ToUpper(frase(0)) & frase.Substring(1)
+        End Function
+
+        ''' <summary>El número sin ceros sobrantes a la derecha.</summary>
+        Public Shared Function smoothDecimals(valor As Decimal) As String
+            Return valor.ToString("0.##########")
+        End Function
+
+        Public Shared Function shortFecha(fecha As Date) As String
+            Return fecha.ToString(dateFormat)
+        End Function
+
+        Public Shared Function readDate(fecha As Date) As String
+            Return fecha.ToString("D")
+        End Function
+
+        ''' <summary>La fecha de inicio de un préstamo: el día, sin la hora.</summary>
+        Public Shared Function startDate(fecha As Date) As Date
+            Return fecha.Date
+        End Function
+
+        ''' <summary>La cultura de la moneda guardada; sin valor, la del sistema.</summary>
+        Public Shared Function getCultureInfo(cultura As Object) As String
+            If cultura Is Nothing OrElse CStr(cultura) = "" Then Return Globalization.CultureInfo.CurrentCulture.Name
+            Return Globalization.CultureInfo.GetCultureInfo(CStr(cultura)).Name
+        End Function
+
+        ''' <summary>La moneda de una cultura: 0 el código ISO, 1 el nombre en inglés, 2 el nombre local.</summary>
+        Public Shared Function getMonedaFromCultureInfo(cultura As String, formato As Integer) As String
+            Dim oRegion As New Globalization.RegionInfo(Globalization.CultureInfo.GetCultureInfo(cultura).Name)
+            Select Case formato
+                Case 0
+                    Return oRegion.ISOCurrencySymbol
+                Case 1
+                    Return oRegion.CurrencyEnglishName
+                Case Else
+                    Return oRegion.CurrencyNativeName
+            End Select
+        End Function
+
+        ''' <summary>Los decimales con que se redondea en un país.</summary>
+        Public Shared Function initialDecimalPlaces(pais As String) As Integer
+            Return 2
+        End Function
+#End Region
 
         Public Shared Sub processTransReg()
             transReg = True

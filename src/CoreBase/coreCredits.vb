@@ -6,6 +6,9 @@ Namespace Global.CoreBase
 
         Protected components As System.ComponentModel.IContainer
 
+        ''' <summary>Los términos (las cuotas) del préstamo están calculados.</summary>
+        Public Event completedTermsCalculation()
+
     End Class
 
 End Namespace

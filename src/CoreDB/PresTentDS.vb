@@ -1,4 +1,4 @@
-' Typed DataSet PresTentDS: tables and rows of the company database (see schema.sql).
+' Typed DataSet PresTentDS: tables and rows of the company database (generated from schema.sql).
 Namespace Global.CoreDB
 
     Partial Public Class PresTentDS
@@ -10,6 +10,7 @@ Namespace Global.CoreDB
             Tables.Add(New spUsuariosDataTable)
             Tables.Add(New spVersionesDataTable)
             Tables.Add(New spDebugDataTable)
+            Tables.Add(New spIndicesDataTable)
         End Sub
 
         Partial Public Class spParametrosDataTable
@@ -18,7 +19,7 @@ Namespace Global.CoreDB
             Public Sub New()
                 TableName = "spParametros"
                 Columns.Add("ParametroID", GetType(Integer))
-                Columns.Add("Valor", GetType(String))
+                Columns.Add("Valor", GetType(String)).DefaultValue = ""
                 PrimaryKey = New DataColumn() {Columns("ParametroID")}
             End Sub
 
@@ -52,9 +53,9 @@ Namespace Global.CoreDB
                 End Set
             End Property
 
-            Public Property Valor As String
+            Public Shadows Property Valor As String
                 Get
-                    Return valor(Of String)("Valor")
+                    Return MyBase.valor(Of String)("Valor")
                 End Get
                 Set(value As String)
                     Me("Valor") = value
@@ -69,7 +70,7 @@ Namespace Global.CoreDB
             Public Sub New()
                 TableName = "spInstalacion"
                 Columns.Add("InstalacionID", GetType(String))
-                Columns.Add("Pais", GetType(String))
+                Columns.Add("Pais", GetType(String)).DefaultValue = "DO"
                 Columns.Add("Fecha", GetType(Date))
                 PrimaryKey = New DataColumn() {Columns("InstalacionID")}
             End Sub
@@ -79,7 +80,9 @@ Namespace Global.CoreDB
             End Function
 
             Public Function NewspInstalacionRow() As spInstalacionRow
-                Return CType(NewRow(), spInstalacionRow)
+                Dim row As spInstalacionRow = CType(NewRow(), spInstalacionRow)
+                row.Fecha = Date.Now
+                Return row
             End Function
 
             Public Sub AddspInstalacionRow(row As spInstalacionRow)
@@ -122,6 +125,15 @@ Namespace Global.CoreDB
                 End Set
             End Property
 
+            Public Property EmpresaPais As String
+                Get
+                    Return valor(Of String)("Pais")
+                End Get
+                Set(value As String)
+                    Me("Pais") = value
+                End Set
+            End Property
+
         End Class
 
         Partial Public Class spUsuariosDataTable
@@ -132,7 +144,7 @@ Namespace Global.CoreDB
                 Columns.Add("Usuario", GetType(String))
                 Columns.Add("Clave", GetType(String))
                 Columns.Add("EmpleadoID", GetType(Integer))
-                Columns.Add("Correo", GetType(String))
+                Columns.Add("Correo", GetType(String)).DefaultValue = ""
                 PrimaryKey = New DataColumn() {Columns("Usuario")}
             End Sub
 
@@ -251,9 +263,13 @@ Namespace Global.CoreDB
 
             Public Sub New()
                 TableName = "spDebug"
-                Columns.Add("DebugID", GetType(Integer))
+                With Columns.Add("DebugID", GetType(Integer))
+                    .AutoIncrement = True
+                    .AutoIncrementSeed = -1
+                    .AutoIncrementStep = -1
+                End With
                 Columns.Add("Fecha", GetType(Date))
-                Columns.Add("Mensaje", GetType(String))
+                Columns.Add("Mensaje", GetType(String)).DefaultValue = ""
                 PrimaryKey = New DataColumn() {Columns("DebugID")}
             End Sub
 
@@ -262,7 +278,9 @@ Namespace Global.CoreDB
             End Function
 
             Public Function NewspDebugRow() As spDebugRow
-                Return CType(NewRow(), spDebugRow)
+                Dim row As spDebugRow = CType(NewRow(), spDebugRow)
+                row.Fecha = Date.Now
+                Return row
             End Function
 
             Public Sub AddspDebugRow(row As spDebugRow)
@@ -302,6 +320,57 @@ Namespace Global.CoreDB
                 End Get
                 Set(value As String)
                     Me("Mensaje") = value
+                End Set
+            End Property
+
+        End Class
+
+        Partial Public Class spIndicesDataTable
+            Inherits TablaTipada(Of spIndicesRow)
+
+            Public Sub New()
+                TableName = "spIndices"
+                Columns.Add("IndiceID", GetType(Integer))
+                Columns.Add("Valor", GetType(Long)).DefaultValue = 0L
+                PrimaryKey = New DataColumn() {Columns("IndiceID")}
+            End Sub
+
+            Public Function FindByIndiceID(IndiceID As Integer) As spIndicesRow
+                Return CType(Rows.Find(New Object() {IndiceID}), spIndicesRow)
+            End Function
+
+            Public Function NewspIndicesRow() As spIndicesRow
+                Return CType(NewRow(), spIndicesRow)
+            End Function
+
+            Public Sub AddspIndicesRow(row As spIndicesRow)
+                Rows.Add(row)
+            End Sub
+
+        End Class
+
+        Partial Public Class spIndicesRow
+            Inherits FilaTipada
+
+            Friend Sub New(builder As DataRowBuilder)
+                MyBase.New(builder)
+            End Sub
+
+            Public Property IndiceID As Integer
+                Get
+                    Return valor(Of Integer)("IndiceID")
+                End Get
+                Set(value As Integer)
+                    Me("IndiceID") = value
+                End Set
+            End Property
+
+            Public Shadows Property Valor As Long
+                Get
+                    Return MyBase.valor(Of Long)("Valor")
+                End Get
+                Set(value As Long)
+                    Me("Valor") = value
                 End Set
             End Property
 

@@ -22,6 +22,17 @@ Namespace Global.CoreDB
 
     End Class
 
+    ''' <summary>Las filas de una tabla tipada que Update escribe: también las borradas.</summary>
+    Friend Module filasTipadas
+
+        Friend Function filasDe(tabla As DataTable) As DataRow()
+            Dim filas(tabla.Rows.Count - 1) As DataRow
+            tabla.Rows.CopyTo(filas, 0)
+            Return filas
+        End Function
+
+    End Module
+
 End Namespace
 
 Namespace Global.CoreDB.PresTentDSTableAdapters
@@ -61,20 +72,19 @@ Namespace Global.CoreDB.PresTentDSTableAdapters
 
     End Class
 
-End Namespace
-
-Namespace Global.CoreDB.RecursosHDSTableAdapters
-
-    Public Class spEmpleadosTableAdapter
+    ''' <summary>Los contadores de la empresa (números de préstamo, cuenta, solicitud...).</summary>
+    Public Class spIndicesTableAdapter
         Inherits TableAdapterBase
 
-        Public Function spEmpleadoID(empleadoID As Integer) As RecursosHDS.spEmpleadosDataTable
-            Return llenar(New RecursosHDS.spEmpleadosDataTable, "SELECT * FROM spEmpleados WHERE EmpleadoID = @p0", empleadoID)
+        ''' <summary>Avanza el contador en uno y devuelve el valor nuevo (1 la primera vez).</summary>
+        Public Function spIndiceSiguiente(indiceID As Integer) As Long
+            Return CLng(escalar("INSERT INTO spIndices (IndiceID, Valor) VALUES (@p0, 1) " &
+                                "ON CONFLICT (IndiceID) DO UPDATE SET Valor = spIndices.Valor + 1 RETURNING Valor", indiceID))
         End Function
 
-        ''' <summary>Agrega el empleado y devuelve su EmpleadoID.</summary>
-        Public Function InsertEmpleado(nombre As String, apellido As String, cargo As Integer, oficinaID As Integer, correo As String) As Integer
-            Return CInt(escalar("INSERT INTO spEmpleados (Nombre, Apellido, Cargo, OficinaID, Correo) VALUES (@p0, @p1, @p2, @p3, @p4) RETURNING EmpleadoID", nombre, apellido, cargo, oficinaID, correo))
+        ''' <summary>El último valor dado por el contador, sin avanzarlo (0 si no ha dado ninguno).</summary>
+        Public Function spIndiceActual(indiceID As Integer) As Long
+            Return CLng(escalar("SELECT coalesce(max(Valor), 0) FROM spIndices WHERE IndiceID = @p0", indiceID))
         End Function
 
     End Class

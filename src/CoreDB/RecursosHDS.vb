@@ -1,4 +1,4 @@
-' Typed DataSet RecursosHDS: tables and rows of the company database (see schema.sql).
+' Typed DataSet RecursosHDS: tables and rows of the company database (generated from schema.sql).
 Namespace Global.CoreDB
 
     Partial Public Class RecursosHDS
@@ -6,6 +6,7 @@ Namespace Global.CoreDB
 
         Public Sub New()
             Tables.Add(New spEmpleadosDataTable)
+            Tables.Add(New spAutorizacionesDataTable)
         End Sub
 
         Partial Public Class spEmpleadosDataTable
@@ -13,13 +14,20 @@ Namespace Global.CoreDB
 
             Public Sub New()
                 TableName = "spEmpleados"
-                Columns.Add("EmpleadoID", GetType(Integer))
-                Columns.Add("Nombre", GetType(String))
-                Columns.Add("Apellido", GetType(String))
-                Columns.Add("Cargo", GetType(Integer))
-                Columns.Add("OficinaID", GetType(Integer))
-                Columns.Add("Correo", GetType(String))
-                Columns.Add("Estado", GetType(Short))
+                With Columns.Add("EmpleadoID", GetType(Integer))
+                    .AutoIncrement = True
+                    .AutoIncrementSeed = -1
+                    .AutoIncrementStep = -1
+                End With
+                Columns.Add("Nombre", GetType(String)).DefaultValue = ""
+                Columns.Add("Apellido", GetType(String)).DefaultValue = ""
+                Columns.Add("Cargo", GetType(Integer)).DefaultValue = 1
+                Columns.Add("OficinaID", GetType(Integer)).DefaultValue = 1
+                Columns.Add("Correo", GetType(String)).DefaultValue = ""
+                Columns.Add("Estado", GetType(Short)).DefaultValue = 1S
+                Columns.Add("Genero", GetType(Short)).DefaultValue = 0S
+                Columns.Add("Titulo", GetType(String)).DefaultValue = ""
+                Columns.Add("Funcion", GetType(String)).DefaultValue = ""
                 PrimaryKey = New DataColumn() {Columns("EmpleadoID")}
             End Sub
 
@@ -104,6 +112,116 @@ Namespace Global.CoreDB
                 End Get
                 Set(value As Short)
                     Me("Estado") = value
+                End Set
+            End Property
+
+            Public Property Genero As Short
+                Get
+                    Return valor(Of Short)("Genero")
+                End Get
+                Set(value As Short)
+                    Me("Genero") = value
+                End Set
+            End Property
+
+            Public Property Titulo As String
+                Get
+                    Return valor(Of String)("Titulo")
+                End Get
+                Set(value As String)
+                    Me("Titulo") = value
+                End Set
+            End Property
+
+            Public Property Funcion As String
+                Get
+                    Return valor(Of String)("Funcion")
+                End Get
+                Set(value As String)
+                    Me("Funcion") = value
+                End Set
+            End Property
+
+            Public Property Nombres As String
+                Get
+                    Return valor(Of String)("Nombre")
+                End Get
+                Set(value As String)
+                    Me("Nombre") = value
+                End Set
+            End Property
+
+            Public Property Apellidos As String
+                Get
+                    Return valor(Of String)("Apellido")
+                End Get
+                Set(value As String)
+                    Me("Apellido") = value
+                End Set
+            End Property
+
+        End Class
+
+        Partial Public Class spAutorizacionesDataTable
+            Inherits TablaTipada(Of spAutorizacionesRow)
+
+            Public Sub New()
+                TableName = "spAutorizaciones"
+                With Columns.Add("AutorizacionID", GetType(Integer))
+                    .AutoIncrement = True
+                    .AutoIncrementSeed = -1
+                    .AutoIncrementStep = -1
+                End With
+                Columns.Add("EmpleadoID", GetType(Integer))
+                Columns.Add("Funcion", GetType(Integer))
+                PrimaryKey = New DataColumn() {Columns("AutorizacionID")}
+            End Sub
+
+            Public Function FindByAutorizacionID(AutorizacionID As Integer) As spAutorizacionesRow
+                Return CType(Rows.Find(New Object() {AutorizacionID}), spAutorizacionesRow)
+            End Function
+
+            Public Function NewspAutorizacionesRow() As spAutorizacionesRow
+                Return CType(NewRow(), spAutorizacionesRow)
+            End Function
+
+            Public Sub AddspAutorizacionesRow(row As spAutorizacionesRow)
+                Rows.Add(row)
+            End Sub
+
+        End Class
+
+        Partial Public Class spAutorizacionesRow
+            Inherits FilaTipada
+
+            Friend Sub New(builder As DataRowBuilder)
+                MyBase.New(builder)
+            End Sub
+
+            Public Property AutorizacionID As Integer
+                Get
+                    Return valor(Of Integer)("AutorizacionID")
+                End Get
+                Set(value As Integer)
+                    Me("AutorizacionID") = value
+                End Set
+            End Property
+
+            Public Property EmpleadoID As Integer
+                Get
+                    Return valor(Of Integer)("EmpleadoID")
+                End Get
+                Set(value As Integer)
+                    Me("EmpleadoID") = value
+                End Set
+            End Property
+
+            Public Property Funcion As Integer
+                Get
+                    Return valor(Of Integer)("Funcion")
+                End Get
+                Set(value As Integer)
+                    Me("Funcion") = value
                 End Set
             End Property
 
