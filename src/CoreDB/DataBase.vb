@@ -90,7 +90,10 @@ Namespace Global.CoreDB
             End Using
             Using oConexion As New NpgsqlConnection(cadenaDeConexion())
                 oConexion.Open()
-                Call New NpgsqlCommand(File.ReadAllText(schemaFile), oConexion).ExecuteNonQuery()
+                ' Una sentencia por comando: un lote tan largo se traba en Npgsql bajo Mono.
+                For Each sentencia As String In Text.RegularExpressions.Regex.Split(File.ReadAllText(schemaFile), ";\s*\r?\n")
+                    If Text.RegularExpressions.Regex.Replace(sentencia, "--[^\n]*", "").Trim <> "" Then Call New NpgsqlCommand(sentencia, oConexion).ExecuteNonQuery()
+                Next
             End Using
             If spInstalacionTA.spInstalacion().Count = 0 Then spInstalacionTA.Insert(Guid.NewGuid().ToString(), pais, Now)
             cargarInstalacion()
