@@ -233,7 +233,7 @@ Partial Public Class LoanControl
         Dim curTipoDePrestamo As TipoDePrestamos = Nothing
 
         Try
-            frmTipoDePrestamo = New frmTipoDePrestamos(PTent, oLoans)
+            frmTipoDePrestamo = New frmTipoDePrestamos(PTent, oPrestamos.oLoans)
             frmTipoDePrestamo.Owner = PTent
             frmTipoDePrestamo.ShowDialog()
             frmTipoDePrestamo.Close()

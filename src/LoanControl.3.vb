@@ -22,7 +22,7 @@ Partial Public Class LoanControl
     End Sub
     Public PTent As frmPresTent = Nothing
     Public oCartera As Empleado = Nothing
-    Dim progLoaded As Boolean = False 'esta variable impide que se actualice el menu cuando nada mas se esta cargando.
+    Friend progLoaded As Boolean = False 'esta variable impide que se actualice el menu cuando nada mas se esta cargando.
     Dim curClienteGarantiasTable As New prestamosDS.spGarantiasDataTable
     Dim reTerm As Boolean = True
     Public curGaranteGarantiasTable As New prestamosDS.spGarantiasDataTable
@@ -40,7 +40,7 @@ Partial Public Class LoanControl
     Public previousItemIndex As Integer = -1 'Este es para grabar cual se selecciono primero, para asegurarme que solo se hagan cambios en el 1.
     Dim isPrestamosMenuShown As Boolean = False ' This flag prevents the the changes on the cascading menu to change when clicking on the ListPrestamos
     Dim reasignarMenuClicked As Boolean = False
-    Dim updatingBoxes As Boolean = False
+    Friend updatingBoxes As Boolean = False
     Public otrosParametros As spOtrosParametersDataTable = Nothing
     Dim IDIndicesLimit As Integer = 0 ' el limite del indice de las facturas
     Public loadControlBoxesThread As System.Threading.Thread = Nothing
@@ -83,7 +83,7 @@ Partial Public Class LoanControl
     Dim autoRecargarCuotas As Boolean = True
     Dim clickedToDistribuirCuotas As Boolean = False
     Public saldosThread As System.Threading.Thread = Nothing
-    Dim isCodigoManual As Boolean = False
+    Friend isCodigoManual As Boolean = False
     Dim curTipoDeGestion As tipoDeGestion = Nothing
     Dim curLocaltion As Point = Nothing
     Public oSeguros As spSegurosDataTable = Nothing ' Esta es la tabla donde se StoresSeguros en el loadSeguros Sub

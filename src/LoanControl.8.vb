@@ -273,7 +273,7 @@ Partial Public Class LoanControl
                     garantiaFrm.ShowDialog()
 
                     curClienteGarantiasTable = garantiaFrm.curGarantiasTable
-                    fillGarantia(PTent.aContract.PrestamoRow.ClienteID, garantiaList)
+                    fillGarantia(PTent.aContract.PrestamoRow.ClienteID, garantiaList, False)
                 End If
             ElseIf garantiaListGarante.Focused Then
                 If isGaranteSelected = True Then

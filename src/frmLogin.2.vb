@@ -91,6 +91,8 @@ Partial Public Class frmLogin
         PTent.oLogin = Me
         PTent.oConfig = New curConf
         PTent.nextSplash = nextSplash
+        PTent.oLoans = New ProBase.loanDocuments
+        PTent.prepararPartes()
         PTent.Show()
         Me.Hide()
     End Sub

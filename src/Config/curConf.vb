@@ -621,6 +621,52 @@ Namespace Global.Config
 #End Region
 
 #Region "Servidor de datos"
+        Public Shared Property outboxDir As String
+            Get
+                Return CStr(leerValor("outboxDir", IO.Path.Combine(dataDir, "Salida")))
+            End Get
+            Set(value As String)
+                guardarValor("outboxDir", value)
+            End Set
+        End Property
+
+        Public Shared Property assembliesInstalled As Boolean
+            Get
+                Return CBool(leerValor("assembliesInstalled", False))
+            End Get
+            Set(value As Boolean)
+                guardarValor("assembliesInstalled", value)
+            End Set
+        End Property
+
+        Public Shared Property servidorSMTP As String
+            Get
+                Return CStr(leerValor("servidorSMTP", "127.0.0.1"))
+            End Get
+            Set(value As String)
+                guardarValor("servidorSMTP", value)
+            End Set
+        End Property
+
+        Public Shared Property puertoSMTP As Integer
+            Get
+                Return CInt(leerValor("puertoSMTP", 25))
+            End Get
+            Set(value As Integer)
+                guardarValor("puertoSMTP", value)
+            End Set
+        End Property
+
+        Public Shared Property remitenteSMTP As String
+            Get
+                Return CStr(leerValor("remitenteSMTP", "garvelin@localhost"))
+            End Get
+            Set(value As String)
+                guardarValor("remitenteSMTP", value)
+            End Set
+        End Property
+
+
         Public Shared Property servidorDB As String
             Get
                 Return CStr(leerValor("servidorDB", "127.0.0.1"))
@@ -775,6 +821,23 @@ Namespace Global.Config
         Public Shared Function initialDecimalPlaces(pais As String) As Integer
             Return 2
         End Function
+        ''' <summary>El vencimiento de la cuota número cuotas a partir de fecha, según la frecuencia.</summary>
+        Public Shared Function proximaFechaDePago(frecuencia As Integer, fecha As Date, excluirDiasFestivos As Boolean, cuotas As Integer) As Date
+            Return New loanBase.loanManager().fechaDeCuota(frecuencia, fecha, cuotas, excluirDiasFestivos)
+        End Function
+
+        ''' <summary>El nombre de la moneda del país (su cultura guardada) y el monto en ella.</summary>
+        Public Shared Function getMonedaDePais(pais As Object, monto As Decimal) As String
+            Dim cultura As String = getCultureInfo(pais)
+            Return getMonedaFromCultureInfo(cultura, 2) & " " & monto.ToString("C", Globalization.CultureInfo.GetCultureInfo(cultura))
+        End Function
+
+        ''' <summary>Quita los espacios sobrantes del texto; con enMayusculas lo pone en mayúsculas.</summary>
+        Public Shared Sub smoothString(ByRef texto As String, enMayusculas As Boolean)
+            texto = Text.RegularExpressions.Regex.Replace(CStr(texto).Trim, "\s+", " ")
+            If enMayusculas Then texto = texto.ToUpper
+        End Sub
+
 #End Region
 
         Public Shared Sub processTransReg()

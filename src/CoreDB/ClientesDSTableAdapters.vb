@@ -26,6 +26,39 @@ Namespace Global.CoreDB.ClientesDSTableAdapters
                                 "JOIN spPrestamos p ON p.ClienteID = c.ClienteID WHERE p.PrestamoID = @p0", prestamoID))
         End Function
 
+        ''' <summary>Los clientes cuyos nombres contienen el texto (sin distinguir mayúsculas).</summary>
+        Public Function spClientesBuscarNombres(texto As String) As ClientesDS.spClientesDataTable
+            Return llenar(New ClientesDS.spClientesDataTable, "SELECT * FROM spClientes WHERE Nombres ILIKE '%' || @p0 || '%' ORDER BY Nombres, Apellidos, ClienteID", texto)
+        End Function
+
+        ''' <summary>Los clientes cuyos apellidos contienen el texto.</summary>
+        Public Function spClientesBuscarApellidos(texto As String) As ClientesDS.spClientesDataTable
+            Return llenar(New ClientesDS.spClientesDataTable, "SELECT * FROM spClientes WHERE Apellidos ILIKE '%' || @p0 || '%' ORDER BY Apellidos, Nombres, ClienteID", texto)
+        End Function
+
+        ''' <summary>Los clientes cuyo nombre completo (nombres y apellidos) contiene el texto.</summary>
+        Public Function spClientesBuscarNombreCompleto(texto As String) As ClientesDS.spClientesDataTable
+            Return llenar(New ClientesDS.spClientesDataTable, "SELECT * FROM spClientes WHERE (Nombres || ' ' || Apellidos) ILIKE '%' || @p0 || '%' ORDER BY Nombres, Apellidos, ClienteID", texto)
+        End Function
+
+        ''' <summary>Los clientes cuyo apodo contiene el texto.</summary>
+        Public Function spClientesBuscarApodo(texto As String) As ClientesDS.spClientesDataTable
+            Return llenar(New ClientesDS.spClientesDataTable, "SELECT * FROM spClientes WHERE Apodo ILIKE '%' || @p0 || '%' ORDER BY Nombres, Apellidos, ClienteID", texto)
+        End Function
+
+        ''' <summary>Los clientes nacidos ese día.</summary>
+        Public Function spClientesFechaDeNacimiento(fecha As Date) As ClientesDS.spClientesDataTable
+            Return llenar(New ClientesDS.spClientesDataTable, "SELECT * FROM spClientes WHERE FechaDeNacimiento::date = @p0::date ORDER BY Nombres, Apellidos, ClienteID", fecha)
+        End Function
+
+        ''' <summary>Los clientes que tienen una identificación de ese tipo con ese número (sin guiones ni espacios).</summary>
+        Public Function spClientesIDCard(numero As String, tipoDeID As Short, entidad As Short) As ClientesDS.spClientesDataTable
+            Return llenar(New ClientesDS.spClientesDataTable,
+                          "SELECT * FROM spClientes WHERE ClienteID IN (SELECT EntidadID FROM spIDCards WHERE Entidad = @p2 AND TipoDeID = @p1 " &
+                          "AND regexp_replace(Numero, '[^0-9A-Za-z]', '', 'g') = regexp_replace(@p0, '[^0-9A-Za-z]', '', 'g')) ORDER BY Nombres, Apellidos, ClienteID",
+                          numero, tipoDeID, entidad)
+        End Function
+
         Public Function Update(row As ClientesDS.spClientesRow) As Integer
             Return actualizar("spClientes", New DataRow() {row})
         End Function

@@ -7,6 +7,7 @@ Namespace Global.CoreDB
         Public Sub New()
             Tables.Add(New spEmpleadosDataTable)
             Tables.Add(New spAutorizacionesDataTable)
+            Tables.Add(New spOficinasDataTable)
         End Sub
 
         Partial Public Class spEmpleadosDataTable
@@ -222,6 +223,119 @@ Namespace Global.CoreDB
                 End Get
                 Set(value As Integer)
                     Me("Funcion") = value
+                End Set
+            End Property
+
+        End Class
+
+        Partial Public Class spOficinasDataTable
+            Inherits TablaTipada(Of spOficinasRow)
+
+            Public Sub New()
+                TableName = "spOficinas"
+                Columns.Add("OficinaID", GetType(Integer))
+                Columns.Add("Oficina", GetType(String)).DefaultValue = ""
+                Columns.Add("Estado", GetType(Short)).DefaultValue = 1S
+                Columns.Add("Direccion", GetType(String)).DefaultValue = ""
+                Columns.Add("Ciudad", GetType(String)).DefaultValue = ""
+                Columns.Add("Provincia", GetType(String)).DefaultValue = ""
+                Columns.Add("Telefono", GetType(String)).DefaultValue = ""
+                Columns.Add("Fecha", GetType(Date))
+                PrimaryKey = New DataColumn() {Columns("OficinaID")}
+            End Sub
+
+            Public Function FindByOficinaID(OficinaID As Integer) As spOficinasRow
+                Return CType(Rows.Find(New Object() {OficinaID}), spOficinasRow)
+            End Function
+
+            Public Function NewspOficinasRow() As spOficinasRow
+                Dim row As spOficinasRow = CType(NewRow(), spOficinasRow)
+                row.Fecha = Date.Now
+                Return row
+            End Function
+
+            Public Sub AddspOficinasRow(row As spOficinasRow)
+                Rows.Add(row)
+            End Sub
+
+        End Class
+
+        Partial Public Class spOficinasRow
+            Inherits FilaTipada
+
+            Friend Sub New(builder As DataRowBuilder)
+                MyBase.New(builder)
+            End Sub
+
+            Public Property OficinaID As Integer
+                Get
+                    Return valor(Of Integer)("OficinaID")
+                End Get
+                Set(value As Integer)
+                    Me("OficinaID") = value
+                End Set
+            End Property
+
+            Public Property Oficina As String
+                Get
+                    Return valor(Of String)("Oficina")
+                End Get
+                Set(value As String)
+                    Me("Oficina") = value
+                End Set
+            End Property
+
+            Public Property Estado As Short
+                Get
+                    Return valor(Of Short)("Estado")
+                End Get
+                Set(value As Short)
+                    Me("Estado") = value
+                End Set
+            End Property
+
+            Public Property Direccion As String
+                Get
+                    Return valor(Of String)("Direccion")
+                End Get
+                Set(value As String)
+                    Me("Direccion") = value
+                End Set
+            End Property
+
+            Public Property Ciudad As String
+                Get
+                    Return valor(Of String)("Ciudad")
+                End Get
+                Set(value As String)
+                    Me("Ciudad") = value
+                End Set
+            End Property
+
+            Public Property Provincia As String
+                Get
+                    Return valor(Of String)("Provincia")
+                End Get
+                Set(value As String)
+                    Me("Provincia") = value
+                End Set
+            End Property
+
+            Public Property Telefono As String
+                Get
+                    Return valor(Of String)("Telefono")
+                End Get
+                Set(value As String)
+                    Me("Telefono") = value
+                End Set
+            End Property
+
+            Public Property Fecha As Date
+                Get
+                    Return valor(Of Date)("Fecha")
+                End Get
+                Set(value As Date)
+                    Me("Fecha") = value
                 End Set
             End Property
 

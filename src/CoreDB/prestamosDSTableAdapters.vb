@@ -34,6 +34,21 @@ Namespace Global.CoreDB.prestamosDSTableAdapters
                           "WHERE g.GrupoID = @p0 AND p.Moneda = @p1 ORDER BY p.PrestamoID", grupoID, moneda)
         End Function
 
+        ''' <summary>Los préstamos cuyo código contiene el texto.</summary>
+        Public Function spPrestamosBuscarID(texto As String) As prestamosDS.spPrestamosDataTable
+            Return llenar(New prestamosDS.spPrestamosDataTable, "SELECT * FROM spPrestamos WHERE PrestamoID ILIKE '%' || @p0 || '%' ORDER BY PrestamoID", texto)
+        End Function
+
+        ''' <summary>Cambia el estado y la etapa del préstamo y anota cuándo se cambiaron.</summary>
+        Public Function spUpdateEstadoEtapa(estado As Short, etapa As Short, estadoModificado As Date, prestamoID As String) As Integer
+            Return ejecutar("UPDATE spPrestamos SET Estado = @p0, Etapa = @p1, EstadoModificado = @p2 WHERE PrestamoID = @p3", estado, etapa, estadoModificado, prestamoID)
+        End Function
+
+        ''' <summary>Pasa el préstamo a la firma legal (o agencia) que lo cobra y lo pone en esa etapa.</summary>
+        Public Function spUpdateFirmaLegal(firmaLegalID As Integer, etapa As Short, estadoModificado As Date, prestamoID As String) As Integer
+            Return ejecutar("UPDATE spPrestamos SET FirmaLegalID = @p0, Etapa = @p1, EstadoModificado = @p2 WHERE PrestamoID = @p3", firmaLegalID, etapa, estadoModificado, prestamoID)
+        End Function
+
         Public Function spOficinaIDPrestamoID(prestamoID As String) As Integer
             Return CInt(escalar("SELECT OficinaID FROM spPrestamos WHERE PrestamoID = @p0", prestamoID))
         End Function
@@ -44,6 +59,23 @@ Namespace Global.CoreDB.prestamosDSTableAdapters
 
         Public Function spUpdatePrestamoTipo(tipoDePrestamo As Short, prestamoID As String) As Integer
             Return ejecutar("UPDATE spPrestamos SET TipoDePrestamo = @p0 WHERE PrestamoID = @p1", tipoDePrestamo, prestamoID)
+        End Function
+
+        ''' <summary>
+        ''' Escribe todas las columnas de la fila sobre el préstamo de su PrestamoID, sea cual sea el
+        ''' estado de la fila (también una copia suelta hecha con ItemArray). Devuelve cuántos
+        ''' préstamos cambió (0 si no existe).
+        ''' </summary>
+        Public Function UpdatePrestamo(row As prestamosDS.spPrestamosRow) As Integer
+            Dim columnas As New List(Of String)
+            Dim valores As New List(Of Object)
+            For Each columna As DataColumn In row.Table.Columns
+                If columna.ColumnName = "PrestamoID" Then Continue For
+                columnas.Add(columna.ColumnName & " = @p" & valores.Count)
+                valores.Add(row(columna))
+            Next
+            valores.Add(row.PrestamoID)
+            Return ejecutar("UPDATE spPrestamos SET " & String.Join(", ", columnas) & " WHERE PrestamoID = @p" & (valores.Count - 1), valores.ToArray)
         End Function
 
         Public Function Update(row As prestamosDS.spPrestamosRow) As Integer
@@ -138,6 +170,21 @@ Namespace Global.CoreDB.prestamosDSTableAdapters
     Public Class spGruposTableAdapter
         Inherits TableAdapterBase
 
+        ''' <summary>Las carteras de ese tipo del empleado, por nombre.</summary>
+        Public Function spGruposEmpleadoIDTipo(empleadoID As Integer, tipo As Short) As prestamosDS.spGruposDataTable
+            Return llenar(New prestamosDS.spGruposDataTable, "SELECT * FROM spGrupos WHERE EmpleadoID = @p0 AND Tipo = @p1 ORDER BY Grupo, GrupoID", empleadoID, tipo)
+        End Function
+
+        ''' <summary>Crea la cartera y devuelve su GrupoID.</summary>
+        Public Function InsertGrupo(grupo As String, empleadoID As Integer, tipo As Short) As Integer
+            Return CInt(escalar("INSERT INTO spGrupos (Grupo, EmpleadoID, Tipo) VALUES (@p0, @p1, @p2) RETURNING GrupoID", grupo, empleadoID, tipo))
+        End Function
+
+        ''' <summary>Borra la cartera si es del empleado (sus préstamos se retiran con spGruposPrestamosTA.DeleteGrupo).</summary>
+        Public Function DeleteGrupo(grupoID As Integer, empleadoID As Integer) As Integer
+            Return ejecutar("DELETE FROM spGrupos WHERE GrupoID = @p0 AND EmpleadoID = @p1", grupoID, empleadoID)
+        End Function
+
         Public Function spGruposEmpleadoID(empleadoID As Integer) As prestamosDS.spGruposDataTable
             Return llenar(New prestamosDS.spGruposDataTable, "SELECT * FROM spGrupos WHERE EmpleadoID = @p0 ORDER BY Grupo", empleadoID)
         End Function
@@ -162,6 +209,23 @@ Namespace Global.CoreDB.prestamosDSTableAdapters
 
         Public Function Delete(grupoID As Integer, prestamoID As String) As Integer
             Return ejecutar("DELETE FROM spGruposPrestamos WHERE GrupoID = @p0 AND PrestamoID = @p1", grupoID, prestamoID)
+        End Function
+
+        ''' <summary>Retira el préstamo de la cartera si la cartera es del empleado.</summary>
+        Public Function DeleteDeEmpleado(empleadoID As Integer, grupoID As Integer, prestamoID As String) As Integer
+            Return ejecutar("DELETE FROM spGruposPrestamos WHERE GrupoID = @p1 AND PrestamoID = @p2 " &
+                            "AND GrupoID IN (SELECT GrupoID FROM spGrupos WHERE EmpleadoID = @p0)", empleadoID, grupoID, prestamoID)
+        End Function
+
+        ''' <summary>Retira el préstamo de todas las carteras del empleado.</summary>
+        Public Function DeleteDeCarteras(empleadoID As Integer, prestamoID As String) As Integer
+            Return ejecutar("DELETE FROM spGruposPrestamos WHERE PrestamoID = @p1 " &
+                            "AND GrupoID IN (SELECT GrupoID FROM spGrupos WHERE EmpleadoID = @p0)", empleadoID, prestamoID)
+        End Function
+
+        ''' <summary>Retira todos los préstamos de la cartera.</summary>
+        Public Function DeleteGrupo(grupoID As Integer) As Integer
+            Return ejecutar("DELETE FROM spGruposPrestamos WHERE GrupoID = @p0", grupoID)
         End Function
 
         Public Function spGruposPrestamosGrupoID(grupoID As Integer) As prestamosDS.spGruposPrestamosDataTable

@@ -70,6 +70,20 @@ CREATE TABLE IF NOT EXISTS spAutorizaciones (
 );
 CREATE INDEX IF NOT EXISTS spAutorizaciones_EmpleadoID ON spAutorizaciones (EmpleadoID);
 
+-- Las oficinas (sucursales) de la empresa; Estado 1 = abierta (EstadoDeSucursal), 0 = cerrada.
+-- La oficina 1 es la principal, la de los empleados y préstamos sin otra (OficinaID DEFAULT 1).
+CREATE TABLE IF NOT EXISTS spOficinas (
+    OficinaID integer PRIMARY KEY,
+    Oficina text NOT NULL DEFAULT '',
+    Estado smallint NOT NULL DEFAULT 1,
+    Direccion text NOT NULL DEFAULT '',
+    Ciudad text NOT NULL DEFAULT '',
+    Provincia text NOT NULL DEFAULT '',
+    Telefono text NOT NULL DEFAULT '',
+    Fecha timestamp NOT NULL DEFAULT now()
+);
+INSERT INTO spOficinas (OficinaID, Oficina) VALUES (1, 'Oficina Principal') ON CONFLICT (OficinaID) DO NOTHING;
+
 -- dataset: ClientesDS
 CREATE TABLE IF NOT EXISTS spClientes (
     ClienteID serial PRIMARY KEY,
@@ -575,3 +589,36 @@ CREATE TABLE IF NOT EXISTS spTransRelaciones (
     TransRelacionID integer PRIMARY KEY,
     Relacion text NOT NULL DEFAULT ''
 );
+
+-- dataset: ninguno
+-- (tablas que sólo se leen con SQL, sin DataSet tipado)
+
+-- Montos congelados de una cuenta (Congelar Monto).
+CREATE TABLE IF NOT EXISTS spCuentasCongelados (
+    CongeladoID serial PRIMARY KEY,
+    CuentaID text NOT NULL,
+    Monto numeric(18,2) NOT NULL DEFAULT 0,
+    Razon text,
+    Fecha timestamp NOT NULL DEFAULT now(),
+    EmpleadoID integer NOT NULL DEFAULT 0,
+    Estado smallint NOT NULL DEFAULT 1,
+    FechaLiberado timestamp,
+    LiberadoPorEmpleadoID integer
+);
+CREATE INDEX IF NOT EXISTS spCuentasCongelados_CuentaID ON spCuentasCongelados (CuentaID);
+
+-- El diario contable: dos líneas (débito y crédito) por entrada.
+CREATE TABLE IF NOT EXISTS spEntradasDeDiario (
+    EntradaID bigserial PRIMARY KEY,
+    Fecha timestamp NOT NULL DEFAULT now(),
+    CuentaContable text NOT NULL,
+    Debito numeric(18,2) NOT NULL DEFAULT 0,
+    Credito numeric(18,2) NOT NULL DEFAULT 0,
+    Moneda text NOT NULL DEFAULT 'es-DO',
+    Origen text NOT NULL DEFAULT '',
+    Referencia text,
+    Concepto text,
+    EmpleadoID integer NOT NULL DEFAULT 0,
+    Anulacion boolean NOT NULL DEFAULT false
+);
+CREATE INDEX IF NOT EXISTS spEntradasDeDiario_Referencia ON spEntradasDeDiario (Origen, Referencia);

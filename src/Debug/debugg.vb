@@ -39,7 +39,11 @@ Namespace Global.Debug
             MessageBox.Show(mensaje, Application.ProductName)
         End Sub
 
-        Public Sub handleMessage(mensaje As String, titulo As String, mostrar As Boolean, registrar As Boolean)
+        Public Sub handleMessage(mensaje As String, mostrar As Boolean, registrar As Boolean)
+            handleMessage(mensaje, Application.ProductName, mostrar, registrar)
+        End Sub
+
+        Public Sub handleMessage(mensaje As String, titulo As String, Optional mostrar As Boolean = True, Optional registrar As Boolean = False)
             If registrar Then escribir(titulo & ": " & mensaje)
             If mostrar Then MessageBox.Show(mensaje, titulo)
         End Sub

@@ -175,6 +175,9 @@ Namespace Global.coreTypes
             quincenal = 5
             mensual = 6
             Bimestral = 7
+            Trimestral = 8
+            Semestral = 9
+            Anual = 10
         End Enum
 
         ''' <summary>Fechas que toma un préstamo al desembolsarlo (parámetro Load_Fecha_Desembolsos).</summary>

@@ -1,0 +1,169 @@
+Imports coreTypes
+Imports Debug
+Imports System.Threading
+
+''' <summary>Los listados de préstamos de la pestaña: qué préstamos trae cada filtro.</summary>
+Partial Public Class LoanControl
+
+    ''' <summary>Etapas de un préstamo vigente: las que la lista conserva (ver updatePrestamoList).</summary>
+    Private Shared ReadOnly etapasVigentes() As Short = {etapaDePrestamo.Activo, etapaDePrestamo.Legal, etapaDePrestamo.ventanillaDeCobranza, etapaDePrestamo.Por_Legalizar, etapaDePrestamo.DemandaPorlegalizar}
+    ''' <summary>Estado de un cargo cobrado y de uno sin cobrar en spPagosView.</summary>
+    Public Const Procesado As Short = 4
+    Public Const NoPagado As Short = 0
+
+    ''' <summary>
+    ''' La condición SQL (sobre spPrestamos p) y sus valores para un filtro de downloadPrestamos:
+    ''' filtro y filtroDos son los valores que pasó quien llamó; cargados, los préstamos de la lista.
+    ''' </summary>
+    Friend Function condicionDeListado(tipo As apartaciones, filtro As Object, filtroDos As Object, cargados() As String) As Tuple(Of String, Object())
+        Const vigentes As String = "p.Etapa = ANY(@p0)"
+        Const conCobros As String = "EXISTS (SELECT 1 FROM spAbonos a JOIN spPagosView v ON v.PagoID = a.CuotaID WHERE v.PrestamoID = p.PrestamoID AND a.FechaTransaccion "
+        Dim c As Func(Of String, Object(), Tuple(Of String, Object())) = Function(sql, valores) Tuple.Create(sql, valores)
+        Select Case tipo
+            Case apartaciones.Todas
+                Return c("p.PrestamoID IN (SELECT PrestamoID FROM spGruposPrestamos WHERE GrupoID = @p0)", {CInt(filtro)})
+            Case apartaciones.frmMuestraPrestamo
+                ' Sin cliente muestra los préstamos que la búsqueda acaba de poner en la lista.
+                If filtro Is Nothing Then Return c("p.PrestamoID = ANY(@p0)", {cargados})
+                Return c("p.ClienteID = @p0", {CInt(filtro)})
+            Case apartaciones.Cliente, apartaciones.buscarPorCliente, apartaciones.clienteID, apartaciones.currentClientes,
+                 apartaciones.frmCuotas, apartaciones.frmEstadoDeCuenta
+                If filtro Is Nothing Then Return c(vigentes, {etapasVigentes})
+                Return c("p.ClienteID = @p0", {CInt(filtro)})
+            Case apartaciones.pasadas
+                Return c("(p.GaranteID = @p0 OR p.PrestamoGID = @p1)", {CInt(filtro), CStr(filtro)})
+            Case apartaciones.buscarPorEstatus, apartaciones.APARTADO_POR_ESTADO, apartaciones.currentEstadosDePrestamos, apartaciones.PrestamosEstadoDePrestamo
+                Return c("p.Estado = @p0", {CShort(filtro)})
+            Case apartaciones.Declinados
+                Return c("p.Estado = @p0", {CShort(estadoDePrestamo.Declinado)})
+            Case apartaciones.pendiente
+                Return c("p.Estado = @p0", {CShort(estadoDePrestamo.Sometido)})
+            Case apartaciones.confirmada
+                Return c("p.Estado = @p0", {CShort(estadoDePrestamo.notificado)})
+            Case apartaciones.anulada
+                Return c("p.Estado = @p0", {CShort(estadoDePrestamo.notificacionAnulada)})
+            Case apartaciones.currentEstadosDeCobros
+                Return c(vigentes & " AND p.Estado IN (@p1, @p2)", {etapasVigentes, CShort(estadoDePrestamo.atrasado), CShort(estadoDePrestamo.incumpliendo)})
+            Case apartaciones.enTermino
+                Return c(vigentes & " AND p.Estado = @p1", {etapasVigentes, CShort(estadoDePrestamo.cumpliendo)})
+            Case apartaciones.Incobrables
+                Return c("p.Estado IN (@p0, @p1)", {CShort(estadoDePrestamo.Perdido), CShort(estadoDePrestamo.quebrado)})
+            Case apartaciones.GarantiasEjecutadas
+                Return c("p.Estado IN (@p0, @p1, @p2)", {CShort(estadoDePrestamo.embargado), CShort(estadoDePrestamo.EnSubasta), CShort(estadoDePrestamo.retiradoPorDacionEnPago)})
+            Case apartaciones.ETAPA, apartaciones.VIGENTESCOBRADO, apartaciones.rangoDeFecha
+                Return c("p.Etapa = @p0", {CShort(filtro)})
+            Case apartaciones.enlegal
+                Return c("p.Etapa = @p0", {CShort(etapaDePrestamo.Legal)})
+            Case apartaciones.PRESTAMOS
+                Return c("TRUE", {})
+            Case apartaciones.TIPODEPRESTAMO
+                Return c("p.TipoDePrestamo = @p0", {CShort(filtro)})
+            Case apartaciones.Desarrollos
+                Return c(vigentes & " AND p.Incurrimiento = @p1", {etapasVigentes, CShort(filtro)})
+            Case apartaciones.Todos
+                Return c("p.Incurrimiento = @p0", {CShort(filtro)})
+            Case apartaciones.PrestamoEmpleado
+                Return c(vigentes & " AND p.EmpleadoID = @p1", {etapasVigentes, CInt(filtro)})
+            Case apartaciones.PrestamosSucursal, apartaciones.sucursal
+                Return c(vigentes & " AND p.OficinaID = @p1", {etapasVigentes, CInt(filtro)})
+            Case apartaciones.PrestamosFrecuenciaDePagos, apartaciones.CurrentFrecuenciasDePagos
+                Return c(vigentes & " AND p.FrecuenciaDePagos = @p1", {etapasVigentes, CInt(filtro)})
+            Case apartaciones.cuotas, apartaciones.currentcantidadesDeCuotas
+                Return c(vigentes & " AND p.CantidadDeCuotas = @p1", {etapasVigentes, CInt(filtro)})
+            Case apartaciones.pagos, apartaciones.currentPagos, apartaciones.montoDePrimeraCuota
+                Return c(vigentes & " AND p.MontoPorPagos = @p1", {etapasVigentes, Config.curConf.toDecimal(CStr(filtro))})
+            Case apartaciones.prestado, apartaciones.currentMontosAprobado
+                Return c(vigentes & " AND p.MontoAprobado = @p1", {etapasVigentes, Config.curConf.toDecimal(CStr(filtro))})
+            Case apartaciones.termino, apartaciones.currentTerminos
+                Return c(vigentes & " AND p.Termino = @p1", {etapasVigentes, Config.curConf.toDecimal(CStr(filtro))})
+            Case apartaciones.fecha
+                Return c("p.Fecha::date BETWEEN @p0 AND @p1", {CDate(filtro).Date, CDate(filtroDos).Date})
+            Case apartaciones.fechaActivados
+                Return c("p.FechaInicioDeIncurrimiento::date BETWEEN @p0 AND @p1", {CDate(filtro).Date, CDate(filtroDos).Date})
+            Case apartaciones.filtroPorMes, apartaciones.preDesemMensual
+                Return c("date_trunc('month', p.Fecha) = date_trunc('month', @p0::timestamp)", {CDate(filtro)})
+            Case apartaciones.preDesemAnual
+                Return c("extract(year FROM p.Fecha) = @p0", {CInt(filtro)})
+            Case apartaciones.cobros
+                Return c(conCobros & "::date BETWEEN @p0 AND @p1)", {CDate(filtro).Date, CDate(filtroDos).Date})
+            Case apartaciones.pagosMensual
+                Return c(conCobros & ">= date_trunc('month', @p0::timestamp) AND a.FechaTransaccion < date_trunc('month', @p0::timestamp) + interval '1 month')", {CDate(filtro)})
+            Case apartaciones.pagosAnual
+                Return c(conCobros & "IS NOT NULL AND extract(year FROM a.FechaTransaccion) = @p0)", {CInt(filtro)})
+            Case apartaciones.PrestamosVencidos
+                Return c(vigentes & " AND EXISTS (SELECT 1 FROM spPagosView v WHERE v.PrestamoID = p.PrestamoID AND v.Estado <> @p1 AND v.Fecha < current_date)", {etapasVigentes, Procesado})
+            Case apartaciones.APARTADO_POR_GARANTE
+                Return c("p.PrestamoID = ANY(@p0) AND p.GaranteID IS NOT NULL", {cargados})
+            Case apartaciones.APARTADO_SIN_PAGO
+                Return c("p.PrestamoID = ANY(@p0) AND p.MontoCobrado = 0", {cargados})
+            Case apartaciones.APARTADO_POR_MAYOR_DE
+                Return c("p.PrestamoID = ANY(@p0) AND p.MontoAprobado > @p1", {cargados, Config.curConf.toDecimal(CStr(filtro))})
+            Case apartaciones.APARTADO_POR_MENOR_DE
+                Return c("p.PrestamoID = ANY(@p0) AND p.MontoAprobado < @p1", {cargados, Config.curConf.toDecimal(CStr(filtro))})
+            Case apartaciones.APARTADO_POR_MAYOR_DE_CUOTA
+                Return c("p.PrestamoID = ANY(@p0) AND p.MontoPorPagos > @p1", {cargados, Config.curConf.toDecimal(CStr(filtro))})
+            Case apartaciones.APARTADO_POR_MENOR_DE_CUOTA
+                Return c("p.PrestamoID = ANY(@p0) AND p.MontoPorPagos < @p1", {cargados, Config.curConf.toDecimal(CStr(filtro))})
+            Case apartaciones.APARTADO_POR_MAYOR_DE_BALANCE
+                Return c("p.PrestamoID = ANY(@p0) AND p.MontoEstimadoAlTermino - p.MontoCobrado > @p1", {cargados, Config.curConf.toDecimal(CStr(filtro))})
+            Case apartaciones.APARTADO_POR_MENOR_DE_BALANCE
+                Return c("p.PrestamoID = ANY(@p0) AND p.MontoEstimadoAlTermino - p.MontoCobrado < @p1", {cargados, Config.curConf.toDecimal(CStr(filtro))})
+            Case Else
+                Return c(vigentes, {etapasVigentes})
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' Trae los préstamos del filtro corriente (varfilterType, varfilter, varfilterTwo) en su
+    ''' propio hilo y los pone en ListPrestamos por Invoke.
+    ''' </summary>
+    Private Sub fillPrestamos()
+        fillPrestamosThread = New Thread(AddressOf cargarListado)
+        fillPrestamosThread.IsBackground = True
+        fillPrestamosThread.Start()
+    End Sub
+
+    Private Sub cargarListado()
+        Try
+            Dim cargados() As String = curPrestamosTable.Select(Function(fila) fila.PrestamoID).ToArray()
+            Dim oCondicion As Tuple(Of String, Object()) = condicionDeListado(varfilterType, varfilter, varfilterTwo, cargados)
+            Dim oTabla As CoreDB.prestamosDS.spPrestamosDataTable = PTent.oLoans.spPrestamosTA.spPrestamosDonde(oCondicion.Item1, oCondicion.Item2)
+            Invoke(New Action(Of CoreDB.prestamosDS.spPrestamosDataTable)(AddressOf mostrarListado), oTabla)
+        Catch ex As ThreadAbortException
+        Catch ex As Exception
+            debugg.debugLog(ex, Config.curConf.displayMessages)
+        End Try
+    End Sub
+
+    Private Sub mostrarListado(oTabla As CoreDB.prestamosDS.spPrestamosDataTable)
+        fillingLoanList = True
+        If Not refilterTable Then storedPrestamoTable = CType(curPrestamosTable.Copy(), CoreDB.prestamosDS.spPrestamosDataTable)
+        curPrestamosTable.Clear()
+        curPrestamosTable.Merge(oTabla)
+        curPrestamosTable.AcceptChanges()
+        ListPrestamos.BeginUpdate()
+        ListPrestamos.Items.Clear()
+        For Each fila As CoreDB.prestamosDS.spPrestamosRow In curPrestamosTable
+            ListPrestamos.Items.Add(fila.PrestamoID, 0)
+        Next
+        ListPrestamos.EndUpdate()
+        ListCuotas.Items.Clear()
+        If showPrestamosTotals Then
+            PTent.statusText.Text = curPrestamosTable.Count & " préstamos; aprobado " & FormatCurrency(curPrestamosTable.Sum(Function(fila) fila.MontoAprobado)) & "; cobrado " & FormatCurrency(curPrestamosTable.Sum(Function(fila) fila.MontoCobrado))
+        Else
+            PTent.statusText.Text = curPrestamosTable.Count & " préstamos."
+        End If
+        fillingLoanList = False
+    End Sub
+
+    ''' <summary>Los préstamos en ese estado.</summary>
+    Public Sub prestamosEstatus(estado As estadoDePrestamo, tipo As apartaciones)
+        downloadPrestamos(estado, tipo, 0, True)
+    End Sub
+
+    ''' <summary>Los préstamos saldados.</summary>
+    Public Sub prestamosSaldados(filtro As Object, modo As Integer)
+        downloadPrestamos(etapaDePrestamo.Saldados, apartaciones.ETAPA, 0, True)
+    End Sub
+
+End Class

@@ -1,0 +1,781 @@
+Imports System.IO
+Imports System.Text
+Imports CoreDB
+Imports coreTypes
+Imports Config
+Imports Debug
+
+Namespace Global.ProBase
+
+    ''' <summary>Los informes y desgloses de cobros, préstamos y cuentas, guardados como texto (o CSV) en la carpeta Informes.</summary>
+    Partial Public Class loanDocuments
+
+        Public spCobrosInformesTA As New informesTableAdapters.spCobrosInformesTableAdapter
+        Public spPrestamosInformesTA As New informesTableAdapters.spPrestamosInformesTableAdapter
+        Public spCuentasInformesTA As New informesTableAdapters.spCuentasInformesTableAdapter
+
+#Region "Informes de cobros pendientes"
+
+        ''' <summary>
+        ''' Informe para cobros vencidos: los cargos sin saldar vencidos hasta hoy de los préstamos
+        ''' vivos del empleado (de todos si su cargo es gerente).
+        ''' </summary>
+        Public Function InformeDeCobros(nombre As String, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return informeDeCargosPendientes("Informe_De_Cobros_Vencidos", "Informe para cobros vencidos",
+                                                 currentDate, nombre, cargo, empleadoID)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "InformeDeCobros")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Los cargos sin saldar vencidos hasta hoy de los préstamos de una cartera (grupo o ruta).</summary>
+        Public Function InformeDeCobros(prestamosTable As prestamosDS.spPrestamosDataTable, tipoDeInforme As tipoDeInformes, titulo As String) As String
+            Try
+                Dim prestamos() As String = prestamosTable.Select(Function(fila) fila.PrestamoID).ToArray()
+                Dim filtros As New List(Of String)
+                If tipoDeInforme = tipoDeInformes.porGrupo Then
+                    filtros.Add("Cartera: " & titulo)
+                Else
+                    filtros.Add(titulo)
+                End If
+                filtros.Add("Préstamos en la cartera: " & prestamos.Length)
+                filtros.Add("Vencidos hasta: " & curConf.shortFecha(currentDate))
+                Return informeDePendientes("Informe_De_Cobros_Cartera", "Informe de cobros en cartera", filtros,
+                                           spCobrosInformesTA.spCargosPendientesPrestamos(currentDate.AddDays(1), prestamos))
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "InformeDeCobros")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Como InformeDeCobros, con los cargos que vencen hasta la fecha dada.</summary>
+        Public Function InformeDeCobrosHasta(nombre As String, cargo As Integer, empleadoID As Integer, fecha As Date) As String
+            Try
+                Return informeDeCargosPendientes("Informe_De_Cobros_Hasta", "Informe para cobros hasta el " & curConf.shortFecha(fecha),
+                                                 fecha, nombre, cargo, empleadoID)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "InformeDeCobrosHasta")
+                Return ""
+            End Try
+        End Function
+
+        Private Function informeDeCargosPendientes(archivo As String, titulo As String, hasta As Date, nombre As String, cargo As Integer, empleadoID As Integer) As String
+            Dim filtros As New List(Of String)
+            Dim empleadoFiltro As Integer = empleadoEnAlcance(cargo, empleadoID)
+            filtros.Add("Vencidos hasta: " & curConf.shortFecha(hasta))
+            filtros.Add("Empleado: " & nombre & If(empleadoFiltro = 0, " (gerente: préstamos de todos los empleados)", " (sus préstamos)"))
+            Return informeDePendientes(archivo, titulo, filtros, spCobrosInformesTA.spCargosPendientesEmpleado(hasta.Date.AddDays(1), empleadoFiltro))
+        End Function
+
+        ''' <summary>Una fila por cargo con algo pendiente (monto menos descuento menos lo abonado).</summary>
+        Private Function informeDePendientes(archivo As String, titulo As String, filtros As List(Of String), datos As DataTable) As String
+            Dim filas As New List(Of Object())
+            Dim totalMonto As Decimal = 0, totalAbonado As Decimal = 0, totalPendiente As Decimal = 0
+            Dim prestamos As New HashSet(Of String)
+            For Each fila As DataRow In datos.Rows
+                Dim monto As Decimal = CDec(fila("Monto")) - CDec(fila("Descuento"))
+                Dim abonado As Decimal = CDec(fila("Abonado"))
+                Dim pendiente As Decimal = monto - abonado
+                If pendiente > 0 Then
+                    Dim vence As Date = CDate(fila("Fecha"))
+                    filas.Add(New Object() {fila("Cliente"), fila("PrestamoID"), CInt(fila("Numero")), nombreDeCargo(CInt(fila("TipoDeCargo"))),
+                                            vence, Math.Max(0, (currentDate - vence.Date).Days), monto, abonado, pendiente})
+                    totalMonto += monto
+                    totalAbonado += abonado
+                    totalPendiente += pendiente
+                    prestamos.Add(CStr(fila("PrestamoID")))
+                End If
+            Next
+            Return guardarInforme(archivo, titulo, filtros,
+                                  {"Cliente", "Préstamo", "Cuota", "Cargo", "Vence", "Días de atraso", "Monto", "Abonado", "Pendiente"},
+                                  filas, {"Totales", Nothing, Nothing, Nothing, Nothing, Nothing, totalMonto, totalAbonado, totalPendiente},
+                                  {"Cargos pendientes: " & filas.Count, "Préstamos: " & prestamos.Count,
+                                   "Total pendiente: " & FormatNumber(totalPendiente, curConf.decimalPlaces)})
+        End Function
+
+#End Region
+
+#Region "Desgloses de cobros"
+
+        ''' <summary>Desglose de cobros por recibos de todas las sucursales (un no gerente, sólo lo que cobró él).</summary>
+        Public Function DesgloseDeCobros(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return desgloseDeCobrosAgrupados("Desglose_De_Cobros", "Desglose de cobros por recibos", desde, hasta,
+                                                 empleadoEnAlcance(cargo, empleadoID), 0, Nothing, agrupacionDeCobros.porRecibo)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCobros")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Desglose de cobros por recibos de una sucursal (código numérico, como "007").</summary>
+        Public Function DesgloseDeCobros(desde As Date, hasta As Date, sucursal As String, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return desgloseDeCobrosAgrupados("Desglose_De_Cobros_Sucursal", "Desglose de cobros por recibos de la sucursal", desde, hasta,
+                                                 empleadoEnAlcance(cargo, empleadoID), oficinaDeCodigo(sucursal), Nothing, agrupacionDeCobros.porRecibo)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCobros")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Desglose de cobros por recibos de lo que cobró un empleado.</summary>
+        Public Function DesgloseDeCobrosporEmpleado(desde As Date, hasta As Date, nombre As String, cargo As Integer, empleadoID As Integer) As String
+            Try
+                If Not puedeVerEmpleado(cargo, empleadoID) Then Return ""
+                Return desgloseDeCobrosAgrupados("Desglose_De_Cobros_Empleado", "Desglose de cobros por recibos del empleado", desde, hasta,
+                                                 empleadoID, 0, nombre, agrupacionDeCobros.porRecibo)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCobrosporEmpleado")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Desglose de cobros por préstamos de todas las sucursales (un no gerente, sólo lo que cobró él).</summary>
+        Public Function DesgloseDeCobrosenPrestamos(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return desgloseDeCobrosAgrupados("Desglose_De_Cobros_En_Prestamos", "Desglose de cobros por préstamos", desde, hasta,
+                                                 empleadoEnAlcance(cargo, empleadoID), 0, Nothing, agrupacionDeCobros.porPrestamo)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCobrosenPrestamos")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Desglose de cobros por préstamos de una sucursal.</summary>
+        Public Function DesgloseDeCobrosPorPrestamos(desde As Date, hasta As Date, sucursal As String, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return desgloseDeCobrosAgrupados("Desglose_De_Cobros_Por_Prestamos_Sucursal", "Desglose de cobros por préstamos de la sucursal", desde, hasta,
+                                                 empleadoEnAlcance(cargo, empleadoID), oficinaDeCodigo(sucursal), Nothing, agrupacionDeCobros.porPrestamo)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCobrosPorPrestamos")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Desglose de cobros por préstamos de lo que cobró un empleado.</summary>
+        Public Function DesgloseDeCobrosporEmpleadoPorPrestamos(desde As Date, hasta As Date, nombre As String, cargo As Integer, empleadoID As Integer) As String
+            Try
+                If Not puedeVerEmpleado(cargo, empleadoID) Then Return ""
+                Return desgloseDeCobrosAgrupados("Desglose_De_Cobros_Empleado_Por_Prestamos", "Desglose de cobros por préstamos del empleado", desde, hasta,
+                                                 empleadoID, 0, nombre, agrupacionDeCobros.porPrestamo)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCobrosporEmpleadoPorPrestamos")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' Desglose de ingresos al corte: lo cobrado en el período, día por día, separado en
+        ''' capital, interés, moras, gastos, impuestos, seguros y otros.
+        ''' </summary>
+        Public Function reporteDesgloseIngresosAlCorte(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer,
+                                                       tipoDeReporte As reportesDeCobros, tipoDeCuenta As TipoDeCuenta) As String
+            Try
+                Dim oficinaID As Integer = 0, empleadoFiltro As Integer = 0
+                If Not ambitoDelInforme(tipoDeReporte, cargo, empleadoID, Nothing, oficinaID, empleadoFiltro) Then Return ""
+                Return desgloseDeCobrosAgrupados("Desglose_De_Ingresos_Al_Corte", "Desglose de ingresos al corte", desde, hasta,
+                                                 empleadoFiltro, oficinaID, Nothing, agrupacionDeCobros.porDia)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "reporteDesgloseIngresosAlCorte")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Todos los abonos vigentes del período, uno por línea, en un archivo CSV (un no gerente, sólo lo que cobró él).</summary>
+        Public Function DesgloseDeCobrosExcel(desde As Date, hasta As Date) As String
+            Try
+                Dim datos As DataTable = spCobrosInformesTA.spCobrosDetalle(desde.Date, hasta.Date.AddDays(1),
+                                                                            empleadoEnAlcance(curConf.curEmpleadoCargo, curConf.curEmpleadoID), 0)
+                Dim filas As New List(Of Object())
+                For Each fila As DataRow In datos.Rows
+                    Dim montos() As Decimal = montosDeCobro(fila)
+                    filas.Add(New Object() {fila("Recibo"), CDate(fila("FechaTransaccion")), fila("PrestamoID"), fila("ClienteID"), fila("Cliente"),
+                                            fila("OficinaID"), fila("EmpleadoID"), fila("Empleado"), nombreDeCargo(CInt(fila("TipoDeCargo"))),
+                                            fila("Numero"), montos(0), montos(1), montos(2), montos(3), montos(4), montos(5), montos(6), CDec(fila("Abono"))})
+                Next
+                Return guardarInforme("Desglose_De_Cobros", "Desglose de cobros (CSV)",
+                                      {"Desde: " & curConf.shortFecha(desde), "Hasta: " & curConf.shortFecha(hasta)},
+                                      {"Recibo", "Fecha", "Prestamo", "ClienteID", "Cliente", "Sucursal", "EmpleadoID", "Empleado", "Cargo", "Cuota",
+                                       "Capital", "Interes", "Moras", "Gastos", "Impuestos", "Seguros", "Otros", "Abono"},
+                                      filas, Nothing, Nothing, True)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCobrosExcel")
+                Return ""
+            End Try
+        End Function
+
+        Private Enum agrupacionDeCobros
+            porRecibo = 0
+            porPrestamo = 1
+            porDia = 2
+        End Enum
+
+        ''' <summary>
+        ''' Los abonos vigentes del período (del cobrador empleadoFiltro y de la sucursal oficinaID;
+        ''' 0 = todos), sumados por recibo, por préstamo o por día.
+        ''' </summary>
+        Private Function desgloseDeCobrosAgrupados(archivo As String, titulo As String, desde As Date, hasta As Date, empleadoFiltro As Integer,
+                                                   oficinaID As Integer, nombreEmpleado As String, agrupacion As agrupacionDeCobros) As String
+            Dim datos As DataTable = spCobrosInformesTA.spCobrosDetalle(desde.Date, hasta.Date.AddDays(1), empleadoFiltro, oficinaID)
+            Dim filtros As New List(Of String) From {"Desde: " & curConf.shortFecha(desde) & "   Hasta: " & curConf.shortFecha(hasta),
+                                                     If(oficinaID = 0, "Todas las sucursales", "Sucursal: " & oficinaID),
+                                                     lineaDeEmpleado(empleadoFiltro, nombreEmpleado)}
+            Dim montos() As String = {"Capital", "Interés", "Moras", "Gastos", "Impuestos", "Seguros", "Otros", "Total"}
+            Dim columnas As New List(Of String)
+            Select Case agrupacion
+                Case agrupacionDeCobros.porRecibo
+                    columnas.AddRange({"Recibo", "Fecha", "Préstamo", "Cliente", "Cobrado por"})
+                Case agrupacionDeCobros.porPrestamo
+                    columnas.AddRange({"Préstamo", "Cliente", "Recibos"})
+                Case Else
+                    columnas.AddRange({"Fecha", "Recibos"})
+            End Select
+            columnas.AddRange(montos)
+
+            Dim grupos = datos.Rows.Cast(Of DataRow).GroupBy(Function(fila)
+                                                                   Select Case agrupacion
+                                                                       Case agrupacionDeCobros.porRecibo
+                                                                           Return CStr(fila("Recibo")) & "|" & CStr(fila("PrestamoID"))
+                                                                       Case agrupacionDeCobros.porPrestamo
+                                                                           Return CStr(fila("PrestamoID"))
+                                                                       Case Else
+                                                                           Return CDate(fila("FechaTransaccion")).ToString("yyyy-MM-dd")
+                                                                   End Select
+                                                               End Function)
+            Dim filas As New List(Of Object())
+            Dim totales(montos.Length - 1) As Decimal
+            Dim recibos As New HashSet(Of String)
+            For Each grupo In grupos
+                Dim primera As DataRow = grupo.First()
+                Dim sumas(montos.Length - 1) As Decimal
+                For Each fila As DataRow In grupo
+                    Dim partes() As Decimal = montosDeCobro(fila)
+                    For i As Integer = 0 To partes.Length - 1
+                        sumas(i) += partes(i)
+                    Next
+                    sumas(montos.Length - 1) += CDec(fila("Abono"))
+                    recibos.Add(CStr(fila("Recibo")))
+                Next
+                For i As Integer = 0 To sumas.Length - 1
+                    totales(i) += sumas(i)
+                Next
+                Dim cantidadDeRecibos As Integer = grupo.Select(Function(fila) CStr(fila("Recibo"))).Distinct().Count()
+                Dim cabeza As Object()
+                Select Case agrupacion
+                    Case agrupacionDeCobros.porRecibo
+                        cabeza = {primera("Recibo"), CDate(primera("FechaTransaccion")), primera("PrestamoID"), primera("Cliente"), primera("Empleado")}
+                    Case agrupacionDeCobros.porPrestamo
+                        cabeza = {primera("PrestamoID"), primera("Cliente"), cantidadDeRecibos}
+                    Case Else
+                        cabeza = {CDate(primera("FechaTransaccion")).Date, cantidadDeRecibos}
+                End Select
+                filas.Add(cabeza.Concat(sumas.Cast(Of Object)).ToArray())
+            Next
+
+            Dim filaDeTotales As New List(Of Object) From {"Totales"}
+            filaDeTotales.AddRange(Enumerable.Repeat(Of Object)(Nothing, columnas.Count - montos.Length - 1))
+            filaDeTotales.AddRange(totales.Cast(Of Object))
+            Dim resumen As New List(Of String) From {"Recibos: " & recibos.Count, "Abonos: " & datos.Rows.Count,
+                                                     "Total cobrado: " & FormatNumber(totales(montos.Length - 1), curConf.decimalPlaces),
+                                                     "Ingresos (total menos capital): " & FormatNumber(totales(montos.Length - 1) - totales(0), curConf.decimalPlaces)}
+            Return guardarInforme(archivo, titulo, filtros, columnas.ToArray(), filas, filaDeTotales.ToArray(), resumen)
+        End Function
+
+        ''' <summary>
+        ''' Un abono repartido en capital, interés, moras, gastos, impuestos, seguros y otros según
+        ''' el cargo abonado (los abonos a cuotas, en capital e interés).
+        ''' </summary>
+        Private Function montosDeCobro(fila As DataRow) As Decimal()
+            Dim partes(6) As Decimal
+            Dim abono As Decimal = CDec(fila("Abono"))
+            If CBool(fila("EsCuota")) Then
+                partes(0) = CDec(fila("Capital"))
+                partes(1) = abono - partes(0)
+            Else
+                Select Case CInt(fila("TipoDeCargo"))
+                    Case TipoDeCobro.Mora
+                        partes(2) = abono
+                    Case TipoDeCobro.Gasto
+                        partes(3) = abono
+                    Case TipoDeCobro.Impuestos
+                        partes(4) = abono
+                    Case TipoDeCobro.Seguro
+                        partes(5) = abono
+                    Case Else
+                        partes(6) = abono
+                End Select
+            End If
+            Return partes
+        End Function
+
+#End Region
+
+#Region "Desgloses de préstamos"
+
+        ''' <summary>Los préstamos hechos en el período en la sucursal dada (un no gerente, sólo los suyos).</summary>
+        Public Function DesgloseDePrestamosGestionados(desde As Date, hasta As Date, oficinaID As Integer, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return desgloseDePrestamos("Desglose_De_Prestamos_Gestionados", "Desglose de préstamos gestionados", False, desde, hasta,
+                                           oficinaID, empleadoEnAlcance(cargo, empleadoID))
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDePrestamosGestionados")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Los préstamos saldados en el período en la sucursal dada (un no gerente, sólo los suyos).</summary>
+        Public Function DesgloseDePrestamosSaldados(desde As Date, hasta As Date, oficinaID As Integer, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return desgloseDePrestamos("Desglose_De_Prestamos_Saldados", "Desglose de préstamos saldados", True, desde, hasta,
+                                           oficinaID, empleadoEnAlcance(cargo, empleadoID))
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDePrestamosSaldados")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Los préstamos hechos en el período en la sucursal del código dado.</summary>
+        Public Function DesgloseDePrestamosSucursal(desde As Date, hasta As Date, sucursal As String, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return desgloseDePrestamos("Desglose_De_Prestamos_Sucursal", "Desglose de préstamos gestionados de la sucursal", False, desde, hasta,
+                                           oficinaDeCodigo(sucursal), empleadoEnAlcance(cargo, empleadoID))
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDePrestamosSucursal")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Los préstamos saldados en el período en la sucursal del código dado.</summary>
+        Public Function DesgloseDePrestamosSaldadosSucursal(desde As Date, hasta As Date, sucursal As String, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return desgloseDePrestamos("Desglose_De_Prestamos_Saldados_Sucursal", "Desglose de préstamos saldados de la sucursal", True, desde, hasta,
+                                           oficinaDeCodigo(sucursal), empleadoEnAlcance(cargo, empleadoID))
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDePrestamosSaldadosSucursal")
+                Return ""
+            End Try
+        End Function
+
+        Private Function desgloseDePrestamos(archivo As String, titulo As String, saldados As Boolean, desde As Date, hasta As Date,
+                                             oficinaID As Integer, empleadoFiltro As Integer) As String
+            Dim corte As Date = currentDate.AddDays(1)
+            Dim datos As DataTable
+            If saldados Then
+                datos = spPrestamosInformesTA.spPrestamosSaldados(corte, desde.Date, hasta.Date.AddDays(1), oficinaID, empleadoFiltro)
+            Else
+                datos = spPrestamosInformesTA.spPrestamosGestionados(corte, desde.Date, hasta.Date.AddDays(1), oficinaID, empleadoFiltro)
+            End If
+            Dim filtros As New List(Of String) From {If(saldados, "Saldados desde: ", "Hechos desde: ") & curConf.shortFecha(desde) &
+                                                     "   Hasta: " & curConf.shortFecha(hasta),
+                                                     If(oficinaID = 0, "Todas las sucursales", "Sucursal: " & oficinaID),
+                                                     lineaDeEmpleado(empleadoFiltro, Nothing, "Encargado: "),
+                                                     "Balance y vencido a hoy, " & curConf.shortFecha(currentDate)}
+            Dim filas As New List(Of Object())
+            Dim tMonto As Decimal = 0, tCargos As Decimal = 0, tCobrado As Decimal = 0, tVencido As Decimal = 0
+            For Each fila As DataRow In datos.Rows
+                Dim monto As Decimal = CDec(fila("MontoPrestamo")), cargos As Decimal = CDec(fila("Cargos"))
+                Dim cobrado As Decimal = CDec(fila("Cobrado")), vencido As Decimal = CDec(fila("Vencido"))
+                filas.Add(New Object() {fila("PrestamoID"), CDate(fila(If(saldados, "FechaSaldado", "Fecha"))).Date, fila("Cliente"), fila("Empleado"),
+                                        nombreDeEtapa(CInt(fila("Etapa"))), monto, cargos, cobrado, cargos - cobrado, vencido})
+                tMonto += monto : tCargos += cargos : tCobrado += cobrado : tVencido += vencido
+            Next
+            Return guardarInforme(archivo, titulo, filtros,
+                                  {"Préstamo", If(saldados, "Saldado", "Fecha"), "Cliente", "Encargado", "Etapa", "Prestado", "Cargos", "Cobrado", "Balance", "Vencido"},
+                                  filas, {"Totales", Nothing, Nothing, Nothing, Nothing, tMonto, tCargos, tCobrado, tCargos - tCobrado, tVencido},
+                                  {"Préstamos: " & filas.Count, "Total prestado: " & FormatNumber(tMonto, curConf.decimalPlaces),
+                                   "Total cobrado: " & FormatNumber(tCobrado, curConf.decimalPlaces)})
+        End Function
+
+        ''' <summary>
+        ''' Los préstamos vivos al corte (hasta): prestado, cargos, cobrado en el período y hasta el
+        ''' corte, saldo y vencido al corte.
+        ''' </summary>
+        Public Function reporteDesglosePrestamosAlCorte(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer,
+                                                        tipoDeReporte As reportesDeCobros, tipoDeCuenta As TipoDeCuenta) As String
+            Try
+                Dim oficinaID As Integer = 0, empleadoFiltro As Integer = 0
+                If Not ambitoDelInforme(tipoDeReporte, cargo, empleadoID, Nothing, oficinaID, empleadoFiltro) Then Return ""
+                Dim datos As DataTable = spPrestamosInformesTA.spPrestamosAlCorte(hasta.Date.AddDays(1), desde.Date, oficinaID, empleadoFiltro)
+                Dim filtros As New List(Of String) From {"Período: " & curConf.shortFecha(desde) & " al " & curConf.shortFecha(hasta) & " (corte)",
+                                                         If(oficinaID = 0, "Todas las sucursales", "Sucursal: " & oficinaID),
+                                                         lineaDeEmpleado(empleadoFiltro, Nothing, "Encargado: ")}
+                Dim filas As New List(Of Object())
+                Dim tMonto As Decimal = 0, tCargos As Decimal = 0, tPeriodo As Decimal = 0, tCobrado As Decimal = 0, tVencido As Decimal = 0
+                Dim tCuotas As Integer = 0
+                For Each fila As DataRow In datos.Rows
+                    Dim monto As Decimal = CDec(fila("MontoPrestamo")), cargos As Decimal = CDec(fila("Cargos"))
+                    Dim periodo As Decimal = CDec(fila("CobradoPeriodo")), cobrado As Decimal = CDec(fila("Cobrado"))
+                    Dim vencido As Decimal = CDec(fila("Vencido")), cuotas As Integer = CInt(fila("CuotasVencidas"))
+                    filas.Add(New Object() {fila("PrestamoID"), CDate(fila("Fecha")).Date, fila("Cliente"), nombreDeEtapa(CInt(fila("Etapa"))),
+                                            monto, cargos, periodo, cobrado, cargos - cobrado, vencido, cuotas})
+                    tMonto += monto : tCargos += cargos : tPeriodo += periodo : tCobrado += cobrado : tVencido += vencido : tCuotas += cuotas
+                Next
+                Return guardarInforme("Desglose_De_Prestamos_Al_Corte", "Desglose de préstamos al corte", filtros,
+                                      {"Préstamo", "Fecha", "Cliente", "Etapa", "Prestado", "Cargos", "Cobrado período", "Cobrado al corte",
+                                       "Saldo al corte", "Vencido al corte", "Cuotas vencidas"},
+                                      filas, {"Totales", Nothing, Nothing, Nothing, tMonto, tCargos, tPeriodo, tCobrado, tCargos - tCobrado, tVencido, tCuotas},
+                                      {"Préstamos: " & filas.Count, "Saldo al corte: " & FormatNumber(tCargos - tCobrado, curConf.decimalPlaces),
+                                       "Vencido al corte: " & FormatNumber(tVencido, curConf.decimalPlaces)})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "reporteDesglosePrestamosAlCorte")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' Los préstamos en que el cliente es deudor, codeudor o segundo codeudor (con soloActivos,
+        ''' sólo los vivos), con lo cobrado, el balance y lo vencido a hoy.
+        ''' </summary>
+        Public Function DesgloseDeCobrosPorCliente(clienteID As Integer, soloActivos As Boolean) As String
+            Try
+                Dim datos As DataTable = spPrestamosInformesTA.spPrestamosCliente(currentDate.AddDays(1), clienteID, soloActivos)
+                Dim filtros As New List(Of String) From {"Cliente: " & spClientesTA.spClienteRetrieveNombre(clienteID) & " (" & clienteID & ")",
+                                                         If(soloActivos, "Sólo préstamos activos", "Todos los préstamos"),
+                                                         "Al día " & curConf.shortFecha(currentDate)}
+                Dim filas As New List(Of Object())
+                Dim tMonto As Decimal = 0, tCargos As Decimal = 0, tCobrado As Decimal = 0, tVencido As Decimal = 0
+                For Each fila As DataRow In datos.Rows
+                    Dim monto As Decimal = CDec(fila("MontoPrestamo")), cargos As Decimal = CDec(fila("Cargos"))
+                    Dim cobrado As Decimal = CDec(fila("Cobrado")), vencido As Decimal = CDec(fila("Vencido"))
+                    filas.Add(New Object() {fila("PrestamoID"), fila("Rol"), CDate(fila("Fecha")).Date, nombreDeEtapa(CInt(fila("Etapa"))),
+                                            monto, cargos, cobrado, cargos - cobrado, vencido, CInt(fila("CuotasVencidas"))})
+                    tMonto += monto : tCargos += cargos : tCobrado += cobrado : tVencido += vencido
+                Next
+                Return guardarInforme("Desglose_De_Cobros_Por_Cliente_" & clienteID, "Reporte de préstamos activos del cliente", filtros,
+                                      {"Préstamo", "Papel", "Fecha", "Etapa", "Prestado", "Cargos", "Cobrado", "Balance", "Vencido", "Cuotas vencidas"},
+                                      filas, {"Totales", Nothing, Nothing, Nothing, tMonto, tCargos, tCobrado, tCargos - tCobrado, tVencido, Nothing},
+                                      {"Préstamos: " & filas.Count, "Balance: " & FormatNumber(tCargos - tCobrado, curConf.decimalPlaces),
+                                       "Vencido: " & FormatNumber(tVencido, curConf.decimalPlaces)})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCobrosPorCliente")
+                Return ""
+            End Try
+        End Function
+
+#End Region
+
+#Region "Informes de cuentas"
+
+        ''' <summary>
+        ''' Las transacciones del período, una por línea: de la empresa (cobrables), de una
+        ''' sucursal (sucursal) o de un cajero (individual), del tipo de cuenta dado (General =
+        ''' todas) y en el estado dado.
+        ''' </summary>
+        Public Function reporteTransacciones(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer,
+                                             tipoDeReporte As reportesDeCobros, tipoDeCuenta As TipoDeCuenta,
+                                             Optional sucursal As String = "",
+                                             Optional estado As TransaccionesEstado = TransaccionesEstado.Vigente,
+                                             Optional nombre As String = "") As String
+            Try
+                Dim datos As DataTable = Nothing
+                Dim filtros As List(Of String) = Nothing
+                If Not transaccionesDelInforme(desde, hasta, cargo, empleadoID, tipoDeReporte, tipoDeCuenta, sucursal, estado, nombre, datos, filtros) Then Return ""
+                Dim filas As New List(Of Object())
+                Dim tDepositos As Decimal = 0, tRetiros As Decimal = 0
+                For Each fila As DataRow In datos.Rows
+                    Dim monto As Decimal = CDec(fila("Monto"))
+                    Dim esRetiro As Boolean = CBool(fila("EsRetiro"))
+                    filas.Add(New Object() {CDate(fila("FechaIniciada")), fila("CuentaID"), fila("Cliente"), nombreDeTipoDeCuenta(CInt(fila("TipoDeCuenta"))),
+                                            fila("Numero"), fila("Concepto"), If(esRetiro, Nothing, CObj(monto)), If(esRetiro, CObj(monto), Nothing),
+                                            CDec(fila("Balance")), fila("Recibo"), fila("Empleado")})
+                    If esRetiro Then tRetiros += monto Else tDepositos += monto
+                Next
+                Return guardarInforme("Reporte_De_Transacciones", "Reporte de transacciones", filtros,
+                                      {"Fecha", "Cuenta", "Titular", "Tipo de cuenta", "Núm.", "Concepto", "Depósito", "Retiro", "Balance", "Recibo", "Empleado"},
+                                      filas, {"Totales", Nothing, Nothing, Nothing, Nothing, Nothing, tDepositos, tRetiros, Nothing, Nothing, Nothing},
+                                      {"Transacciones: " & filas.Count, "Depósitos: " & FormatNumber(tDepositos, curConf.decimalPlaces),
+                                       "Retiros: " & FormatNumber(tRetiros, curConf.decimalPlaces),
+                                       "Neto: " & FormatNumber(tDepositos - tRetiros, curConf.decimalPlaces)})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "reporteTransacciones")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Las transacciones del período sumadas por tipo de cuenta, concepto y forma.</summary>
+        Public Function reporteDesglosadoDeTransacciones(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer,
+                                                         tipoDeReporte As reportesDeCobros, tipoDeCuenta As TipoDeCuenta) As String
+            Try
+                Dim datos As DataTable = Nothing
+                Dim filtros As List(Of String) = Nothing
+                If Not transaccionesDelInforme(desde, hasta, cargo, empleadoID, tipoDeReporte, tipoDeCuenta, Nothing, TransaccionesEstado.Vigente, Nothing, datos, filtros) Then Return ""
+                Dim filas As New List(Of Object())
+                Dim tCantidad As Integer = 0, tDepositos As Decimal = 0, tRetiros As Decimal = 0
+                For Each grupo In datos.Rows.Cast(Of DataRow).GroupBy(Function(fila) New With {Key .Tipo = CInt(fila("TipoDeCuenta")), Key .Concepto = CStr(fila("Concepto")), Key .Forma = CStr(fila("Forma"))}) _
+                                                              .OrderBy(Function(g) g.Key.Tipo).ThenBy(Function(g) g.Key.Concepto).ThenBy(Function(g) g.Key.Forma)
+                    Dim depositos As Decimal = grupo.Where(Function(fila) Not CBool(fila("EsRetiro"))).Sum(Function(fila) CDec(fila("Monto")))
+                    Dim retiros As Decimal = grupo.Where(Function(fila) CBool(fila("EsRetiro"))).Sum(Function(fila) CDec(fila("Monto")))
+                    filas.Add(New Object() {nombreDeTipoDeCuenta(grupo.Key.Tipo), grupo.Key.Concepto, grupo.Key.Forma, grupo.Count(), depositos, retiros, depositos - retiros})
+                    tCantidad += grupo.Count() : tDepositos += depositos : tRetiros += retiros
+                Next
+                Return guardarInforme("Reporte_Desglosado_De_Transacciones", "Reporte desglosado de transacciones", filtros,
+                                      {"Tipo de cuenta", "Concepto", "Forma", "Transacciones", "Depósitos", "Retiros", "Neto"},
+                                      filas, {"Totales", Nothing, Nothing, tCantidad, tDepositos, tRetiros, tDepositos - tRetiros},
+                                      {"Transacciones: " & tCantidad, "Neto: " & FormatNumber(tDepositos - tRetiros, curConf.decimalPlaces)})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "reporteDesglosadoDeTransacciones")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Las cuentas con transacciones en el período: cantidad, depósitos, retiros y el balance tras la última.</summary>
+        Public Function reporteDeTransaccionesPorCuentas(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer,
+                                                         tipoDeReporte As reportesDeCobros, tipoDeCuenta As TipoDeCuenta) As String
+            Try
+                Dim datos As DataTable = Nothing
+                Dim filtros As List(Of String) = Nothing
+                If Not transaccionesDelInforme(desde, hasta, cargo, empleadoID, tipoDeReporte, tipoDeCuenta, Nothing, TransaccionesEstado.Vigente, Nothing, datos, filtros) Then Return ""
+                Dim filas As New List(Of Object())
+                Dim tCantidad As Integer = 0, tDepositos As Decimal = 0, tRetiros As Decimal = 0, tBalance As Decimal = 0
+                For Each grupo In datos.Rows.Cast(Of DataRow).GroupBy(Function(fila) CStr(fila("CuentaID"))).OrderBy(Function(g) g.Key)
+                    Dim ultima As DataRow = grupo.OrderBy(Function(fila) CDate(fila("FechaIniciada"))).ThenBy(Function(fila) CInt(fila("Numero"))) _
+                                                 .ThenBy(Function(fila) CLng(fila("TransaccionID"))).Last()
+                    Dim depositos As Decimal = grupo.Where(Function(fila) Not CBool(fila("EsRetiro"))).Sum(Function(fila) CDec(fila("Monto")))
+                    Dim retiros As Decimal = grupo.Where(Function(fila) CBool(fila("EsRetiro"))).Sum(Function(fila) CDec(fila("Monto")))
+                    Dim balance As Decimal = CDec(ultima("Balance"))
+                    filas.Add(New Object() {grupo.Key, ultima("Cliente"), nombreDeTipoDeCuenta(CInt(ultima("TipoDeCuenta"))), ultima("SucursalID"),
+                                            grupo.Count(), depositos, retiros, balance})
+                    tCantidad += grupo.Count() : tDepositos += depositos : tRetiros += retiros : tBalance += balance
+                Next
+                Return guardarInforme("Reporte_De_Transacciones_Por_Cuentas", "Reporte de transacciones por cuentas", filtros,
+                                      {"Cuenta", "Titular", "Tipo de cuenta", "Sucursal", "Transacciones", "Depósitos", "Retiros", "Balance final"},
+                                      filas, {"Totales", Nothing, Nothing, Nothing, tCantidad, tDepositos, tRetiros, tBalance},
+                                      {"Cuentas: " & filas.Count, "Transacciones: " & tCantidad})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "reporteDeTransaccionesPorCuentas")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Lee las transacciones del informe y escribe sus filtros; False si el empleado no puede verlo.</summary>
+        Private Function transaccionesDelInforme(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer, tipoDeReporte As reportesDeCobros,
+                                                 tipoDeCuenta As TipoDeCuenta, sucursal As String, estado As TransaccionesEstado, nombre As String,
+                                                 ByRef datos As DataTable, ByRef filtros As List(Of String)) As Boolean
+            Dim oficinaID As Integer = 0, empleadoFiltro As Integer = 0
+            If Not ambitoDelInforme(tipoDeReporte, cargo, empleadoID, sucursal, oficinaID, empleadoFiltro) Then Return False
+            datos = spCuentasInformesTA.spTransaccionesInforme(desde.Date, hasta.Date.AddDays(1), CShort(estado), CInt(tipoDeCuenta), oficinaID, empleadoFiltro)
+            filtros = New List(Of String) From {"Desde: " & curConf.shortFecha(desde) & "   Hasta: " & curConf.shortFecha(hasta),
+                                                "Tipo de cuenta: " & nombreDeTipoDeCuenta(CInt(tipoDeCuenta)),
+                                                If(oficinaID = 0, "Todas las sucursales", "Sucursal: " & oficinaID),
+                                                lineaDeEmpleado(empleadoFiltro, nombre),
+                                                "Transacciones " & If(estado = TransaccionesEstado.Vigente, "vigentes", "anuladas")}
+            Return True
+        End Function
+
+#End Region
+
+#Region "Ayudantes de los informes"
+
+        ''' <summary>El gerente ve a todos (0); los demás, sólo lo suyo.</summary>
+        Private Function empleadoEnAlcance(cargo As Integer, empleadoID As Integer) As Integer
+            If cargo = RecursoRol.Gerente Then Return 0
+            Return empleadoID
+        End Function
+
+        ''' <summary>Sólo el gerente ve los informes de otro empleado.</summary>
+        Private Function puedeVerEmpleado(cargo As Integer, empleadoID As Integer) As Boolean
+            If cargo = RecursoRol.Gerente OrElse empleadoID = curConf.curEmpleadoID Then Return True
+            debugg.handleMessage("Sólo un gerente puede ver los informes de otro empleado.")
+            Return False
+        End Function
+
+        ''' <summary>
+        ''' La sucursal y el empleado que filtran un informe: cobrables, toda la empresa; sucursal,
+        ''' la sucursal dada (o la del empleado de la sesión); individual, el empleado dado. Fuera
+        ''' del gerente, cada quien ve sólo lo suyo.
+        ''' </summary>
+        Private Function ambitoDelInforme(tipoDeReporte As reportesDeCobros, cargo As Integer, empleadoID As Integer, sucursal As String,
+                                          ByRef oficinaID As Integer, ByRef empleadoFiltro As Integer) As Boolean
+            oficinaID = 0
+            empleadoFiltro = empleadoEnAlcance(cargo, empleadoID)
+            Select Case tipoDeReporte
+                Case reportesDeCobros.sucursal
+                    If sucursal Is Nothing OrElse sucursal.Trim = "" Then
+                        oficinaID = curConf.curEmpleadoOficinaID
+                    Else
+                        oficinaID = oficinaDeCodigo(sucursal)
+                    End If
+                Case reportesDeCobros.individual
+                    If Not puedeVerEmpleado(cargo, empleadoID) Then Return False
+                    empleadoFiltro = empleadoID
+            End Select
+            Return True
+        End Function
+
+        Private Function oficinaDeCodigo(sucursal As String) As Integer
+            Dim oficinaID As Integer = 0
+            If sucursal Is Nothing OrElse Not Integer.TryParse(sucursal.Trim, oficinaID) OrElse oficinaID <= 0 Then
+                Throw New Exception("Favor de revisar el código de la Sucursal.")
+            End If
+            Return oficinaID
+        End Function
+
+        Private Function lineaDeEmpleado(empleadoFiltro As Integer, nombre As String, Optional rotulo As String = "Empleado: ") As String
+            If empleadoFiltro = 0 Then Return "Todos los empleados"
+            If nombre Is Nothing OrElse nombre.Trim = "" Then nombre = spEmpleadosTA.spEmpleadoNombre(empleadoFiltro)
+            Return rotulo & nombre & " (" & empleadoFiltro & ")"
+        End Function
+
+        Private Function nombreDeCargo(tipo As Integer) As String
+            Select Case tipo
+                Case TipoDeCobro.Cuota, TipoDeCobro.abonoDeCuotas, TipoDeCobro.abonoDeCuotasMasSeguro
+                    Return "Cuota"
+                Case TipoDeCobro.Mora, TipoDeCobro.costoLegalesMasMoras
+                    Return "Mora"
+                Case TipoDeCobro.Gasto
+                    Return "Gasto"
+                Case TipoDeCobro.Impuestos
+                    Return "Impuesto"
+                Case TipoDeCobro.Seguro
+                    Return "Seguro"
+                Case Else
+                    Return "Otro cobro"
+            End Select
+        End Function
+
+        Private Function nombreDeEtapa(etapa As Integer) As String
+            Select Case etapa
+                Case 0 : Return "Inactivo"
+                Case 1 : Return "Activo"
+                Case 2 : Return "Saldado"
+                Case 3 : Return "Terminado"
+                Case 4 : Return "Legal"
+                Case 5 : Return "Ventanilla de cobranza"
+                Case 6 : Return "Perdonado"
+                Case 7 : Return "Deuda saldada"
+                Case 8 : Return "Por legalizar"
+                Case 9 : Return "Demanda por legalizar"
+                Case 10 : Return "Suspendido"
+                Case 11 : Return "Retirado"
+                Case Else : Return CStr(etapa)
+            End Select
+        End Function
+
+        Private Function nombreDeTipoDeCuenta(tipo As Integer) As String
+            Select Case tipo
+                Case TipoDeCuenta.Socio : Return "Socio"
+                Case TipoDeCuenta.Ahorros : Return "Ahorros"
+                Case TipoDeCuenta.Corriente : Return "Corriente"
+                Case TipoDeCuenta.Certificado : Return "Certificado de depósito"
+                Case TipoDeCuenta.Aportes : Return "Aportes"
+                Case TipoDeCuenta.AhorroProgramado : Return "Ahorro programado"
+                Case TipoDeCuenta.CuentaDeCargos : Return "Cuenta de cargos"
+                Case TipoDeCuenta.PlanFamilia : Return "Plan familia"
+                Case TipoDeCuenta.General : Return "Todas"
+                Case Else : Return CStr(tipo)
+            End Select
+        End Function
+
+        ''' <summary>
+        ''' Escribe el informe en la carpeta Informes de dataDir, con el nombre del informe y la
+        ''' fecha: en texto (título, filtros, columnas alineadas, totales y resumen) o en CSV.
+        ''' Avisa dónde quedó y devuelve la ruta.
+        ''' </summary>
+        Private Function guardarInforme(archivo As String, titulo As String, filtros As IEnumerable(Of String), columnas() As String,
+                                        filas As List(Of Object()), totales() As Object, resumen As IEnumerable(Of String),
+                                        Optional enCSV As Boolean = False) As String
+            Dim carpeta As String = Path.Combine(curConf.dataDir, "Informes")
+            Directory.CreateDirectory(carpeta)
+            Dim nombreBase As String = Path.Combine(carpeta, archivo & "_" & currentTime.ToString("yyyy-MM-dd_HHmmss"))
+            Dim extension As String = If(enCSV, ".csv", ".txt")
+            Dim ruta As String = nombreBase & extension
+            ' Dos informes del mismo nombre en el mismo segundo no se pisan.
+            Dim copia As Integer = 1
+            While File.Exists(ruta)
+                copia += 1
+                ruta = nombreBase & "_" & copia & extension
+            End While
+            Dim texto As New StringBuilder
+            Dim esNumero As Func(Of Object, Boolean) = Function(valor) TypeOf valor Is Decimal OrElse TypeOf valor Is Integer OrElse
+                                                                      TypeOf valor Is Long OrElse TypeOf valor Is Short OrElse TypeOf valor Is Double
+
+            If enCSV Then
+                Dim celdaCSV As Func(Of Object, String) =
+                    Function(valor)
+                        If valor Is Nothing OrElse IsDBNull(valor) Then Return ""
+                        If TypeOf valor Is Date Then Return CDate(valor).ToString("yyyy-MM-dd HH:mm:ss")
+                        If esNumero(valor) Then Return Convert.ToString(valor, Globalization.CultureInfo.InvariantCulture)
+                        Dim cadena As String = CStr(valor)
+                        If cadena.IndexOfAny({","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then cadena = """" & cadena.Replace("""", """""") & """"
+                        Return cadena
+                    End Function
+                texto.AppendLine(String.Join(",", columnas.Select(Function(columna) celdaCSV(columna))))
+                For Each fila As Object() In filas
+                    texto.AppendLine(String.Join(",", fila.Select(Function(valor) celdaCSV(valor))))
+                Next
+            Else
+                Dim celda As Func(Of Object, String) =
+                    Function(valor)
+                        If valor Is Nothing OrElse IsDBNull(valor) Then Return ""
+                        If TypeOf valor Is Decimal OrElse TypeOf valor Is Double Then Return FormatNumber(valor, curConf.decimalPlaces)
+                        If TypeOf valor Is Date Then
+                            Dim fecha As Date = CDate(valor)
+                            If fecha.TimeOfDay = TimeSpan.Zero Then Return curConf.shortFecha(fecha)
+                            Return curConf.shortFecha(fecha) & " " & fecha.ToString("HH:mm")
+                        End If
+                        Return CStr(valor)
+                    End Function
+                Dim todas As New List(Of Object())(filas)
+                If totales IsNot Nothing Then todas.Add(totales)
+                Dim anchos(columnas.Length - 1) As Integer
+                For i As Integer = 0 To columnas.Length - 1
+                    anchos(i) = columnas(i).Length
+                    For Each fila As Object() In todas
+                        If i < fila.Length Then anchos(i) = Math.Max(anchos(i), celda(fila(i)).Length)
+                    Next
+                Next
+                Dim derecha(columnas.Length - 1) As Boolean
+                For i As Integer = 0 To columnas.Length - 1
+                    Dim columna As Integer = i
+                    derecha(i) = todas.Any(Function(fila) columna < fila.Length AndAlso esNumero(fila(columna)))
+                Next
+                Dim linea As Func(Of Object(), String) =
+                    Function(fila)
+                        Dim partes As New List(Of String)
+                        For i As Integer = 0 To columnas.Length - 1
+                            Dim valor As String = If(i < fila.Length, celda(fila(i)), "")
+                            partes.Add(If(derecha(i), valor.PadLeft(anchos(i)), valor.PadRight(anchos(i))))
+                        Next
+                        Return String.Join("  ", partes).TrimEnd()
+                    End Function
+                Dim raya As New String("-"c, anchos.Sum() + 2 * (columnas.Length - 1))
+
+                Dim empresa As String = CStr(downloadParametro(Parametros.NombreDeEmpresa, ""))
+                If empresa <> "" Then texto.AppendLine(empresa)
+                texto.AppendLine(titulo.ToUpper())
+                texto.AppendLine("Generado el " & curConf.shortFecha(currentTime) & " a las " & currentTime.ToString("HH:mm"))
+                If filtros IsNot Nothing Then
+                    For Each filtro As String In filtros
+                        texto.AppendLine(filtro)
+                    Next
+                End If
+                texto.AppendLine()
+                texto.AppendLine(linea(columnas.Cast(Of Object).ToArray()))
+                texto.AppendLine(raya)
+                For Each fila As Object() In filas
+                    texto.AppendLine(linea(fila))
+                Next
+                If filas.Count = 0 Then texto.AppendLine("(No hay movimientos para estos filtros.)")
+                texto.AppendLine(raya)
+                If totales IsNot Nothing Then texto.AppendLine(linea(totales))
+                If resumen IsNot Nothing Then
+                    texto.AppendLine()
+                    For Each renglon As String In resumen
+                        texto.AppendLine(renglon)
+                    Next
+                End If
+            End If
+
+            File.WriteAllText(ruta, texto.ToString(), New UTF8Encoding(False))
+            debugg.handleMessage(titulo & " guardado en " & ruta)
+            Return ruta
+        End Function
+
+#End Region
+
+    End Class
+
+End Namespace
