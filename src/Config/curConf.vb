@@ -760,7 +760,8 @@ Namespace Global.Config
         ''' <summary>Convierte un texto con moneda, separadores o por ciento en Decimal.</summary>
         Public Shared Function toDecimal(texto As String, Optional esPorcentaje As Boolean = False, Optional redondear As Boolean = False) As Decimal
             Dim oFormato As Globalization.NumberFormatInfo = Globalization.CultureInfo.CurrentCulture.NumberFormat
-            Dim limpio As String = CStr(texto).Replace(oFormato.CurrencySymbol, "").Replace("%", "").Replace(oFormato.NumberGroupSeparator, "").Trim
+            If texto Is Nothing Then Throw New ArgumentNullException(NameOf(texto), "No hay valor que convertir.")
+            Dim limpio As String = texto.Replace(oFormato.CurrencySymbol, "").Replace("%", "").Replace(oFormato.NumberGroupSeparator, "").Trim
             Dim valor As Decimal = 0
             If limpio <> "" Then valor = Decimal.Parse(limpio, Globalization.NumberStyles.Any, oFormato)
             If esPorcentaje Then valor /= 100

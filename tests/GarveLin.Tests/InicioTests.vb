@@ -4,35 +4,9 @@ Imports CoreDB
 ''' <summary>El primer inicio crea la empresa y su usuario; ese usuario entra al sistema.</summary>
 Public Class InicioTests
 
-    ''' <summary>Primer inicio desde la ventana de acceso: modo servidor y datos de la empresa.</summary>
-    Private Function primerInicio(usuario As String, clave As String) As GarveLin.frmLogin
-        Prueba.nuevaEmpresa()
-        Dim oLogin As New GarveLin.frmLogin
-        Using Prueba.contestar(Function(oForm)
-                                   If TypeOf oForm Is GarveLin.frmModoInicial Then
-                                       CType(oForm, GarveLin.frmModoInicial).cmdAceptar.PerformClick()
-                                   ElseIf TypeOf oForm Is frmEmpresa Then
-                                       Dim oEmpresa As frmEmpresa = CType(oForm, frmEmpresa)
-                                       oEmpresa.txtEmpresa.Text = "Financiera Prueba"
-                                       oEmpresa.txtNombre.Text = "Ana"
-                                       oEmpresa.txtApellido.Text = "Pérez"
-                                       oEmpresa.txtCorreo.Text = "ana@example.com"
-                                       oEmpresa.txtUsuario.Text = usuario
-                                       oEmpresa.txtClave.Text = clave
-                                       oEmpresa.cmdGuardar.PerformClick()
-                                   Else
-                                       Return False
-                                   End If
-                                   Return True
-                               End Function)
-            oLogin.Show()
-        End Using
-        Return oLogin
-    End Function
-
     <Fact>
     Public Sub PrimerInicioCreaLaEmpresaYSuUsuario()
-        Dim oLogin As GarveLin.frmLogin = primerInicio("ana", "secreta")
+        Dim oLogin As GarveLin.frmLogin = Prueba.primerInicio("ana", "secreta")
         Try
             Assert.False(curConf.firstLoad)
             Assert.NotNull(oLogin.oDataBase.oConfig.InstalacionID)
@@ -49,7 +23,7 @@ Public Class InicioTests
 
     <Fact>
     Public Sub ElUsuarioEntraYLaClaveErradaSeRechaza()
-        Dim oLogin As GarveLin.frmLogin = primerInicio("luis", "clave1")
+        Dim oLogin As GarveLin.frmLogin = Prueba.primerInicio("luis", "clave1")
         Try
             Prueba.mensajes.Clear()
             oLogin.txtPassWord.Text = "otra"

@@ -15,6 +15,44 @@ Public Module Prueba
         curConf.dataDir = IO.Path.Combine(IO.Path.GetTempPath(), nombre)
     End Sub
 
+    ''' <summary>Primer inicio desde la ventana de acceso: modo servidor y datos de la empresa.</summary>
+    Public Function primerInicio(usuario As String, clave As String) As GarveLin.frmLogin
+        nuevaEmpresa()
+        Dim oLogin As New GarveLin.frmLogin
+        Using contestar(Function(oForm)
+                                   If TypeOf oForm Is GarveLin.frmModoInicial Then
+                                       CType(oForm, GarveLin.frmModoInicial).cmdAceptar.PerformClick()
+                                   ElseIf TypeOf oForm Is CoreDB.frmEmpresa Then
+                                       Dim oEmpresa As CoreDB.frmEmpresa = CType(oForm, CoreDB.frmEmpresa)
+                                       oEmpresa.txtEmpresa.Text = "Financiera Prueba"
+                                       oEmpresa.txtNombre.Text = "Ana"
+                                       oEmpresa.txtApellido.Text = "Pérez"
+                                       oEmpresa.txtCorreo.Text = "ana@example.com"
+                                       oEmpresa.txtUsuario.Text = usuario
+                                       oEmpresa.txtClave.Text = clave
+                                       oEmpresa.cmdGuardar.PerformClick()
+                                   Else
+                                       Return False
+                                   End If
+                                   Return True
+                               End Function)
+            oLogin.Show()
+        End Using
+        Return oLogin
+    End Function
+
+    ''' <summary>
+    ''' Primer inicio de una empresa nueva y entrada de su usuario, como lo hace el programa:
+    ''' devuelve la ventana principal abierta.
+    ''' </summary>
+    Public Function iniciarSesion() As GarveLin.frmPresTent
+        Dim oLogin As GarveLin.frmLogin = primerInicio("ana", "secreta")
+        oLogin.txtPassWord.Text = "secreta"
+        oLogin.cmdEntrar.PerformClick()
+        Application.DoEvents()
+        Return oLogin.PTent
+    End Function
+
     ''' <summary>Los mensajes que el programa mostró y el contestador cerró.</summary>
     Public mensajes As New List(Of String)
 
