@@ -39,25 +39,25 @@ Partial Public Class DepositsControl
                     ' Numero above zero.
                     Case Is = modoNavegacion.Reset 'loading a new table
                         curTransTable = oLoans.spTransaccionesTA.spTopXTransaccionesCuentaID(20, cuentaRow.CuentaID, estadoDeItem.Current)
-                    Case Is = modoNavegacion.Recientes 'attempt to load previous transacciones table
+                    Case Is = modoNavegacion.Previas 'attempt to load previous transacciones table
                         ' Numero is SubItems(7) of each row, so paging reads the Numero of the
-                        ' last row shown. The list must hold at least one row; otherwise the index
-                        ' is -1, the outer Catch logs it and the list stays as it was.
-                        cuentasCount = ListTransacciones.Items(ListTransacciones.Items.Count - 1).SubItems(7).Text
+                        ' last (oldest) row shown. The list must hold at least one row; otherwise the
+                        ' index is -1, the outer Catch logs it and the list stays as it was.
+                        cuentasCount = ListTransacciones.Items(ListTransacciones.Items.Count - 1).SubItems(7).Text - 1
                         If cuentasCount > 0 Then
                             curTransTable = oLoans.spTransaccionesTA.spTopXTransaccionesPrevias(20, cuentaRow.CuentaID, cuentasCount, estadoDeItem.Current)
                         End If
-                    Case Is = modoNavegacion.Previas 'attempt to load more recent transacciones table
+                    Case Is = modoNavegacion.Recientes 'attempt to load more recent transacciones table
                         cuentasCount = ListTransacciones.Items(0).SubItems(7).Text
-                        ' Steps back one page from the top row's Numero: a top row numbered 40
-                        ' gives 40 + 19 = 59, the far end of a window of 20.
-                        cuentasCount = cuentasCount + 19
+                        ' Steps forward one page from the top row's Numero: a top row numbered 40
+                        ' gives 40 + 20 = 60, the far end of the next window of 20.
+                        cuentasCount = cuentasCount + 20
                         If cuentasCount > 0 Then
                             curTransTable = oLoans.spTransaccionesTA.spTopXTransaccionesPrevias(20, cuentaRow.CuentaID, cuentasCount, estadoDeItem.Current)
                         End If
-                    Case Is = modoNavegacion.First 'load the first set of transacciones in the past
+                    Case Is = modoNavegacion.Last 'load the newest set of transacciones
                         curTransTable = oLoans.spTransaccionesTA.spTopXTransaccionesCuentaID(20, cuentaRow.CuentaID, estadoDeItem.Current)
-                    Case Is = modoNavegacion.Last 'attempt to load previous transacciones table
+                    Case Is = modoNavegacion.First 'load the first set of transacciones in the past
                         cuentasCount = 20
                         curTransTable = oLoans.spTransaccionesTA.spTopXTransaccionesPrevias(20, cuentaRow.CuentaID, cuentasCount, estadoDeItem.Current)
                 End Select
@@ -423,12 +423,12 @@ Partial Public Class DepositsControl
                         ListCuentas.Items.Add(curCuentaRow.CuentaID, 35)
                     Case Is = estadoDeCuenta.enmora
                         ListCuentas.Items.Add(curCuentaRow.CuentaID, 33)
-
+                    Case Else 'congelada, cerrada, suspendida, anulada
+                        ListCuentas.Items.Add(curCuentaRow.CuentaID, 25)
                 End Select
                 cuentasCount += 1
             Next
 
-            ' Accounts whose Estado has no icon case get no list item but are still counted here.
             CuentasBox.Text = cuentasCount.ToString + " cuentas"
 
             If curCuentasTable.Count = 1 Then

@@ -40,7 +40,7 @@ Partial Public Class DepositsControl
 #Region "Transacciones"
     Private Sub lnkRetiros_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkRetiros.LinkClicked
         Try
-            doTrans(coreTypes.transaccion.Deposito)
+            doTrans(coreTypes.transaccion.retiro)
         Catch ex As Exception
             debugLog(ex)
         End Try
@@ -79,9 +79,9 @@ Partial Public Class DepositsControl
                     CoTituladoToolStripMenuItem.Visible = Not curCuentaRow.IsCoTituladoIDNull
                     ApoderadoToolStripMenuItem.Visible = Not curCuentaRow.IsApoderadoIDNull
                     PTent.retrieveCuentaDescription(ListCuentas.FocusedItem.Text, curCuentasTable)
-                    ' Selecting an account always opens its transactions on the current page. The
-                    ' navigation links then page from there.
-                    distributeTransacciones(curCuentaRow, coreTypes.modoNavegacion.NAV_Actual)
+                    ' Selecting an account opens its newest page of transactions. The navigation
+                    ' links then page from there.
+                    distributeTransacciones(curCuentaRow, coreTypes.modoNavegacion.Reset)
                 Else
                     handleMessage("No se pudieron leer los datos de esa cuenta.  Trate de nuevo.")
                 End If
@@ -348,7 +348,7 @@ Partial Public Class DepositsControl
                             oLoans.spTransaccionesTA.Update(curTransRow)
                             oLoans.RegistrarEntradaDeDiarioDeDepositoORetiro(curTransRow, True)
                             curCuentaRow = curCuentasTable.FindByCuentaID(curTransRow.CuentaID)
-                            distributeTransacciones(curCuentaRow, coreTypes.modoNavegacion.NAV_Actual) ' refrescar transacciones
+                            distributeTransacciones(curCuentaRow, coreTypes.modoNavegacion.Reset) ' refrescar transacciones
                             PTent.statusText.Text = "El estado de la transacción " & cdid & " ha sido cambiado a " & estadoName & " satisfactoriamente."
                             ' The result appears in both the status bar and a message.
                             handleMessage(PTent.statusText.Text)
@@ -376,7 +376,7 @@ Partial Public Class DepositsControl
     Private Sub allContractsToolStripB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cuetnasButton.Click
         Try
             ' This button lists only active accounts.
-            loadCuentas(coreTypes.estadoDeCuenta.estado_Activo)
+            loadCuentas(coreTypes.estadoDeCuenta.estado_Activo, apartaciones.Estado)
         Catch ex As Exception
 
         End Try
@@ -511,7 +511,7 @@ Partial Public Class DepositsControl
     Private Sub CuentasCerradas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CuentasAnuladas.Click
         Try
             ' This lists voided accounts (estado_Anulado).
-            loadCuentas(coreTypes.estadoDeCuenta.estado_Anulado)
+            loadCuentas(coreTypes.estadoDeCuenta.estado_Anulado, apartaciones.Estado)
         Catch ex As Exception
         End Try
     End Sub
@@ -521,7 +521,7 @@ Partial Public Class DepositsControl
     Private Sub AnotacionesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnotacionesToolStripMenuItem.Click
         Dim notas As New frmAnotaciones
         Try
-            curCuentaRow = curCuentasTable.FindByCuentaID(ListTransacciones.FocusedItem.Text)
+            curCuentaRow = curCuentasTable.FindByCuentaID(ListCuentas.FocusedItem.Text)
             notas.ControlBox = True
             notas.notasMode(curCuentaRow.CuentaID, curCuentaRow.TituladoID, PTent.oConfig.curEmpleadoID, coreTypes.tipoDeSeguimientos.Ahorros, PTent)
             ' The notes window opens only when loadNotes returns True. Otherwise it is closed
@@ -562,9 +562,9 @@ Partial Public Class DepositsControl
             If PTent.oConfig.selectedaDate Then hasta = PTent.oConfig.selectedDate
             PTent.oConfig.calendarTopText = ""
             Me.Refresh()
-            ' This loads accounts by the PlazosAlcanzados criterion over the chosen range. Note
-            ' the argument order: start date, criterion, then end date.
-            loadCuentas(desde, coreTypes.apartaciones.PlazosAlcanzados, hasta)
+            ' This loads the accounts whose term falls in the chosen range. Note the argument
+            ' order: start date, criterion, then end date.
+            loadCuentas(desde, coreTypes.apartaciones.CuentasEnPlazos, hasta)
         Catch ex As Exception
             debugLog(ex, True)
         End Try

@@ -188,7 +188,7 @@ Partial Public Class DepositsControl
         Try
             ' Failures in these status filters are discarded with no log or message, unlike the
             ' menu handlers above.
-            loadCuentas(estadoDeCuenta.Congeladas, apartaciones.Todas, 0)
+            loadCuentas(estadoDeCuenta.Congeladas, apartaciones.Estado, 0)
 
         Catch ex As Exception
 
@@ -197,7 +197,7 @@ Partial Public Class DepositsControl
 
     Private Sub EnAperturaToolStripButton1_Click(sender As Object, e As EventArgs) Handles EnAperturaToolStripButton1.Click
         Try
-            loadCuentas(estadoDeCuenta.EnApertura, apartaciones.Todas, 0)
+            loadCuentas(estadoDeCuenta.EnApertura, apartaciones.Estado, 0)
 
         Catch ex As Exception
 
@@ -206,7 +206,7 @@ Partial Public Class DepositsControl
 
     Private Sub CuentasCerradasToolStripButton1_Click(sender As Object, e As EventArgs) Handles CuentasCerradas.Click
         Try
-            loadCuentas(estadoDeCuenta.Cerradas, apartaciones.Todas, 0)
+            loadCuentas(estadoDeCuenta.Cerradas, apartaciones.Estado, 0)
 
         Catch ex As Exception
 
@@ -215,9 +215,8 @@ Partial Public Class DepositsControl
 
     Private Sub TodoConToolStripB_Click(sender As Object, e As EventArgs) Handles TodoConToolStripB.Click
         Try
-            ' In VB, Nothing converts to the enum's zero value. Together with apartaciones.Ninguna
-            ' this requests every account.
-            loadCuentas(Nothing, apartaciones.Ninguna, 0)
+            ' apartaciones.todas requests every account; the filter value is not used.
+            loadCuentas(Nothing, apartaciones.todas, 0)
 
         Catch ex As Exception
 
@@ -226,7 +225,7 @@ Partial Public Class DepositsControl
 
     Private Sub SuspendidasToolStripButton_Click(sender As Object, e As EventArgs) Handles SuspendidasToolStripButton.Click
         Try
-            loadCuentas(estadoDeCuenta.Suspendidas, apartaciones.Todas, 0)
+            loadCuentas(estadoDeCuenta.Suspendidas, apartaciones.Estado, 0)
 
         Catch ex As Exception
 

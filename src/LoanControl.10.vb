@@ -263,6 +263,10 @@ Partial Public Class LoanControl
 
                     ' The combo text with spaces removed must equal a TipoDeActo member name.
                     ' Otherwise Enum.Parse throws and the whole start is logged and rethrown.
+                    ' With no act or mode chosen yet, the first of each (Contrato De Préstamo,
+                    ' Nuevo) is taken; CByte(-1) below would overflow.
+                    If cbxTipoActo.SelectedIndex < 0 Then cbxTipoActo.SelectedIndex = 0
+                    If cbxModoDePrestamo.SelectedIndex < 0 Then cbxModoDePrestamo.SelectedIndex = 0
                     PTent.aContract.PrestamoRow.TipoDeActo = CByte(System.Enum.Parse(GetType(TipoDeActo), cbxTipoActo.SelectedItem.ToString.Replace(" ", "")))
 
                     cargarRecursos(True, True)

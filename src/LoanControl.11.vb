@@ -320,6 +320,8 @@ Partial Public Class LoanControl
                 testigosForm.ShowDialog()
 
                 If testigosForm.operacionCancelada Then
+                    debugg.handleMessage("La operación ha sido cancelada.")
+                    Exit Sub
                 End If
 
                 testigo1 = testigosForm.curEmpleadoRow

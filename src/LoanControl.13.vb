@@ -331,8 +331,6 @@ Partial Public Class LoanControl
                             curImpuestoCuota = Decimal.Parse(CStr(PClist.GetValue(cuotasCount)))
                             impuestosGastosCobrado = Decimal.Parse(CStr(PCPagadolist.GetValue(cuotasCount)))
                             cuotasCount += 1
-                        Else
-                            ListCuotas.Items(ListViewCounting).SubItems.Add(FormatCurrency(0, oConfig.decimalPlaces))
                         End If
 
                         ' A processed gasto shows its amount plus its paid tax as collected. An

@@ -65,13 +65,11 @@ Partial Public Class LoanControl
     Private Sub saldos()
         Try
             PTent.oLoans.oLoans.oSaldos = New Saldos()
-            ' This copy is taken from the new Saldos before calcularSaldo runs, so PTent.oSaldos
-            ' does not come from the figures calculated below; move it after the call if it
-            ' should.
-            PTent.oSaldos = PTent.oLoans.oLoans.oSaldos.copySaldos()
             ' Every label below reads PTent.oLoans.oLoans.oSaldos, the same object passed here, so
             ' they depend on this call filling it in.
             PTent.oLoans.oLoans.calcularSaldo(curPrestamoRow, PTent.oLoans.oLoans.currentDate, False, True, PTent.oLoans.oLoans.oSaldos, True)
+            ' The copy is taken after calcularSaldo, so PTent.oSaldos holds the figures calculated.
+            PTent.oSaldos = PTent.oLoans.oLoans.oSaldos.copySaldos()
 
             ' This changes the culture of the whole current thread and stays in force after the
             ' method returns, affecting every later format on this thread. FormatCurrency takes

@@ -44,6 +44,7 @@ Partial Public Class LoanControl
         Try
 
             ollamada = New Seguimientos(PTent, PTent.nombreEmpresa)
+            PTent.oSeguimientos = ollamada
             ' The rows are copied through ItemArray into a new table because an ADO.NET DataRow
             ' can belong to only one table, and adding a row that already belongs to
             ' curPrestamosTable would throw.

@@ -89,8 +89,12 @@ Partial Public Class LoanControl
             Debug.debugg.debugLog(ex, True, Nothing)
         Finally
             Try
-                PTent.statusProgressBar.Visible = False
-                PTent.oSeguimientos = Nothing
+                ' While the thread runs, oSeguimientos stays attached so its actualizarEstatus
+                ' moves the bar; frmPresTent.updateStatus hides the bar at the last loan.
+                If seguimientosThread Is Nothing OrElse Not seguimientosThread.IsAlive Then
+                    PTent.statusProgressBar.Visible = False
+                    PTent.oSeguimientos = Nothing
+                End If
             Catch ex As Exception
             End Try
         End Try

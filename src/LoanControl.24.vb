@@ -52,7 +52,8 @@ Partial Public Class LoanControl
     End Sub
 
     Private Sub ListPrestamos_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListPrestamos.SelectedIndexChanged
-
+        ' Los avisos y actos del menú (selectDoc sin contrato) son del préstamo corriente de oLoans.
+        If ListPrestamos.FocusedItem IsNot Nothing AndAlso PTent IsNot Nothing Then PTent.oLoans.curPrestamoID = ListPrestamos.FocusedItem.Text
     End Sub
 
 

@@ -68,7 +68,7 @@ Partial Public Class LoanControl
     Dim refilterTable As Boolean = True
     Dim varfilter As Object = Nothing
     Dim varfilterType As apartaciones = Nothing
-    Dim varfilterTwo As Integer = 0
+    Dim varfilterTwo As Object = 0
     ''' <summary>
     ''' An upper bound of -1 declares an empty array with zero elements, not Nothing.
     ''' </summary>
@@ -561,7 +561,7 @@ Partial Public Class LoanControl
     Private Sub RefinanciadosToolStrip_Click(sender As Object, e As EventArgs) Handles RefinanciadosToolStrip.Click
         Try
             ' Each status button passes 9 as the second argument to prestamosEstatus.
-            prestamosEstatus(estadoDePrestamo.Renegociado, 9)
+            prestamosEstatus(estadoDePrestamo.Refinanciado, 9)
         Catch ex As Exception
             debugg.debugLog(ex, True, Nothing)
         End Try
@@ -593,8 +593,7 @@ Partial Public Class LoanControl
 
     Private Sub ToolStripRenegociado_Click(sender As Object, e As EventArgs) Handles ToolStripRenegociado.Click
         Try
-            ' This handler filters by estadoDePrestamo.Ejecucion.
-            prestamosEstatus(estadoDePrestamo.Ejecucion, 9)
+            prestamosEstatus(estadoDePrestamo.Renegociado, 9)
         Catch ex As Exception
             debugg.debugLog(ex, True, Nothing)
         End Try

@@ -225,7 +225,7 @@ Partial Public Class LoanControl
                     Try
                         Me.curPrestamosTable.ImportRow(NewPrestamoRow)
                     Catch ex As Exception
-                        debugg.debugLog(ex, True)
+                        debugg.debugLog(ex, False)
                     End Try
 
                     oldPrestamoRow = Me.curPrestamosTable.FindByPrestamoID(toPrestamoID)

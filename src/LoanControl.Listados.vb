@@ -17,9 +17,18 @@ Partial Public Class LoanControl
     ''' </summary>
     Friend Function condicionDeListado(tipo As apartaciones, filtro As Object, filtroDos As Object, cargados() As String) As Tuple(Of String, Object())
         Const vigentes As String = "p.Etapa = ANY(@p0)"
-        Const conCobros As String = "EXISTS (SELECT 1 FROM spAbonos a JOIN spPagosView v ON v.PagoID = a.CuotaID WHERE v.PrestamoID = p.PrestamoID AND a.FechaTransaccion "
+        Const conCobros As String = "EXISTS (SELECT 1 FROM spAbonos a JOIN spPagosView v ON v.PagoID = a.CuotaID WHERE v.PrestamoID = p.PrestamoID AND a.Estado <> 0 AND a.FechaTransaccion "
+        Const entreCargados As String = "p.PrestamoID = ANY(@p0) AND "
+        ' Lo vencido sin cobrar de cada préstamo: sus cargos sin saldar (Estado 4) ya vencidos, menos sus abonos vigentes.
+        Const montoVencido As String = "(SELECT coalesce(sum(v.Monto - coalesce(v.Descuento, 0) - coalesce((SELECT sum(a.Abono) FROM spAbonos a WHERE a.CuotaID = v.PagoID AND a.Estado <> 0), 0)), 0) " &
+                                       "FROM spPagosView v WHERE v.PrestamoID = p.PrestamoID AND v.Estado <> 4 AND v.Fecha < current_date)"
+        Const cuotasAtrasadas As String = "(SELECT count(*) FROM spCuotas c WHERE c.PrestamoID = p.PrestamoID AND c.Estado <> 4 AND c.Fecha < current_date)"
+        Const ultimaCuota As String = "(SELECT max(c.Fecha) FROM spCuotas c WHERE c.PrestamoID = p.PrestamoID)"
         Dim c As Func(Of String, Object(), Tuple(Of String, Object())) = Function(sql, valores) Tuple.Create(sql, valores)
         Select Case tipo
+            Case apartaciones.Nothing
+                ' "Mostrar todos los contratos": todos, en cualquier etapa.
+                Return c("TRUE", {})
             Case apartaciones.Todas
                 Return c("p.PrestamoID IN (SELECT PrestamoID FROM spGruposPrestamos WHERE GrupoID = @p0)", {CInt(filtro)})
             Case apartaciones.frmMuestraPrestamo
@@ -45,17 +54,22 @@ Partial Public Class LoanControl
             Case apartaciones.currentEstadosDeCobros
                 Return c(vigentes & " AND p.Estado IN (@p1, @p2)", {etapasVigentes, CShort(estadoDePrestamo.atrasado), CShort(estadoDePrestamo.incumpliendo)})
             Case apartaciones.enTermino
-                Return c(vigentes & " AND p.Estado = @p1", {etapasVigentes, CShort(estadoDePrestamo.cumpliendo)})
+                ' Término vigente: la última cuota todavía no vence.
+                Return c(vigentes & " AND " & ultimaCuota & " >= current_date", {etapasVigentes})
             Case apartaciones.Incobrables
                 Return c("p.Estado IN (@p0, @p1)", {CShort(estadoDePrestamo.Perdido), CShort(estadoDePrestamo.quebrado)})
             Case apartaciones.GarantiasEjecutadas
                 Return c("p.Estado IN (@p0, @p1, @p2)", {CShort(estadoDePrestamo.embargado), CShort(estadoDePrestamo.EnSubasta), CShort(estadoDePrestamo.retiradoPorDacionEnPago)})
-            Case apartaciones.ETAPA, apartaciones.VIGENTESCOBRADO, apartaciones.rangoDeFecha
+            Case apartaciones.ETAPA
                 Return c("p.Etapa = @p0", {CShort(filtro)})
+            Case apartaciones.VIGENTESCOBRADO, apartaciones.rangoDeFecha
+                ' Reapartar > Etapa: Activos, Inactivos o Saldados de los contratos cargados.
+                Return c(entreCargados & "p.Etapa = @p1", {cargados, CShort(filtro)})
             Case apartaciones.enlegal
                 Return c("p.Etapa = @p0", {CShort(etapaDePrestamo.Legal)})
             Case apartaciones.PRESTAMOS
-                Return c("TRUE", {})
+                ' Reapartar > Etapa > Pendientes: los cargados que siguen vigentes.
+                Return c(entreCargados & "p.Etapa = ANY(@p1)", {cargados, etapasVigentes})
             Case apartaciones.TIPODEPRESTAMO
                 Return c("p.TipoDePrestamo = @p0", {CShort(filtro)})
             Case apartaciones.Desarrollos
@@ -64,26 +78,32 @@ Partial Public Class LoanControl
                 Return c("p.Incurrimiento = @p0", {CShort(filtro)})
             Case apartaciones.PrestamoEmpleado
                 Return c(vigentes & " AND p.EmpleadoID = @p1", {etapasVigentes, CInt(filtro)})
-            Case apartaciones.PrestamosSucursal, apartaciones.sucursal
+            Case apartaciones.PrestamosSucursal
                 Return c(vigentes & " AND p.OficinaID = @p1", {etapasVigentes, CInt(filtro)})
+            Case apartaciones.sucursal
+                Return c(entreCargados & "p.OficinaID = @p1", {cargados, CInt(filtro)})
             Case apartaciones.PrestamosFrecuenciaDePagos, apartaciones.CurrentFrecuenciasDePagos
                 Return c(vigentes & " AND p.FrecuenciaDePagos = @p1", {etapasVigentes, CInt(filtro)})
             Case apartaciones.cuotas, apartaciones.currentcantidadesDeCuotas
                 Return c(vigentes & " AND p.CantidadDeCuotas = @p1", {etapasVigentes, CInt(filtro)})
-            Case apartaciones.pagos, apartaciones.currentPagos, apartaciones.montoDePrimeraCuota
+            Case apartaciones.pagos, apartaciones.currentPagos
                 Return c(vigentes & " AND p.MontoPorPagos = @p1", {etapasVigentes, Config.curConf.toDecimal(CStr(filtro))})
+            Case apartaciones.montoDePrimeraCuota
+                Return c(entreCargados & "p.MontoPorPagos = @p1", {cargados, Config.curConf.toDecimal(CStr(filtro))})
             Case apartaciones.prestado, apartaciones.currentMontosAprobado
                 Return c(vigentes & " AND p.MontoAprobado = @p1", {etapasVigentes, Config.curConf.toDecimal(CStr(filtro))})
             Case apartaciones.termino, apartaciones.currentTerminos
                 Return c(vigentes & " AND p.Termino = @p1", {etapasVigentes, Config.curConf.toDecimal(CStr(filtro))})
             Case apartaciones.fecha
-                Return c("p.Fecha::date BETWEEN @p0 AND @p1", {CDate(filtro).Date, CDate(filtroDos).Date})
+                Return c(entreCargados & "p.Fecha::date BETWEEN @p1 AND @p2", {cargados, CDate(filtro).Date, CDate(filtroDos).Date})
             Case apartaciones.fechaActivados
                 Return c("p.FechaInicioDeIncurrimiento::date BETWEEN @p0 AND @p1", {CDate(filtro).Date, CDate(filtroDos).Date})
-            Case apartaciones.filtroPorMes, apartaciones.preDesemMensual
+            Case apartaciones.filtroPorMes
                 Return c("date_trunc('month', p.Fecha) = date_trunc('month', @p0::timestamp)", {CDate(filtro)})
+            Case apartaciones.preDesemMensual
+                Return c(entreCargados & "date_trunc('month', p.Fecha) = date_trunc('month', @p1::timestamp)", {cargados, CDate(filtro)})
             Case apartaciones.preDesemAnual
-                Return c("extract(year FROM p.Fecha) = @p0", {CInt(filtro)})
+                Return c(entreCargados & "extract(year FROM p.Fecha) = @p1", {cargados, CInt(filtro)})
             Case apartaciones.cobros
                 Return c(conCobros & "::date BETWEEN @p0 AND @p1)", {CDate(filtro).Date, CDate(filtroDos).Date})
             Case apartaciones.pagosMensual
@@ -91,7 +111,13 @@ Partial Public Class LoanControl
             Case apartaciones.pagosAnual
                 Return c(conCobros & "IS NOT NULL AND extract(year FROM a.FechaTransaccion) = @p0)", {CInt(filtro)})
             Case apartaciones.PrestamosVencidos
-                Return c(vigentes & " AND EXISTS (SELECT 1 FROM spPagosView v WHERE v.PrestamoID = p.PrestamoID AND v.Estado <> @p1 AND v.Fecha < current_date)", {etapasVigentes, Procesado})
+                ' Término vencido: la última cuota ya venció y el préstamo sigue vigente.
+                Return c(vigentes & " AND " & ultimaCuota & " < current_date", {etapasVigentes})
+            Case apartaciones.Mayor
+                ' Reapartar > Cuotas Atrasadas > Mayor De... / Menor De...
+                Return c(entreCargados & cuotasAtrasadas & " > @p1", {cargados, CInt(filtro)})
+            Case apartaciones.Menor
+                Return c(entreCargados & cuotasAtrasadas & " < @p1", {cargados, CInt(filtro)})
             Case apartaciones.APARTADO_POR_GARANTE
                 Return c("p.PrestamoID = ANY(@p0) AND p.GaranteID IS NOT NULL", {cargados})
             Case apartaciones.APARTADO_SIN_PAGO
@@ -101,13 +127,15 @@ Partial Public Class LoanControl
             Case apartaciones.APARTADO_POR_MENOR_DE
                 Return c("p.PrestamoID = ANY(@p0) AND p.MontoAprobado < @p1", {cargados, Config.curConf.toDecimal(CStr(filtro))})
             Case apartaciones.APARTADO_POR_MAYOR_DE_CUOTA
-                Return c("p.PrestamoID = ANY(@p0) AND p.MontoPorPagos > @p1", {cargados, Config.curConf.toDecimal(CStr(filtro))})
-            Case apartaciones.APARTADO_POR_MENOR_DE_CUOTA
-                Return c("p.PrestamoID = ANY(@p0) AND p.MontoPorPagos < @p1", {cargados, Config.curConf.toDecimal(CStr(filtro))})
-            Case apartaciones.APARTADO_POR_MAYOR_DE_BALANCE
+                ' Los _CUOTA los pide Reapartar > Balances Corriente: lo que falta por cobrar.
                 Return c("p.PrestamoID = ANY(@p0) AND p.MontoEstimadoAlTermino - p.MontoCobrado > @p1", {cargados, Config.curConf.toDecimal(CStr(filtro))})
-            Case apartaciones.APARTADO_POR_MENOR_DE_BALANCE
+            Case apartaciones.APARTADO_POR_MENOR_DE_CUOTA
                 Return c("p.PrestamoID = ANY(@p0) AND p.MontoEstimadoAlTermino - p.MontoCobrado < @p1", {cargados, Config.curConf.toDecimal(CStr(filtro))})
+            Case apartaciones.APARTADO_POR_MAYOR_DE_BALANCE
+                ' Los _BALANCE los pide Reapartar > Monto Vencido: lo vencido sin cobrar.
+                Return c(entreCargados & montoVencido & " > @p1", {cargados, Config.curConf.toDecimal(CStr(filtro))})
+            Case apartaciones.APARTADO_POR_MENOR_DE_BALANCE
+                Return c(entreCargados & montoVencido & " < @p1", {cargados, Config.curConf.toDecimal(CStr(filtro))})
             Case Else
                 Return c(vigentes, {etapasVigentes})
         End Select
@@ -118,21 +146,29 @@ Partial Public Class LoanControl
     ''' propio hilo y los pone en ListPrestamos por Invoke.
     ''' </summary>
     Private Sub fillPrestamos()
-        fillPrestamosThread = New Thread(AddressOf cargarListado)
-        fillPrestamosThread.IsBackground = True
-        fillPrestamosThread.Start()
+        ' La condición se arma aquí, en el hilo de la ventana, con la lista tal como está.
+        Dim cargados() As String = curPrestamosTable.Select(Function(fila) fila.PrestamoID).ToArray()
+        Dim oCondicion As Tuple(Of String, Object()) = condicionDeListado(varfilterType, varfilter, varfilterTwo, cargados)
+        Dim oHilo As Thread = Nothing
+        oHilo = New Thread(Sub() cargarListado(oCondicion, oHilo))
+        oHilo.IsBackground = True
+        fillPrestamosThread = oHilo
+        oHilo.Start()
     End Sub
 
-    Private Sub cargarListado()
+    Private Sub cargarListado(oCondicion As Tuple(Of String, Object()), oHilo As Thread)
         Try
-            Dim cargados() As String = curPrestamosTable.Select(Function(fila) fila.PrestamoID).ToArray()
-            Dim oCondicion As Tuple(Of String, Object()) = condicionDeListado(varfilterType, varfilter, varfilterTwo, cargados)
             Dim oTabla As CoreDB.prestamosDS.spPrestamosDataTable = PTent.oLoans.spPrestamosTA.spPrestamosDonde(oCondicion.Item1, oCondicion.Item2)
-            Invoke(New Action(Of CoreDB.prestamosDS.spPrestamosDataTable)(AddressOf mostrarListado), oTabla)
+            Invoke(New Action(Of CoreDB.prestamosDS.spPrestamosDataTable, Thread)(AddressOf mostrarListadoDe), oTabla, oHilo)
         Catch ex As ThreadAbortException
         Catch ex As Exception
             debugg.debugLog(ex, Config.curConf.displayMessages)
         End Try
+    End Sub
+
+    ''' <summary>Pone en la lista lo que trajo un hilo sólo si es el del último filtro pedido.</summary>
+    Private Sub mostrarListadoDe(oTabla As CoreDB.prestamosDS.spPrestamosDataTable, oHilo As Thread)
+        If oHilo Is fillPrestamosThread Then mostrarListado(oTabla)
     End Sub
 
     Private Sub mostrarListado(oTabla As CoreDB.prestamosDS.spPrestamosDataTable)

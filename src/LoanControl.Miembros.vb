@@ -21,6 +21,13 @@ Partial Public Class LoanControl
                 busquedaComboBox.ComboBox.SelectedIndex = 0
             End Try
             updateCarterasBox(oCartera.retrieveCarteras(tipoDeCarteras.Menu), True)
+            ' Como al cambiar de usuario (frmPresTent.loadUser): los equipos y los contratos activos.
+            Try
+                loadTeams()
+            Catch ex As Exception
+                ' loadTeams ya lo anotó; los contratos se cargan igual.
+            End Try
+            readPrestamos()
         Catch ex As Exception
             debugg.debugLog(ex, curConf.displayMessages)
         Finally

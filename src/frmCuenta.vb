@@ -45,6 +45,9 @@ Public Class frmCuenta
 
     Private Sub frm_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Try
+            ' The term is chosen only for the account types that have one (see
+            ' cbxTipoDeCuenta_DropDownClosed) or, when editing, for an account that has one.
+            cbxPlazo.Enabled = False
             If editar Then
                 downloadCuenta()
             Else
@@ -416,12 +419,10 @@ Public Class frmCuenta
 
                         .FechaEstado = PTent.oLoans.currentDate
 
-                        ' Editing resets Estado to activa and leaves the creation dates alone. New
-                        ' accounts start as noSyncrozida, with both dates set to the chosen
-                        ' opening date.
-                        If editar Then
-                            .Estado = EstadoDeCuenta.activa
-                        Else
+                        ' Editing keeps Estado (a frozen, suspended or voided account comes back only
+                        ' through Reactivar) and leaves the creation dates alone. New accounts start
+                        ' as noSyncrozida, with both dates set to the chosen opening date.
+                        If Not editar Then
                             .Estado = EstadoDeCuenta.noSyncrozida
                             .UltimoIncurrimiento = fechaDeApertura
                             .FechaCreada = fechaDeApertura
@@ -477,9 +478,9 @@ Public Class frmCuenta
 
                     PTent.oLoans.spCuentasTA.Update(PTent.oLoans.spCuentaRow)
 
-                    ' This runs for every account type. CuentaIDparaDevengarIntereses takes the
-                    ' link label's text as it stands, so the label must hold the account ID when
-                    ' one is chosen.
+                    ' Only a certificate of deposit (type 3) whose interest account was chosen
+                    ' writes CuentaIDparaDevengarIntereses, taken from the link label's text.
+                    If cbxTipoDeCuenta.SelectedIndex = 3 And lnkCuentaAsociada.Text <> "Cuenta Asociada" Then
                     PTent.oLoans.spCuentasCertificadoDepositosTable = PTent.oLoans.spCuentasCertificadoDepositosTA.spCertificadoDeDepositosCuentaID(cuentaID)
                     Dim newRow As Boolean = False
                     ' An existing certificate row for this account is reused. Otherwise a new one
@@ -502,6 +503,7 @@ Public Class frmCuenta
                     If newRow Then PTent.oLoans.spCuentasCertificadoDepositosTable.AddspCuentasCertificadoDepositosRow(spCuentasCertificadoDepositoRow)
 
                     PTent.oLoans.spCuentasCertificadoDepositosTA.Update(spCuentasCertificadoDepositoRow)
+                    End If
 
 
                     If editar Then
@@ -520,14 +522,15 @@ Public Class frmCuenta
 
         Catch ex As Exception
             Me.ControlBox = True
+            cmdCrearCuenta.Enabled = True
             debugLog(ex, displayMessages)
         End Try
     End Sub
 
     ''' <summary>
     ''' Index 6 ("Cuenta de Cargos") turns on the term, forces frequency index 9 ("Anual") and locks
-    ''' the rate at 0. Index 3 ("Certificado De Depósito") is the only type that enables the
-    ''' linked-account link.
+    ''' the rate at 0. Any other type unlocks them, and only index 3 ("Certificado De Depósito") has
+    ''' a term. Index 3 is the only type that enables the linked-account link.
     ''' </summary>
     Private Sub cbxTipoDeCuenta_DropDownClosed(sender As Object, e As System.EventArgs) Handles cbxTipoDeCuenta.DropDownClosed
         Try
@@ -537,6 +540,11 @@ Public Class frmCuenta
                 cbxFrecuencia.Enabled = False
                 Me.txtTasa.Enabled = False
                 Me.txtTasa.Text = 0
+            Else
+                ' Only a certificate of deposit has a term besides the Cuenta de Cargos.
+                cbxPlazo.Enabled = cbxTipoDeCuenta.SelectedIndex = 3
+                cbxFrecuencia.Enabled = True
+                Me.txtTasa.Enabled = True
             End If
             Me.lnkCuentaAsociada.Enabled = cbxTipoDeCuenta.SelectedIndex = 3
         Catch ex As Exception

@@ -25,10 +25,10 @@ Partial Public Class frmLogin
         End Try
     End Sub
 
-    ''' <summary>Registra el error y le muestra al usuario su primera línea.</summary>
+    ''' <summary>Registra el error y le muestra al usuario su primera línea en la barra de estado.</summary>
     Private Sub handleException(texto As String)
         debugg.handleMessage(texto, Me.Text, False, True)
-        MessageBox.Show(texto.Split(New String() {vbCrLf, vbLf}, StringSplitOptions.None)(0), curConf.curPresTentType.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        lblStatus.Text = texto.Split(New String() {vbCrLf, vbLf}, StringSplitOptions.None)(0)
     End Sub
 
     ''' <summary>Carga la base de datos de la empresa elegida (curConf.softwareRegRoot).</summary>
@@ -73,7 +73,12 @@ Partial Public Class frmLogin
             debugg.handleMessage("Favor ingresar su usuario y su clave.")
             Exit Sub
         End If
-        If IsNothing(oDataBase) OrElse IsNothing(oDataBase.oConfig.InstalacionID) Then loadConnections()
+        ' Las credenciales de la base de datos (F10, Servidor IP) pudieron cambiar desde la carga.
+        If IsNothing(oDataBase) OrElse IsNothing(oDataBase.oConfig.InstalacionID) OrElse oDataBase.spUsuariosTA.ConnectionString <> CoreDB.DataBase.cadenaDeConexion() Then loadConnections()
+        If IsNothing(oDataBase.oConfig.InstalacionID) Then
+            debugg.handleMessage("No se encontró la empresa " & oDataBase.retrieveDataBase & " en el servidor " & curConf.servidorDB & ".")
+            Exit Sub
+        End If
         Dim oUsuarios As CoreDB.PresTentDS.spUsuariosDataTable = oDataBase.spUsuariosTA.spUsuario(txtUserName.Text.Trim)
         If oUsuarios.Count = 0 OrElse oUsuarios(0).Clave <> txtPassWord.Text Then
             txtPassWord.Clear()
@@ -93,8 +98,16 @@ Partial Public Class frmLogin
         PTent.nextSplash = nextSplash
         PTent.oLoans = New ProBase.loanDocuments
         PTent.prepararPartes()
+        ' Encapsular: la ventana principal dentro de un marco MDI.
+        If curConf.encapsular Then
+            PTentEncap = New frmPrestentMDI
+            PTent.MdiParent = PTentEncap
+            PTentEncap.Show()
+        End If
+        curConf.estaEncapsulado = curConf.encapsular
         PTent.Show()
         Me.Hide()
+        tmrAutoClose.Start()
     End Sub
 
 End Class

@@ -567,7 +567,7 @@ Partial Public Class frmPresTent
                             '19
                             DatosToolStripMenuItem.Enabled = True
 
-                        Case accesoMultisucursal
+                        Case Funciones.accesoMultisucursal
 
                             accesoMultisucursal = True
                         Case Funciones.importarDatos

@@ -217,8 +217,8 @@ Partial Public Class frmPresTent
                 Config.curConf.PresTentVersion = Application.ProductVersion
             End If
         Catch ex As Exception
-            End
             Debug.debugg.debugLog(ex, Config.curConf.displayMessages, Nothing)
+            End
         End Try
         Try
             ' Disabling the timer first means that re-enabling it starts its interval from zero.

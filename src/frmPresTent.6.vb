@@ -73,6 +73,8 @@ Partial Public Class frmPresTent
                     ' Any answer other than Yes leaves the cartera and its loan references in
                     ' place.
                     If confirm = MsgBoxResult.Yes Then
+                        ' The name is read before the reload below resets the box's selection.
+                        Dim carteraBorrada As String = Me.ToolStriBorrarGrupoBox.ComboBox.SelectedItem.ToString
                         ManageLoan.oCartera.removeCartera(oConfig.curEmpleadoID, Me.ToolStriBorrarGrupoBox.ComboBox.SelectedItem.carteraIndex)
 
                         ' Reloaded after the removal, using the same Menu type the carteras are
@@ -80,7 +82,7 @@ Partial Public Class frmPresTent
                         ManageLoan.updateCarterasBox(ManageLoan.oCartera.retrieveCarteras(tipoDeCarteras.Menu), True)
 
                         statusText.Text = "La cartera """ &
-                            Me.ToolStriBorrarGrupoBox.ComboBox.SelectedItem.ToString _
+                            carteraBorrada _
                             & """ ha sido borrada satisfactoriamente."
                     End If
                 Else
@@ -105,6 +107,7 @@ Partial Public Class frmPresTent
                 ' SelectedItem is read late-bound; its grupoRow is the DataRow edited and saved
                 ' below.
                 currentGrupo = Me.ToolStripRenombrarBox.ComboBox.SelectedItem.grupoRow
+                Dim nombreAnterior As String = currentGrupo.Grupo
 
                 ' Editing the row in place marks it Modified, which is what makes the TableAdapter
                 ' Update below write it back.
@@ -114,7 +117,7 @@ Partial Public Class frmPresTent
 
                 ManageLoan.updateCarterasBox(ManageLoan.oCartera.retrieveCarteras(tipoDeCarteras.Menu), True)
 
-                statusText.Text = "La cartera """ & Me.ToolStripRenombrarBox.ComboBox.SelectedItem.ToString &
+                statusText.Text = "La cartera """ & nombreAnterior &
                     """ ha sido renambrada a " & ToolStripRenombrarTxt.TextBox.Text & " satisfactoriamente."
             Else
                 ' Thrown so the Catch below logs it the same way as a database failure.
@@ -130,7 +133,7 @@ Partial Public Class frmPresTent
     ''' receipt's loan. It then records in parameter 76 that the backfill ran, so later ticks only
     ''' read that parameter.
     ''' </summary>
-    Private Sub tmrFileManager_Tick(sender As System.Object, e As System.EventArgs)
+    Private Sub tmrFileManager_Tick(sender As System.Object, e As System.EventArgs) Handles tmrFileManager.Tick
         Dim actualizado As Boolean = False
         Try
 

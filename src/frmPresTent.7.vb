@@ -690,11 +690,9 @@ Partial Public Class frmPresTent
             oModoDeGestion.Owner = Me
             oModoDeGestion.ShowDialog()
 
-            ' The thread starts only after ShowDialog returns, so ImplementarAutorizaciones runs
-            ' once the mode dialog is closed, and it runs off the UI thread. Any form control it
-            ' touches must go through Invoke. Each click starts a new thread.
-            ImplementarAutorizacionesThread = New Thread(AddressOf ImplementarAutorizaciones)
-            ImplementarAutorizacionesThread.Start()
+            ' ImplementarAutorizaciones runs once the mode dialog is closed, on the UI thread,
+            ' because it sets Enabled and Visible on the form's controls.
+            ImplementarAutorizaciones()
 
         Catch ex As Exception
             ' curConf.developingMachine is passed along with the exception to debugLog.

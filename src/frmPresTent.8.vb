@@ -33,7 +33,7 @@ Partial Public Class frmPresTent
 
 #Region "Reportes"
 
-    Public Sub reporteDesgloseDeCobrosExcel()
+    Public Sub reporteDesgloseDeCobrosExcel() Handles DesgloseExcelToolStripMenuItem.Click
         Try
             Dim fechaDesde As Date = oLoans.currentDate.Date
             Dim fechaHasta As Date = oLoans.currentDate.Date

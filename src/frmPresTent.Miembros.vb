@@ -160,6 +160,8 @@ Partial Public Class frmPresTent
     ''' </summary>
     Friend Sub prepararPartes()
         oDataBase = oLogin.oDataBase
+        ' En el primer inicio la ventana de acceso no mostró la pantalla de bienvenida; Info de Sistema toma su logo.
+        If nextSplash Is Nothing Then nextSplash = New SplashScreen
         If oLoans Is Nothing Then oLoans = New ProBase.loanDocuments
         oPlanControl = New PlanControl(oLoans)
         aContract = New loanBase.unContrato(oLoans.coreDataCopy())
@@ -173,10 +175,20 @@ Partial Public Class frmPresTent
         oContabilidadControl.oLoans = oLoans
         oInicioControl.oLoans = oLoans
         oInicioControl.oConfig = oConfig
+        unirInicio()
+        cargarDiasFestivos()
+        backupMinutes = Config.curConf.minutosDeRespaldo
+        folderForLocalBackup = Config.curConf.carpetaDeRespaldoLocal
         oLoans.empleadoAutorizaciones = oConfig.curEmpleadoID
         ImplementarAutorizaciones()
         progLoaded = True
         topTitle()
+        ' Los relojes de la ventana: el arreglo de recibos, la lista de préstamos, las alertas y los respaldos.
+        components.Add(tmrFileManager)
+        tmrFileManager.Enabled = True
+        ldrTimer.Enabled = True
+        tmrMessages.Enabled = True
+        tmrBackup.Enabled = True
     End Sub
 
 

@@ -171,8 +171,10 @@ Partial Public Class LoanControl
                             ' The search type picks the view to open: instalments, loan or account
                             ' statement. Any other type opens nothing.
                             Select Case oTipoDeBusqueda
-                                Case tipoDeBusqueda.porClienteID
+                                Case tipoDeBusqueda.porClienteID, tipoDeBusqueda.Cliente
                                     downloadPrestamos(row.ClienteID, apartaciones.frmCuotas, 0, True)
+                                Case tipoDeBusqueda.Codeudor, tipoDeBusqueda.Codeudor2do
+                                    downloadPrestamos(row.ClienteID, apartaciones.pasadas, 0, True)
                                 Case tipoDeBusqueda.porPrestamoID
                                     downloadPrestamos(row.ClienteID, apartaciones.frmMuestraPrestamo, 0, True)
                                 Case tipoDeBusqueda.porTitulo
@@ -198,8 +200,10 @@ Partial Public Class LoanControl
                             ' Closing without a choice opens no view.
                             If mFrmItemList.SelectedItem Then
                                 Select Case oTipoDeBusqueda
-                                    Case tipoDeBusqueda.porClienteID
+                                    Case tipoDeBusqueda.porClienteID, tipoDeBusqueda.Cliente
                                         downloadPrestamos(mFrmItemList.curClienteRow.ClienteID, apartaciones.frmCuotas, 0, True)
+                                    Case tipoDeBusqueda.Codeudor, tipoDeBusqueda.Codeudor2do
+                                        downloadPrestamos(mFrmItemList.curClienteRow.ClienteID, apartaciones.pasadas, 0, True)
                                     Case tipoDeBusqueda.porPrestamoID
                                         downloadPrestamos(mFrmItemList.curClienteRow.ClienteID, apartaciones.frmMuestraPrestamo, 0, True)
                                     Case tipoDeBusqueda.porTitulo

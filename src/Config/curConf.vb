@@ -485,7 +485,7 @@ Namespace Global.Config
 
         Public Shared Property curMoneda As String
             Get
-                Return CStr(leerValor("curMoneda", Globalization.CultureInfo.CurrentCulture.Name))
+                Return CStr(leerValor("curMoneda", culturaPredeterminada))
             End Get
             Set(value As String)
                 guardarValor("curMoneda", value)
@@ -621,6 +621,80 @@ Namespace Global.Config
 #End Region
 
 #Region "Servidor de datos"
+        Public Shared Property minutosDeRespaldo As Integer
+            Get
+                Return CInt(leerValor("minutosDeRespaldo", 0))
+            End Get
+            Set(value As Integer)
+                guardarValor("minutosDeRespaldo", value)
+            End Set
+        End Property
+
+        Public Shared Property carpetaDeRespaldoLocal As String
+            Get
+                Return CStr(leerValor("carpetaDeRespaldoLocal", ""))
+            End Get
+            Set(value As String)
+                guardarValor("carpetaDeRespaldoLocal", value)
+            End Set
+        End Property
+
+        Public Shared Property carpetaDeImpresiones As String
+            Get
+                Return CStr(leerValor("carpetaDeImpresiones", IO.Path.Combine(IO.Path.GetTempPath(), "Impresiones")))
+            End Get
+            Set(value As String)
+                guardarValor("carpetaDeImpresiones", value)
+            End Set
+        End Property
+
+
+        Public Shared Property servidorFTP As String
+            Get
+                Return CStr(leerValor("servidorFTP", "127.0.0.1"))
+            End Get
+            Set(value As String)
+                guardarValor("servidorFTP", value)
+            End Set
+        End Property
+
+        Public Shared Property puertoFTP As Integer
+            Get
+                Return CInt(leerValor("puertoFTP", 21))
+            End Get
+            Set(value As Integer)
+                guardarValor("puertoFTP", value)
+            End Set
+        End Property
+
+        Public Shared Property usuarioFTP As String
+            Get
+                Return CStr(leerValor("usuarioFTP", "anonymous"))
+            End Get
+            Set(value As String)
+                guardarValor("usuarioFTP", value)
+            End Set
+        End Property
+
+        Public Shared Property claveFTP As String
+            Get
+                Return CStr(leerValor("claveFTP", ""))
+            End Get
+            Set(value As String)
+                guardarValor("claveFTP", value)
+            End Set
+        End Property
+
+        Public Shared Property carpetaFTP As String
+            Get
+                Return CStr(leerValor("carpetaFTP", "/respaldos"))
+            End Get
+            Set(value As String)
+                guardarValor("carpetaFTP", value)
+            End Set
+        End Property
+
+
         Public Shared Property outboxDir As String
             Get
                 Return CStr(leerValor("outboxDir", IO.Path.Combine(dataDir, "Salida")))
@@ -801,9 +875,21 @@ Namespace Global.Config
 
         ''' <summary>La cultura de la moneda guardada; sin valor, la del sistema.</summary>
         Public Shared Function getCultureInfo(cultura As Object) As String
-            If cultura Is Nothing OrElse CStr(cultura) = "" Then Return Globalization.CultureInfo.CurrentCulture.Name
+            If cultura Is Nothing OrElse CStr(cultura) = "" Then Return culturaPredeterminada
+            Select Case CStr(cultura).Trim.ToLower
+                Case "usa", "estados unidos" : Return "es-US"
+                Case "españa" : Return "es-ES"
+                Case "república dominicana", "republica dominicana" : Return "es-DO"
+            End Select
             Return Globalization.CultureInfo.GetCultureInfo(CStr(cultura)).Name
         End Function
+
+        ''' <summary>La cultura del sistema; sin una (la invariante), la dominicana.</summary>
+        Public Shared ReadOnly Property culturaPredeterminada As String
+            Get
+                Return If(Globalization.CultureInfo.CurrentCulture.Name = "", "es-DO", Globalization.CultureInfo.CurrentCulture.Name)
+            End Get
+        End Property
 
         ''' <summary>La moneda de una cultura: 0 el código ISO, 1 el nombre en inglés, 2 el nombre local.</summary>
         Public Shared Function getMonedaFromCultureInfo(cultura As String, formato As Integer) As String

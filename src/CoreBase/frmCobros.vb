@@ -127,7 +127,7 @@ Namespace Global.CoreBase
             ListCargos.BeginUpdate()
             ListCargos.Items.Clear()
             For Each oCargo In curCargos
-                Dim oItem As New ListViewItem([Enum].GetName(GetType(TipoDeCobro), CInt(oCargo.TipoDeCuota)))
+                Dim oItem As New ListViewItem(ProBase.loanDocuments.nombreDeCargo(oCargo.TipoDeCuota))
                 oItem.SubItems.Add(CStr(oCargo.Numero))
                 oItem.SubItems.Add(oCargo.Fecha.ToShortDateString)
                 oItem.SubItems.Add(FormatCurrency(oCargo.Pendiente))
@@ -177,6 +177,8 @@ Namespace Global.CoreBase
                 txtMonto.Text = ""
                 txtDescuento.Text = "0"
                 cargarCargos()
+                ' Las cuotas y los saldos de la pestaña de préstamos muestran el cobro.
+                PTent.ManageLoan.refrescarCuotas(curPrestamoRow.PrestamoID)
             Catch ex As ArgumentException
                 debugg.handleMessage(ex.Message)
             Catch ex As Exception

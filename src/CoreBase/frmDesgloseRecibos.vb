@@ -117,7 +117,7 @@ Namespace Global.CoreBase
             For Each oAbono In oLoans.spAbonosTA.spAbonosRecibo(reciboID)
                 Dim oPago As prestamosDS.spPagosViewRow = curPagosTable.FindByPagoID(oAbono.CuotaID)
                 Dim tipo As Integer = If(oPago Is Nothing, oAbono.TipoDeAbono, oPago.TipoDeCuota)
-                Dim oItem As New ListViewItem(Config.curConf.toPhrase([Enum].GetName(GetType(TipoDeCobro), tipo)))
+                Dim oItem As New ListViewItem(nombreDeCargo(tipo))
                 oItem.SubItems.Add(If(oPago Is Nothing, "", CStr(oPago.Numero)))
                 oItem.SubItems.Add(If(oPago Is Nothing, "", oPago.Fecha.ToShortDateString))
                 oItem.SubItems.Add(FormatCurrency(oAbono.Abono))
@@ -127,6 +127,19 @@ Namespace Global.CoreBase
             Next
             ListAbonos.EndUpdate()
         End Sub
+
+        ''' <summary>El nombre del tipo de cargo (TipoDeCobro tiene nombres repetidos por valor: Moras = Cuota, interesVencido = Mora).</summary>
+        Private Shared Function nombreDeCargo(tipo As Integer) As String
+            Select Case tipo
+                Case TipoDeCobro.Cuota, TipoDeCobro.abonoDeCuotas : Return "Cuota"
+                Case TipoDeCobro.Mora : Return "Mora"
+                Case TipoDeCobro.Gasto : Return "Gasto/Cargo"
+                Case TipoDeCobro.Impuestos : Return "Impuesto"
+                Case TipoDeCobro.OtroCobro : Return "Otro cobro"
+                Case TipoDeCobro.Seguro : Return "Seguro"
+                Case Else : Return "Cargo"
+            End Select
+        End Function
 
         Private Function reciboElegido() As cobrosDS.spRecibosRow
             If ListRecibos.SelectedItems.Count = 0 Then

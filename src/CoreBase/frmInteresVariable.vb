@@ -5,9 +5,9 @@ Imports Debug
 Namespace Global.CoreBase
 
     ''' <summary>
-    ''' Los ciclos de intereses de un préstamo: la tasa mensual de cada cuota sobre su capital
-    ''' pendiente, agrupada en ciclos de igual tasa; con permitirCambios pone otra tasa a un tramo
-    ''' de cuotas pendientes.
+    ''' Los ciclos de intereses de un préstamo: la tasa mensual de cada cuota sobre la base de su
+    ''' interés, agrupada en ciclos de igual tasa; con permitirCambios pone otra tasa a un tramo de
+    ''' cuotas pendientes.
     ''' </summary>
     Public Class frmInteresVariable
         Inherits System.Windows.Forms.Form
@@ -22,8 +22,12 @@ Namespace Global.CoreBase
         Private curCuotasTable As prestamosDS.spCuotasDataTable
         ''' <summary>True desde la lista de préstamos: se puede cambiar la tasa; False (pantalla del contrato): sólo se ven los ciclos.</summary>
         Private permitirCambios As Boolean
-        ''' <summary>El capital pendiente antes de cada cuota (por CuotaID).</summary>
-        Private oCapitalAntes As New Dictionary(Of Long, Decimal)
+        ''' <summary>
+        ''' La base del interés de cada cuota (por CuotaID): lo que da la fórmula del préstamo
+        ''' (calcularCuotas) con la tasa del contrato, dividido por esa tasa; sin ella, el capital
+        ''' pendiente antes de la cuota.
+        ''' </summary>
+        Private oBase As New Dictionary(Of Long, Decimal)
         ''' <summary>Las cuotas con abonos vigentes (no se recalculan).</summary>
         Private oConAbonos As New HashSet(Of Long)
 
@@ -60,7 +64,7 @@ Namespace Global.CoreBase
             ListCuotas.FullRowSelect = True
             ListCuotas.Columns.Add("Cuota", 45)
             ListCuotas.Columns.Add("Vence", 75)
-            ListCuotas.Columns.Add("Capital pend.", 85, HorizontalAlignment.Right)
+            ListCuotas.Columns.Add("Base", 85, HorizontalAlignment.Right)
             ListCuotas.Columns.Add("Capital", 70, HorizontalAlignment.Right)
             ListCuotas.Columns.Add("Interés", 70, HorizontalAlignment.Right)
             ListCuotas.Columns.Add("Tasa %", 55, HorizontalAlignment.Right)
@@ -102,17 +106,17 @@ Namespace Global.CoreBase
             Return oCuota.Estado <> ProBase.loanDocuments.cargoDesactivado And oCuota.Estado <> ProBase.loanDocuments.cargoEliminado
         End Function
 
-        ''' <summary>La tasa mensual (%) del interés de la cuota sobre su capital pendiente.</summary>
+        ''' <summary>La tasa mensual (%) del interés de la cuota sobre su base.</summary>
         Private Function tasaDe(oCuota As prestamosDS.spCuotasRow) As Decimal
-            Dim capital As Decimal = oCapitalAntes(oCuota.CuotaID)
+            Dim capital As Decimal = oBase(oCuota.CuotaID)
             Dim fraccion As Decimal = fraccionDeMes()
             If capital <= 0 Or fraccion <= 0 Then Return 0D
             Return Math.Round(oCuota.Interes / capital / fraccion * 100D, 2)
         End Function
 
         ''' <summary>
-        ''' Lee el préstamo y sus cuotas activas; el capital pendiente antes de una cuota es el
-        ''' capital de ella y de las que la siguen.
+        ''' Lee el préstamo y sus cuotas activas con la base del interés de cada una (oBase); el
+        ''' capital pendiente antes de una cuota es el capital de ella y de las que la siguen.
         ''' </summary>
         Private Sub cargarCuotas()
             Try
@@ -131,10 +135,13 @@ Namespace Global.CoreBase
                     oConAbonos.Add(oAbono.CuotaID)
                 Next
                 Dim oActivas = curCuotasTable.Where(Function(c) esActiva(c)).OrderBy(Function(c) c.Numero).ToList()
-                oCapitalAntes.Clear()
+                oBase.Clear()
+                Dim tasaDelContrato As Decimal = curPrestamoRow.Interes / 100D * fraccionDeMes()
+                Dim oCalculo As prestamosDS.spCuotasDataTable = If(tasaDelContrato > 0, oPrestamos.calcularCuotas(curPrestamoRow), Nothing)
                 Dim restante As Decimal = oActivas.Sum(Function(c) c.Principal)
                 For Each oCuota In oActivas
-                    oCapitalAntes(oCuota.CuotaID) = restante
+                    Dim oFormula As prestamosDS.spCuotasRow = If(oCalculo Is Nothing, Nothing, oCalculo.FirstOrDefault(Function(c) c.Numero = oCuota.Numero))
+                    oBase(oCuota.CuotaID) = If(oFormula Is Nothing, restante, Math.Round(oFormula.Interes / tasaDelContrato, 2))
                     restante -= oCuota.Principal
                 Next
 
@@ -146,7 +153,7 @@ Namespace Global.CoreBase
                     Dim tasa As Decimal = tasaDe(oCuota)
                     Dim oItem As New ListViewItem(CStr(oCuota.Numero))
                     oItem.SubItems.Add(oCuota.Fecha.ToShortDateString)
-                    oItem.SubItems.Add(FormatCurrency(oCapitalAntes(oCuota.CuotaID)))
+                    oItem.SubItems.Add(FormatCurrency(oBase(oCuota.CuotaID)))
                     oItem.SubItems.Add(FormatCurrency(oCuota.Principal))
                     oItem.SubItems.Add(FormatCurrency(oCuota.Interes))
                     oItem.SubItems.Add(tasa.ToString("0.00"))
@@ -184,7 +191,7 @@ Namespace Global.CoreBase
 
         ''' <summary>
         ''' Pone la tasa mensual escrita a las cuotas pendientes y sin abonos del tramo: su interés
-        ''' pasa a ser la tasa sobre su capital pendiente y su monto, capital más interés. El
+        ''' pasa a ser la tasa sobre su base (oBase) y su monto, capital más interés. El
         ''' capital de cada cuota no cambia. Guarda, anota el cambio y pone al día los balances.
         ''' </summary>
         Private Sub btnAplicar_Click(sender As Object, e As EventArgs) Handles btnAplicar.Click
@@ -205,7 +212,7 @@ Namespace Global.CoreBase
                         omitidas += 1
                         Continue For
                     End If
-                    oCuota.Interes = Math.Round(oCapitalAntes(oCuota.CuotaID) * tasa / 100D * fraccion, Config.curConf.decimalPlaces)
+                    oCuota.Interes = Math.Round(oBase(oCuota.CuotaID) * tasa / 100D * fraccion, Config.curConf.decimalPlaces)
                     oCuota.Monto = oCuota.Principal + oCuota.Interes
                     cambiadas += 1
                 Next

@@ -25,7 +25,7 @@ Namespace Global.CoreBase
             lblTamano.SetBounds(10, 14, 60, 20)
             nudTamano.Minimum = 6
             nudTamano.Maximum = 24
-            nudTamano.Value = CDec(Math.Min(24, Math.Max(6, Math.Round(Me.Font.Size))))
+            nudTamano.Value = CDec(Math.Min(24, Math.Max(6, Math.Round(curConf.presTentWindowsSize))))
             nudTamano.SetBounds(74, 12, 60, 22)
             lblMuestra.Text = "Préstamos y cuentas"
             lblMuestra.SetBounds(10, 44, 260, 40)

@@ -72,7 +72,7 @@ Namespace Global.CoreDB
         ''' </summary>
         Public Shared ReadOnly Property schemaFile As String
             Get
-                Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "CoreDB", "schema.sql")
+                Return Path.Combine(Path.GetDirectoryName(GetType(DataBase).Assembly.Location), "CoreDB", "schema.sql")
             End Get
         End Property
 

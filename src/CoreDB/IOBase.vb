@@ -10,7 +10,7 @@ Namespace Global.CoreDB
         ''' </summary>
         Public Shared ReadOnly Property templateDir As String
             Get
-                Return IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Plantillas")
+                Return IO.Path.Combine(IO.Path.GetDirectoryName(GetType(IOBase).Assembly.Location), "Plantillas")
             End Get
         End Property
 

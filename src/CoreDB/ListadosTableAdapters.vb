@@ -12,7 +12,7 @@ Namespace Global.CoreDB.prestamosDSTableAdapters
         ''' con oficinaID 0): todos, o sólo los vencidos. Devuelve el monto y la cantidad de préstamos.
         ''' </summary>
         Public Function spBalancePendiente(etapas() As Short, pagado As Short, soloVencidos As Boolean, oficinaID As Integer) As DataTable
-            Return llenar(New DataTable, "SELECT coalesce(sum(v.Monto - v.Descuento - coalesce(a.Abonado, 0)), 0) AS Balance, count(DISTINCT p.PrestamoID) AS Prestamos " &
+            Return llenar(New DataTable, "SELECT coalesce(sum(v.Monto - coalesce(v.Descuento, 0) - coalesce(a.Abonado, 0)), 0) AS Balance, count(DISTINCT p.PrestamoID) AS Prestamos " &
                           "FROM spPagosView v JOIN spPrestamos p ON p.PrestamoID = v.PrestamoID " &
                           "LEFT JOIN (SELECT CuotaID, sum(Abono) AS Abonado FROM spAbonos WHERE Estado <> 0 GROUP BY CuotaID) a ON a.CuotaID = v.PagoID " &
                           "WHERE p.Etapa = ANY(@p0) AND v.Estado <> @p1 AND (NOT @p2 OR v.Fecha < current_date) AND (@p3 = 0 OR p.OficinaID = @p3)",

@@ -57,6 +57,11 @@ Namespace Global.CoreDB.PresTentDSTableAdapters
             Return llenar(New PresTentDS.spUsuariosDataTable, "SELECT * FROM spUsuarios WHERE lower(Usuario) = lower(@p0)", usuario)
         End Function
 
+        ''' <summary>Los usuarios registrados con ese correo.</summary>
+        Public Function spUsuariosCorreo(correo As String) As PresTentDS.spUsuariosDataTable
+            Return llenar(New PresTentDS.spUsuariosDataTable, "SELECT * FROM spUsuarios WHERE lower(Correo) = lower(@p0)", correo)
+        End Function
+
         Public Function Insert(usuario As String, clave As String, empleadoID As Integer, correo As String) As Integer
             Return ejecutar("INSERT INTO spUsuarios (Usuario, Clave, EmpleadoID, Correo) VALUES (@p0, @p1, @p2, @p3)", usuario, clave, empleadoID, correo)
         End Function

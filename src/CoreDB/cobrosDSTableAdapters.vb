@@ -9,13 +9,13 @@ Namespace Global.CoreDB.cobrosDSTableAdapters
         ''' de abono dados (los llamadores repiten un código cuando piden menos de tres).
         ''' </summary>
         Public Function spAbonosCuotaIDMonto(cuotaID As Long, tipoDeMovimiento As Short, tipo1 As Short, tipo2 As Short, tipo3 As Short) As Decimal
-            Return CDec(escalar("SELECT coalesce(sum(Abono), 0) FROM spAbonos WHERE CuotaID = @p0 AND TipoDeMovimiento = @p1 " &
+            Return CDec(escalar("SELECT coalesce(sum(Abono), 0) FROM spAbonos WHERE CuotaID = @p0 AND Estado = 1 AND TipoDeMovimiento = @p1 " &
                                 "AND TipoDeAbono IN (@p2, @p3, @p4)", cuotaID, tipoDeMovimiento, tipo1, tipo2, tipo3))
         End Function
 
         ''' <summary>Lo abonado a un gasto; la misma suma que spAbonosCuotaIDMonto.</summary>
         Public Function spAbonadoCuotaID(cuotaID As Long, tipoDeMovimiento As Short, tipo1 As Short, tipo2 As Short, tipo3 As Short) As Decimal
-            Return CDec(escalar("SELECT coalesce(sum(Abono), 0) FROM spAbonos WHERE CuotaID = @p0 AND TipoDeMovimiento = @p1 " &
+            Return CDec(escalar("SELECT coalesce(sum(Abono), 0) FROM spAbonos WHERE CuotaID = @p0 AND Estado = 1 AND TipoDeMovimiento = @p1 " &
                                 "AND TipoDeAbono IN (@p2, @p3, @p4)", cuotaID, tipoDeMovimiento, tipo1, tipo2, tipo3))
         End Function
 

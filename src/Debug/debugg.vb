@@ -16,6 +16,19 @@ Namespace Global.Debug
             End Get
         End Property
 
+        ''' <summary>
+        ''' Registro de depuración (frmEnableDebug, "Participar en mejorar"): con él activo, los mensajes
+        ''' que se le muestran al usuario también quedan en el registro. Se guarda en la llave de la empresa.
+        ''' </summary>
+        Public Property depuracionActiva As Boolean
+            Get
+                Return CBool(Config.curConf.leerValor("depuracionActiva", False))
+            End Get
+            Set(value As Boolean)
+                Config.curConf.guardarValor("depuracionActiva", value)
+            End Set
+        End Property
+
         Private Sub escribir(texto As String)
             Try
                 Directory.CreateDirectory(Config.curConf.dataDir)
@@ -36,6 +49,7 @@ Namespace Global.Debug
         End Sub
 
         Public Sub handleMessage(mensaje As String)
+            If depuracionActiva Then escribir(mensaje)
             MessageBox.Show(mensaje, Application.ProductName)
         End Sub
 
@@ -44,7 +58,7 @@ Namespace Global.Debug
         End Sub
 
         Public Sub handleMessage(mensaje As String, titulo As String, Optional mostrar As Boolean = True, Optional registrar As Boolean = False)
-            If registrar Then escribir(titulo & ": " & mensaje)
+            If registrar Or depuracionActiva Then escribir(titulo & ": " & mensaje)
             If mostrar Then MessageBox.Show(mensaje, titulo)
         End Sub
 

@@ -453,7 +453,7 @@ Namespace Global.ProBase
             If costo > 0 Then costosLegales(prestamoRow.PrestamoID, costo, fecha, 0)
             prestamoRow.Estado = estadoDePrestamo.embargado
             prestamoRow.EstadoModificado = fecha
-            spPrestamosTA.Update(prestamoRow)
+            guardarPrestamoAlDia(prestamoRow)
             guardarAnotaciones("Embargo confirmado el " & fecha.ToShortDateString & " con un costo de " & FormatCurrency(costo) & ".",
                                prestamoRow.PrestamoID, 0, prestamoRow.ClienteID, currentTime, False, tipoDeSeguimientos.Prestamo, False, Nothing, empleadoID, True)
         End Sub
@@ -769,7 +769,7 @@ Namespace Global.ProBase
                 Next
                 spCuotasTA.Update(oCuotas)
                 oPrestamo.excluirDiasFestivos = True
-                spPrestamosTA.Update(oPrestamo)
+                guardarPrestamoAlDia(oPrestamo)
                 procesados += 1
             Next
             Return procesados
@@ -791,8 +791,33 @@ Namespace Global.ProBase
                 prestamoRow.Etapa = etapaDePrestamo.Saldado
                 prestamoRow.FechaSaldado = fecha
             End If
+            guardarPrestamoAlDia(prestamoRow)
+        End Sub
+
+        ''' <summary>
+        ''' Guarda la fila del préstamo aunque otra copia de la misma fila (la de la lista de
+        ''' préstamos, la que lee prestamoDe) lo haya guardado antes: las columnas que esta fila
+        ''' cambió se escriben sobre lo que tiene la base de datos, y las demás toman su valor de ella.
+        ''' </summary>
+        Private Sub guardarPrestamoAlDia(prestamoRow As prestamosDS.spPrestamosRow)
+            If prestamoRow.RowState = DataRowState.Added Or prestamoRow.RowState = DataRowState.Detached Then
+                spPrestamosTA.Update(prestamoRow)
+                Exit Sub
+            End If
+            Dim oActual As prestamosDS.spPrestamosRow = prestamoDe(prestamoRow.PrestamoID)
+            If oActual Is Nothing Then Exit Sub
+            Dim valores(prestamoRow.Table.Columns.Count - 1) As Object
+            For Each oColumna As DataColumn In prestamoRow.Table.Columns
+                Dim cambiada As Boolean = prestamoRow.RowState = DataRowState.Modified AndAlso
+                                          Not Object.Equals(prestamoRow(oColumna, DataRowVersion.Original), prestamoRow(oColumna, DataRowVersion.Current))
+                valores(oColumna.Ordinal) = If(cambiada, prestamoRow(oColumna), oActual(oColumna.ColumnName))
+            Next
+            prestamoRow.ItemArray = oActual.ItemArray
+            prestamoRow.AcceptChanges()
+            prestamoRow.ItemArray = valores
             spPrestamosTA.Update(prestamoRow)
         End Sub
+
         ''' <summary>
         ''' Reestructura un préstamo (renegociar o reacreditar): el capital pendiente de sus cuotas
         ''' no saldadas (con los intereses de las ya vencidas) más el monto adicional se reparte en
@@ -855,6 +880,178 @@ Namespace Global.ProBase
 
         #End Region
 
+#Region "Cambios al préstamo"
+        ''' <summary>Anota un cambio al préstamo en sus anotaciones, con el empleado que lo hizo.</summary>
+        Private Sub anotarCambio(prestamoRow As prestamosDS.spPrestamosRow, texto As String, empleadoID As Integer)
+            guardarAnotaciones(texto, prestamoRow.PrestamoID, 0, prestamoRow.ClienteID, currentTime, False, tipoDeSeguimientos.Prestamo, False, Nothing, empleadoID, True)
+        End Sub
+
+        ''' <summary>Las cuotas vigentes (ni desactivadas ni eliminadas) del préstamo, por número.</summary>
+        Private Function cuotasVigentes(oCuotas As prestamosDS.spCuotasDataTable) As List(Of prestamosDS.spCuotasRow)
+            Return oCuotas.Where(Function(c) c.RowState <> DataRowState.Deleted AndAlso c.Estado <> cargoDesactivado AndAlso c.Estado <> cargoEliminado).OrderBy(Function(c) c.Numero).ToList()
+        End Function
+
+        ''' <summary>
+        ''' Agrega cantidad cuotas al final del préstamo, iguales a su última cuota, una por período
+        ''' después de ella. Devuelve el número de la última cuota nueva.
+        ''' </summary>
+        Public Function agregarCuotas(prestamoRow As prestamosDS.spPrestamosRow, cantidad As Integer, empleadoID As Integer) As Integer
+            If cantidad <= 0 Then Throw New ArgumentException("La cantidad de cuotas debe ser mayor que cero.")
+            Dim oCuotas As prestamosDS.spCuotasDataTable = spCuotasTA.spCuotasPrestamoID(prestamoRow.PrestamoID)
+            Dim oVigentes = cuotasVigentes(oCuotas)
+            If oVigentes.Count = 0 Then Throw New InvalidOperationException("El préstamo " & prestamoRow.PrestamoID & " no tiene cuotas a las que agregar.")
+            Dim oUltima As prestamosDS.spCuotasRow = oVigentes.Last()
+            Dim ultimo As Integer = oCuotas.Max(Function(c) c.Numero)
+            Dim anterior As Date = oUltima.Fecha
+            For k As Integer = 1 To cantidad
+                Dim oCuota As prestamosDS.spCuotasRow = oCuotas.NewspCuotasRow
+                oCuota.PrestamoID = prestamoRow.PrestamoID
+                oCuota.Numero = ultimo + k
+                oCuota.TipoDeCuota = TipoDeCobro.Cuota
+                oCuota.FechaInicio = anterior
+                oCuota.Fecha = fechaDeVencimientoCuota(oUltima.Fecha.Date, prestamoRow.FrecuenciaDePagos, k)
+                If prestamoRow.excluirDiasFestivos Then oCuota.Fecha = proximoDiaHabil(oCuota.Fecha)
+                oCuota.Monto = oUltima.Monto
+                oCuota.Principal = oUltima.Principal
+                oCuota.Interes = oUltima.Interes
+                oCuota.Estado = cargoPendiente
+                anterior = oCuota.Fecha
+                oCuotas.AddspCuotasRow(oCuota)
+            Next
+            spCuotasTA.Update(oCuotas)
+            prestamoRow.CantidadDeCuotas = oVigentes.Count + cantidad
+            ActualizarPrestamoBalances(prestamoRow, currentTime, Nothing, False)
+            anotarCambio(prestamoRow, "Se agregaron " & cantidad & " cuota(s) de " & FormatCurrency(oUltima.Monto) & " al préstamo (ahora " & prestamoRow.CantidadDeCuotas & " cuotas).", empleadoID)
+            Return ultimo + cantidad
+        End Function
+
+        ''' <summary>
+        ''' Cambia la fecha de inicio del préstamo (FechaInicioDeIncurrimiento) y vuelve a fechar
+        ''' sus cuotas pendientes desde ella: la primera pendiente vence un período después.
+        ''' </summary>
+        Public Sub cambiarFechaDePrestamo(prestamoRow As prestamosDS.spPrestamosRow, fecha As Date, empleadoID As Integer)
+            Dim anterior As Date = prestamoRow.FechaInicioDeIncurrimiento
+            prestamoRow.FechaInicioDeIncurrimiento = fecha.Date
+            refecharCuotas(prestamoRow, fechaDeVencimientoCuota(fecha.Date, prestamoRow.FrecuenciaDePagos, 1), False, True, True, 0, Date.MinValue, False, Nothing)
+            guardarPrestamoAlDia(prestamoRow)
+            anotarCambio(prestamoRow, "La fecha de inicio del préstamo se cambió del " & anterior.ToShortDateString & " al " & fecha.ToShortDateString & ".", empleadoID)
+        End Sub
+
+        ''' <summary>
+        ''' Pone un monto nuevo a las cuotas pendientes sin abonos: el interés de cada una se
+        ''' conserva y el capital es lo que queda. Devuelve cuántas cuotas cambiaron.
+        ''' </summary>
+        Public Function modificarPagos(prestamoRow As prestamosDS.spPrestamosRow, monto As Decimal, empleadoID As Integer) As Integer
+            If monto <= 0 Then Throw New ArgumentException("El monto de los pagos debe ser mayor que cero.")
+            Dim oCuotas As prestamosDS.spCuotasDataTable = spCuotasTA.spCuotasPrestamoID(prestamoRow.PrestamoID)
+            Dim oAbonos As cobrosDS.spAbonosDataTable = spAbonosTA.spAbonosPrestamoIDEstadoRows(estados.vigente, prestamoRow.PrestamoID)
+            Dim cambiadas As Integer = 0
+            For Each oCuota In oCuotas.Where(Function(c) c.Estado = cargoPendiente)
+                If oAbonos.Any(Function(a) a.CuotaID = oCuota.CuotaID) Then Continue For
+                oCuota.Monto = monto
+                oCuota.Interes = Math.Min(oCuota.Interes, monto)
+                oCuota.Principal = monto - oCuota.Interes
+                cambiadas += 1
+            Next
+            If cambiadas = 0 Then Throw New InvalidOperationException("El préstamo " & prestamoRow.PrestamoID & " no tiene cuotas pendientes sin abonos.")
+            spCuotasTA.Update(oCuotas)
+            Dim anterior As Decimal = prestamoRow.MontoPorPagos
+            prestamoRow.MontoPorPagos = monto
+            ActualizarPrestamoBalances(prestamoRow, currentTime, Nothing, False)
+            anotarCambio(prestamoRow, "Los pagos pendientes se cambiaron de " & FormatCurrency(anterior) & " a " & FormatCurrency(monto) & " (" & cambiadas & " cuotas).", empleadoID)
+            Return cambiadas
+        End Function
+
+        ''' <summary>
+        ''' Cambia el término del préstamo a cantidad cuotas: el capital que falta de las cuotas
+        ''' pendientes sin abonos se calcula de nuevo con la fórmula del préstamo en las cuotas que
+        ''' quedan, desde la última cuota que se conserva.
+        ''' </summary>
+        Public Sub modificarTermino(prestamoRow As prestamosDS.spPrestamosRow, cantidad As Integer, empleadoID As Integer)
+            Dim oCuotas As prestamosDS.spCuotasDataTable = spCuotasTA.spCuotasPrestamoID(prestamoRow.PrestamoID)
+            Dim oAbonos As cobrosDS.spAbonosDataTable = spAbonosTA.spAbonosPrestamoIDEstadoRows(estados.vigente, prestamoRow.PrestamoID)
+            Dim oVigentes = cuotasVigentes(oCuotas)
+            ' Se conservan las cuotas hasta la última saldada o con abonos.
+            Dim conservadas As Integer = 0
+            For i As Integer = 0 To oVigentes.Count - 1
+                If oVigentes(i).Estado <> cargoPendiente OrElse oAbonos.Any(Function(a) a.CuotaID = oVigentes(i).CuotaID) Then conservadas = i + 1
+            Next
+            If cantidad <= conservadas Then Throw New ArgumentException("El término debe ser mayor que las " & conservadas & " cuotas ya pagadas o abonadas.")
+            Dim capital As Decimal = oVigentes.Skip(conservadas).Sum(Function(c) c.Principal)
+            Dim oCopia As prestamosDS.spPrestamosRow = New prestamosDS.spPrestamosDataTable().NewspPrestamosRow
+            oCopia.ItemArray = prestamoRow.ItemArray
+            oCopia.MontoPrestamo = capital
+            oCopia.CantidadDeCuotas = cantidad - conservadas
+            If conservadas > 0 Then oCopia.FechaInicioDeIncurrimiento = oVigentes(conservadas - 1).Fecha
+            Dim oNuevas As prestamosDS.spCuotasDataTable = calcularCuotas(oCopia)
+            For Each oVieja In oVigentes.Skip(conservadas)
+                oVieja.Delete()
+            Next
+            Dim primerNumero As Integer = If(conservadas > 0, oVigentes(conservadas - 1).Numero, 0)
+            For Each oNueva In oNuevas
+                Dim oCuota As prestamosDS.spCuotasRow = oCuotas.NewspCuotasRow
+                oCuota.ItemArray = oNueva.ItemArray
+                oCuota.CuotaID = -oNueva.Numero
+                oCuota.PrestamoID = prestamoRow.PrestamoID
+                oCuota.Numero = primerNumero + oNueva.Numero
+                oCuota.Estado = cargoPendiente
+                oCuotas.AddspCuotasRow(oCuota)
+            Next
+            spCuotasTA.Update(oCuotas)
+            Dim anterior As Integer = prestamoRow.CantidadDeCuotas
+            prestamoRow.CantidadDeCuotas = cantidad
+            If oNuevas.Count > 0 Then prestamoRow.MontoPorPagos = oNuevas(0).Monto
+            ActualizarPrestamoBalances(prestamoRow, currentTime, Nothing, False)
+            anotarCambio(prestamoRow, "El término del préstamo se cambió de " & anterior & " a " & cantidad & " cuotas.", empleadoID)
+        End Sub
+
+        ''' <summary>
+        ''' Cambia el monto de un cargo pendiente (una cuota: su capital cambia y su interés se
+        ''' conserva). El monto nuevo no puede ser menor que lo ya abonado al cargo.
+        ''' </summary>
+        Public Sub modificarMontoDeCargo(pagoID As Long, monto As Decimal, empleadoID As Integer)
+            If monto <= 0 Then Throw New ArgumentException("El monto debe ser mayor que cero.")
+            Dim prestamoID As String = spAbonosTA.spPagoIDPrestamoID(pagoID)
+            If prestamoID Is Nothing Then Throw New ArgumentException("No existe el cargo " & pagoID & ".")
+            Dim abonado As Decimal = spAbonosTA.spAbonosCuotaIDEstado(pagoID, estados.vigente).Sum(Function(a) a.Abono)
+            If monto < abonado Then Throw New ArgumentException("El monto no puede ser menor que lo abonado (" & FormatCurrency(abonado) & ").")
+            Dim oTablas() As DataTable = tablasDeCargos(prestamoID)
+            Dim oFila As DataRow = buscarCargo(oTablas, pagoID)
+            If CShort(oFila("Estado")) <> cargoPendiente Then Throw New InvalidOperationException("El cargo " & pagoID & " no está pendiente.")
+            Dim columna As String = If(oFila.Table.Columns.Contains("Costo"), "Costo", "Monto")
+            Dim anterior As Decimal = CDec(oFila(columna))
+            oFila(columna) = monto
+            If oFila.Table.Columns.Contains("Principal") Then
+                oFila("Interes") = Math.Min(CDec(oFila("Interes")), monto)
+                oFila("Principal") = monto - CDec(oFila("Interes"))
+            End If
+            guardarTablasDeCargos(oTablas)
+            Dim oPrestamo As prestamosDS.spPrestamosRow = prestamoDe(prestamoID)
+            ActualizarPrestamoBalances(oPrestamo, currentTime, Nothing, False)
+            anotarCambio(oPrestamo, "El monto del cargo " & pagoID & If(oFila.Table.Columns.Contains("Numero"), " (cuota " & CStr(oFila("Numero")) & ")", "") &
+                         " se cambió de " & FormatCurrency(anterior) & " a " & FormatCurrency(monto) & ".", empleadoID)
+        End Sub
+
+        ''' <summary>
+        ''' Elimina las moras pendientes de la cuota número numero (con numero 0, todas las del
+        ''' préstamo): sus abonos se reversan y salen de las cuotas. Devuelve el monto eliminado.
+        ''' </summary>
+        Public Function eliminarMoras(prestamoRow As prestamosDS.spPrestamosRow, numero As Integer, empleadoID As Integer) As Decimal
+            Dim oMoras As cobrosDS.spMorasDataTable = cobrosMorasTA.spMorasPrestamoID(prestamoRow.PrestamoID)
+            Dim eliminado As Decimal = 0
+            For Each oMora In oMoras.Where(Function(m) m.Estado = cargoPendiente And (numero = 0 Or m.Numero = numero))
+                spAbonosTA.spAbonosUpdateEstadoCuotaID(estados.reversed, oMora.MoraID, estados.vigente)
+                oMora.Estado = cargoEliminado
+                eliminado += oMora.Monto
+            Next
+            If eliminado = 0 Then Throw New InvalidOperationException("No hay moras pendientes que eliminar" & If(numero = 0, ".", " en la cuota " & numero & "."))
+            cobrosMorasTA.Update(oMoras)
+            ActualizarPrestamoBalances(prestamoRow, currentTime, Nothing, False)
+            anotarCambio(prestamoRow, "Se eliminaron " & FormatCurrency(eliminado) & " de moras" & If(numero = 0, ".", " de la cuota " & numero & "."), empleadoID)
+            Return eliminado
+        End Function
+#End Region
+
 #Region "Anotaciones y contabilidad"
         ''' <summary>La carpeta de datos de la empresa donde se guardan anotaciones, diario, recibos y estados.</summary>
         Private Function carpetaDeDatos(nombre As String) As String
@@ -897,13 +1094,27 @@ Namespace Global.ProBase
         End Sub
 
         ''' <summary>
-        ''' La entrada de diario del desembolso de un préstamo: débito a préstamos por cobrar
-        ''' (cuenta 0, la del préstamo) por el monto aprobado. Con reversar, la entrada contraria.
+        ''' Asienta en el diario (spEntradasDeDiario) el desembolso de un préstamo: carga la cuenta del
+        ''' préstamo por cobrar ("Préstamo " &amp; PrestamoID) y abona Caja por el monto aprobado. Con
+        ''' reversar asienta la entrada contraria (anulación), con la fecha de ahora.
         ''' </summary>
         Public Sub RegistrarEntradaDeDiarioDeDesembolsoDePRestamo(prestamoRow As prestamosDS.spPrestamosRow, reversar As Boolean)
-            If Not CBool(downloadParametro(Parametros.Contabilidad_Usar, False)) Then Exit Sub
-            cargarTransaccion(0, prestamoRow.MontoAprobado, Config.curConf.curEmpleadoID, prestamoRow.Fecha, prestamoRow.Moneda,
-                              "Préstamo por cobrar " & prestamoRow.PrestamoID & If(reversar, " (reverso)", ""), reversar)
+            Dim cuentaPrestamo As String = "Préstamo " & prestamoRow.PrestamoID
+            Dim cuentaDebito As String = If(reversar, "Caja", cuentaPrestamo)
+            Dim cuentaCredito As String = If(reversar, cuentaPrestamo, "Caja")
+            Dim fecha As Date = If(reversar, currentTime, prestamoRow.Fecha)
+            Dim concepto As String = If(reversar, "Anulación del desembolso", "Desembolso") & " del Préstamo " & prestamoRow.PrestamoID
+            Using oConexion As New Npgsql.NpgsqlConnection(CoreDB.DataBase.cadenaDeConexion())
+                oConexion.Open()
+                Dim oComando As New Npgsql.NpgsqlCommand(
+                    "INSERT INTO spEntradasDeDiario (Fecha, CuentaContable, Debito, Credito, Moneda, Origen, Referencia, Concepto, EmpleadoID, Anulacion) " &
+                    "VALUES (@p0, @p1, @p3, 0, @p4, 'spPrestamos', @p5, @p6, @p7, @p8), (@p0, @p2, 0, @p3, @p4, 'spPrestamos', @p5, @p6, @p7, @p8)", oConexion)
+                Dim valores() As Object = {fecha, cuentaDebito, cuentaCredito, prestamoRow.MontoAprobado, prestamoRow.Moneda, prestamoRow.PrestamoID, concepto, Config.curConf.curEmpleadoID, reversar}
+                For i As Integer = 0 To valores.Length - 1
+                    oComando.Parameters.AddWithValue("p" & i, valores(i))
+                Next
+                oComando.ExecuteNonQuery()
+            End Using
         End Sub
 #End Region
 
@@ -952,7 +1163,8 @@ Namespace Global.ProBase
             End Try
         End Sub
 
-        Private Shared Function nombreDeCargo(tipo As Short) As String
+        ''' <summary>El nombre de un tipo de cargo (TipoDeCobro repite valores: Moras = Cuota, interesVencido = Mora).</summary>
+        Public Shared Function nombreDeCargo(tipo As Short) As String
             Select Case tipo
                 Case TipoDeCobro.Cuota, TipoDeCobro.abonoDeCuotas : Return "Cuota"
                 Case TipoDeCobro.Mora : Return "Mora"

@@ -151,15 +151,23 @@ Namespace Global.ProBase
             Return oSaldo
         End Function
 
+        ' La cultura de la moneda del préstamo o la cuenta (la del sistema si no tiene).
+        Private Function culturaDe(cultura As String) As Globalization.CultureInfo
+            Try
+                Return New Globalization.CultureInfo(If(String.IsNullOrEmpty(cultura), Config.curConf.getCultureInfo(Nothing), cultura))
+            Catch ex As Globalization.CultureNotFoundException
+                Return Globalization.CultureInfo.CurrentCulture
+            End Try
+        End Function
+
         ' La cifra con la moneda del préstamo o la cuenta.
         Private Function moneda(monto As Decimal, cultura As String) As String
-            Dim oCultura As Globalization.CultureInfo
-            Try
-                oCultura = New Globalization.CultureInfo(If(String.IsNullOrEmpty(cultura), Config.curConf.getCultureInfo(Nothing), cultura))
-            Catch ex As Globalization.CultureNotFoundException
-                oCultura = Globalization.CultureInfo.CurrentCulture
-            End Try
-            Return monto.ToString("C" & Config.curConf.decimalPlaces, oCultura)
+            Return monto.ToString("C" & Config.curConf.decimalPlaces, culturaDe(cultura))
+        End Function
+
+        ' La fecha larga en el idioma de la moneda del documento, no en el del sistema.
+        Private Function fechaLarga(fecha As Date, cultura As String) As String
+            Return fecha.ToString("D", culturaDe(cultura))
         End Function
 
         ' La cifra en letras y en números cuando los contratos deletrean las cifras; si no, en números.
@@ -202,10 +210,10 @@ Namespace Global.ProBase
             Dim m As New Dictionary(Of String, String)
             Dim cultura As String = oRow.Moneda
             m("[Empresa]") = CStr(downloadParametro(Parametros.NombreDeEmpresa, ""))
-            m("[Fecha]") = Config.curConf.readDate(currentDate)
+            m("[Fecha]") = fechaLarga(currentDate, cultura)
             m("[FechaCorta]") = Config.curConf.shortFecha(currentDate)
             m("[Dia]") = Config.spellNumber.readNumber(currentDate.Day).Trim & " (" & currentDate.Day & ")"
-            m("[Mes]") = currentDate.ToString("MMMM")
+            m("[Mes]") = currentDate.ToString("MMMM", culturaDe(cultura))
             m("[Anio]") = Config.spellNumber.readNumber(currentDate.Year).Trim & " (" & currentDate.Year & ")"
             m("[PrestamoID]") = oRow.PrestamoID
             m("[Consumidor]") = Config.curConf.curConsumidor
@@ -313,9 +321,11 @@ Namespace Global.ProBase
                 Dim ruta As String = crearDocumento(DocPortes.Notificaciones.modelo(tipo, CType(acto, TipoDeActo)),
                                                     carpetaDeDocumentos("Prestamos", oRow.PrestamoID),
                                                     titulo & " " & oRow.PrestamoID & " " & Format(currentTime, "yyyy-MM-dd HHmmss"), m, imprimir)
+                Dim entregado As Boolean = True
                 If porEmail Then
                     Dim correo As String = correoDeCliente(oRow.ClienteID)
                     If correo = "" Then
+                        entregado = False
                         debugg.handleMessage("El cliente del préstamo " & oRow.PrestamoID & " no tiene correo electrónico registrado. El documento quedó en " & ruta & ".")
                     Else
                         enviarCorreo(correo, titulo & " - " & m("[Empresa]"), "<p>Adjuntamos el documento """ & titulo & """ de su préstamo " & oRow.PrestamoID & ".</p>", ruta)
@@ -324,10 +334,74 @@ Namespace Global.ProBase
                 Else
                     avisarDocumento(titulo, ruta, imprimir)
                 End If
+
+                ' Un aviso o acto entregado deja el préstamo en su estado legal pendiente, que
+                ' Confirmar Notificación (updateStatus) o Anular Notificación cierran después.
+                Dim estadoPendiente As estadoDePrestamo
+                If entregado AndAlso estadoDelAviso(tipo, acto, estadoPendiente) AndAlso oRow.Estado <> estadoPendiente Then
+                    modificarEstado(oRow, estadoPendiente, CType(oRow.Etapa, etapaDePrestamo))
+                End If
             Catch ex As Exception
                 debugg.debugLog(ex, True, Nothing)
             End Try
         End Sub
+
+        ' El estado legal pendiente en que queda el préstamo al entregarle ese aviso o acto.
+        Private Function estadoDelAviso(tipo As tipoDeDocumento, acto As Integer, ByRef estado As estadoDePrestamo) As Boolean
+            Select Case tipo
+                Case tipoDeDocumento.NotificacionDeCobro, tipoDeDocumento.ConfirmacionDeCreditoEnviarPorEmail
+                    estado = estadoDePrestamo.enNotificacion
+                Case tipoDeDocumento.AdvertenciaDePagoAtrasadoEnviarPorEmail
+                    estado = estadoDePrestamo.enAdvertencia
+                Case tipoDeDocumento.contrato
+                    If acto <> TipoDeActo.AvisoLegal Then Return False
+                    estado = estadoDePrestamo.enAdvertencia
+                Case tipoDeDocumento.IntimacionDePago
+                    estado = estadoDePrestamo.enIntimacion
+                Case tipoDeDocumento.DemandaJudicial, tipoDeDocumento.DemandaPagoSimple
+                    estado = estadoDePrestamo.enDemanda
+                Case tipoDeDocumento.embargo
+                    estado = estadoDePrestamo.embargando
+                Case Else
+                    Return False
+            End Select
+            Return True
+        End Function
+
+        ''' <summary>
+        ''' Un documento personalizado (acto, contrato o documento "Personalizado Uno", ...) del
+        ''' préstamo, del modelo que el usuario fijó para esa ranura. Si la ranura aún no tiene
+        ''' modelo, se pide el archivo de texto que lo será; queda en la carpeta de datos
+        ''' (Plantillas\Personalizados). Los marcadores son los de los demás documentos del préstamo.
+        ''' </summary>
+        Public Sub documentoPersonalizado(oRow As prestamosDS.spPrestamosRow, ranura As String)
+            Try
+                Dim modelo As String = modeloPersonalizado(ranura)
+                If Not IO.File.Exists(modelo) Then
+                    If MsgBox("No hay un modelo para """ & ranura & """. ¿Desea elegir el archivo de texto del modelo? Los marcadores entre corchetes ([ClienteNombre], [MontoAprobado], [Fecha], ...) se reemplazan con los datos del préstamo.",
+                              MsgBoxStyle.YesNo, ranura) <> MsgBoxResult.Yes Then Exit Sub
+                    Using oDialogo As New OpenFileDialog
+                        oDialogo.Title = "Modelo de " & ranura
+                        oDialogo.Filter = "Texto (*.txt)|*.txt|Todos los archivos (*.*)|*.*"
+                        If oDialogo.ShowDialog() <> DialogResult.OK Then Exit Sub
+                        IO.File.Copy(oDialogo.FileName, modelo, True)
+                    End Using
+                End If
+                Dim m As Dictionary(Of String, String) = marcadoresDePrestamo(oRow)
+                m("[Titulo]") = ranura
+                Dim imprimir As Boolean = imprimirDocumentos()
+                Dim ruta As String = crearDocumento(modelo, carpetaDeDocumentos("Prestamos", oRow.PrestamoID),
+                                                    ranura & " " & oRow.PrestamoID & " " & Format(currentTime, "yyyy-MM-dd HHmmss"), m, imprimir)
+                avisarDocumento(ranura, ruta, imprimir)
+            Catch ex As Exception
+                debugg.debugLog(ex, True, Nothing)
+            End Try
+        End Sub
+
+        ''' <summary>La ruta del modelo de una ranura personalizada, en la carpeta de datos (exista o no).</summary>
+        Public Function modeloPersonalizado(ranura As String) As String
+            Return IO.Path.Combine(IOBase.carpetaDeDatos("Plantillas", "Personalizados"), IOBase.nombreDeArchivo(ranura) & ".txt")
+        End Function
 
         ' El préstamo del acto legal que la ventana principal tiene llenado: "" si el documento no
         ' es un acto legal, Nothing si es uno y sus datos faltan (el formulario se canceló).
@@ -359,27 +433,27 @@ Namespace Global.ProBase
             Select Case tipo
                 Case tipoDeDocumento.embargo
                     With oVentana.oEmbargoSet
-                        m("[FechaDelEmbargo]") = Config.curConf.readDate(.fechaDeEmbargo)
+                        m("[FechaDelEmbargo]") = fechaLarga(.fechaDeEmbargo, cultura)
                         m("[LugarDelEmbargo]") = .lugarDelEmbargo
                         m("[BienesEmbargados]") = .bienesEmbargados
                         m("[CostoDelEmbargo]") = cifra(.costoDelEmbargo, cultura)
                     End With
                 Case tipoDeDocumento.fuerzaPublica
                     With oVentana.oFuerzaPublicaSet
-                        m("[FechaDeSolicitud]") = Config.curConf.readDate(.fechaDeSolicitud)
+                        m("[FechaDeSolicitud]") = fechaLarga(.fechaDeSolicitud, cultura)
                         m("[Autoridad]") = .autoridad
                         m("[LugarDeEjecucion]") = .lugarDeEjecucion
                         m("[Motivo]") = .motivo
                     End With
                 Case tipoDeDocumento.Edicto
                     With oVentana.oEdictoSet
-                        m("[FechaDeFijacion]") = Config.curConf.readDate(.fechaDeFijacion)
+                        m("[FechaDeFijacion]") = fechaLarga(.fechaDeFijacion, cultura)
                         m("[Tribunal]") = .tribunal
                         m("[LugarDeFijacion]") = .lugarDeFijacion
                     End With
                 Case tipoDeDocumento.PublicaciónDeEdicto
                     With oVentana.oSubastaSet
-                        m("[FechaDeSubasta]") = Config.curConf.readDate(.fechaDeSubasta)
+                        m("[FechaDeSubasta]") = fechaLarga(.fechaDeSubasta, cultura)
                         m("[HoraDeSubasta]") = .horaDeSubasta
                         m("[LugarDeSubasta]") = .lugarDeSubasta
                         m("[BienesASubastar]") = .bienesASubastar
@@ -387,7 +461,7 @@ Namespace Global.ProBase
                     End With
                 Case tipoDeDocumento.docDacionEnPago
                     With oVentana.oDacionEnPago
-                        m("[FechaDeDacion]") = Config.curConf.readDate(.fechaDeDacion)
+                        m("[FechaDeDacion]") = fechaLarga(.fechaDeDacion, cultura)
                         m("[BienesEntregados]") = .bienesEntregados
                         m("[ValorDeLosBienes]") = cifra(.valorDeLosBienes, cultura)
                     End With
@@ -525,7 +599,7 @@ Namespace Global.ProBase
                     Exit Sub
                 End If
                 Dim m As Dictionary(Of String, String) = marcadoresDePrestamo(oRow)
-                m("[FechaSaldado]") = If(oRow.FechaSaldado = Date.MinValue, Config.curConf.readDate(currentDate), Config.curConf.readDate(oRow.FechaSaldado))
+                m("[FechaSaldado]") = If(oRow.FechaSaldado = Date.MinValue, fechaLarga(currentDate, oRow.Moneda), fechaLarga(oRow.FechaSaldado, oRow.Moneda))
                 Dim imprimir As Boolean = imprimirDocumentos()
                 Dim ruta As String = crearDocumento("Prestamos\Carta de Saldo.txt", carpetaDeDocumentos("Prestamos", oRow.PrestamoID),
                                                     "Carta de Saldo " & oRow.PrestamoID & " " & Format(currentTime, "yyyy-MM-dd HHmmss"), m, imprimir)
@@ -638,6 +712,30 @@ Namespace Global.ProBase
                     oSmtp.Send(oCorreo)
                 End Using
             End Using
+        End Sub
+
+        ''' <summary>
+        ''' Manda por correo al cliente un documento ya escrito de sus préstamos (estado, perfil).
+        ''' Un documento de préstamos de varios clientes no se manda a ninguno: queda en su carpeta.
+        ''' </summary>
+        Public Sub enviarDocumentoPorCorreo(oPrestamos As IEnumerable(Of prestamosDS.spPrestamosRow), titulo As String, ruta As String)
+            Try
+                Dim clientes() As Integer = oPrestamos.Select(Function(p) p.ClienteID).Distinct().ToArray()
+                If clientes.Length <> 1 Then
+                    debugg.handleMessage("""" & titulo & """ tiene préstamos de " & clientes.Length & " clientes y no se envía por correo a ninguno. Quedó en " & ruta & ".")
+                    Exit Sub
+                End If
+                Dim correo As String = correoDeCliente(clientes(0))
+                If correo = "" Then
+                    debugg.handleMessage("El cliente " & spClientesTA.spClienteRetrieveNombre(clientes(0)) & " no tiene correo electrónico registrado. """ & titulo & """ quedó en " & ruta & ".")
+                    Exit Sub
+                End If
+                enviarCorreo(correo, titulo & " - " & CStr(downloadParametro(Parametros.NombreDeEmpresa, "")),
+                             "<p>Adjuntamos """ & titulo & """ de sus préstamos al " & Config.curConf.shortFecha(currentDate) & ".</p>", ruta)
+                debugg.handleMessage("""" & titulo & """ se envió a " & correo & ".")
+            Catch ex As Exception
+                debugg.debugLog(ex, True, Nothing)
+            End Try
         End Sub
 
         Private Function correoDeCliente(clienteID As Integer) As String
@@ -770,6 +868,27 @@ Namespace Global.ProBase
                 debugg.debugLog(ex, True, Nothing)
             End Try
         End Sub
+
+        ''' <summary>
+        ''' Guarda las copias (contratos, documentos) del préstamo que el usuario elige, en la carpeta
+        ''' del cliente y el préstamo: Copias Digitales\cliente\préstamo[\subcarpeta]\tipo.
+        ''' </summary>
+        Public Sub cargarDigitalCopiaDePrestamo(oRow As prestamosDS.spPrestamosRow, subcarpeta As String, tipo As DigitalFilesTypes, empleadoID As Integer)
+            Try
+                guardarArchivosElegidos(oRow.PrestamoID, carpetaDePrestamo(oRow, subcarpeta), tipo, empleadoID)
+            Catch ex As Exception
+                debugg.debugLog(ex, True, Nothing)
+            End Try
+        End Sub
+
+        ''' <summary>Abre las copias del préstamo que cargarDigitalCopiaDePrestamo guardó.</summary>
+        Public Sub descargarDigitalCopiaDePrestamo(oRow As prestamosDS.spPrestamosRow, subcarpeta As String, tipo As DigitalFilesTypes)
+            descargarDigitalCopia(oRow.PrestamoID, carpetaDePrestamo(oRow, subcarpeta), tipo)
+        End Sub
+
+        Private Function carpetaDePrestamo(oRow As prestamosDS.spPrestamosRow, subcarpeta As String) As String
+            Return spClientesTA.spClienteRetrieveNombre(oRow.ClienteID) & "\" & oRow.PrestamoID & If(String.IsNullOrEmpty(subcarpeta), "", "\" & subcarpeta)
+        End Function
 
         ''' <summary>Guarda la copia de un documento de la cuenta (póliza) en la carpeta del titular y la cuenta.</summary>
         Public Sub cargarDigitalCopiaDeDocumento(clienteID As Integer, tipo As DigitalFilesTypes, empleadoID As Integer, cuentaID As String)

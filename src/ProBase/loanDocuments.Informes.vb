@@ -211,18 +211,23 @@ Namespace Global.ProBase
             porRecibo = 0
             porPrestamo = 1
             porDia = 2
+            porEmpleado = 3
+            porMoneda = 4
         End Enum
 
         ''' <summary>
-        ''' Los abonos vigentes del período (del cobrador empleadoFiltro y de la sucursal oficinaID;
-        ''' 0 = todos), sumados por recibo, por préstamo o por día.
+        ''' Los abonos vigentes (con anulados, los reversados) del período, del cobrador
+        ''' empleadoFiltro y de la sucursal oficinaID (0 = todos), sumados por recibo, por préstamo,
+        ''' por día, por cobrador o por moneda.
         ''' </summary>
         Private Function desgloseDeCobrosAgrupados(archivo As String, titulo As String, desde As Date, hasta As Date, empleadoFiltro As Integer,
-                                                   oficinaID As Integer, nombreEmpleado As String, agrupacion As agrupacionDeCobros) As String
-            Dim datos As DataTable = spCobrosInformesTA.spCobrosDetalle(desde.Date, hasta.Date.AddDays(1), empleadoFiltro, oficinaID)
+                                                   oficinaID As Integer, nombreEmpleado As String, agrupacion As agrupacionDeCobros,
+                                                   Optional anulados As Boolean = False) As String
+            Dim datos As DataTable = spCobrosInformesTA.spCobrosDetalle(desde.Date, hasta.Date.AddDays(1), empleadoFiltro, oficinaID, anulados)
             Dim filtros As New List(Of String) From {"Desde: " & curConf.shortFecha(desde) & "   Hasta: " & curConf.shortFecha(hasta),
                                                      If(oficinaID = 0, "Todas las sucursales", "Sucursal: " & oficinaID),
                                                      lineaDeEmpleado(empleadoFiltro, nombreEmpleado)}
+            If anulados Then filtros.Add("Sólo los abonos anulados (reversados)")
             Dim montos() As String = {"Capital", "Interés", "Moras", "Gastos", "Impuestos", "Seguros", "Otros", "Total"}
             Dim columnas As New List(Of String)
             Select Case agrupacion
@@ -230,6 +235,10 @@ Namespace Global.ProBase
                     columnas.AddRange({"Recibo", "Fecha", "Préstamo", "Cliente", "Cobrado por"})
                 Case agrupacionDeCobros.porPrestamo
                     columnas.AddRange({"Préstamo", "Cliente", "Recibos"})
+                Case agrupacionDeCobros.porEmpleado
+                    columnas.AddRange({"Cobrado por", "Recibos"})
+                Case agrupacionDeCobros.porMoneda
+                    columnas.AddRange({"Moneda", "Recibos"})
                 Case Else
                     columnas.AddRange({"Fecha", "Recibos"})
             End Select
@@ -241,6 +250,10 @@ Namespace Global.ProBase
                                                                            Return CStr(fila("Recibo")) & "|" & CStr(fila("PrestamoID"))
                                                                        Case agrupacionDeCobros.porPrestamo
                                                                            Return CStr(fila("PrestamoID"))
+                                                                       Case agrupacionDeCobros.porEmpleado
+                                                                           Return CStr(fila("EmpleadoID"))
+                                                                       Case agrupacionDeCobros.porMoneda
+                                                                           Return CStr(fila("Moneda"))
                                                                        Case Else
                                                                            Return CDate(fila("FechaTransaccion")).ToString("yyyy-MM-dd")
                                                                    End Select
@@ -269,6 +282,10 @@ Namespace Global.ProBase
                         cabeza = {primera("Recibo"), CDate(primera("FechaTransaccion")), primera("PrestamoID"), primera("Cliente"), primera("Empleado")}
                     Case agrupacionDeCobros.porPrestamo
                         cabeza = {primera("PrestamoID"), primera("Cliente"), cantidadDeRecibos}
+                    Case agrupacionDeCobros.porEmpleado
+                        cabeza = {primera("Empleado") & " (" & CStr(primera("EmpleadoID")) & ")", cantidadDeRecibos}
+                    Case agrupacionDeCobros.porMoneda
+                        cabeza = {primera("Moneda"), cantidadDeRecibos}
                     Case Else
                         cabeza = {CDate(primera("FechaTransaccion")).Date, cantidadDeRecibos}
                 End Select
@@ -360,7 +377,8 @@ Namespace Global.ProBase
         End Function
 
         Private Function desgloseDePrestamos(archivo As String, titulo As String, saldados As Boolean, desde As Date, hasta As Date,
-                                             oficinaID As Integer, empleadoFiltro As Integer) As String
+                                             oficinaID As Integer, empleadoFiltro As Integer, Optional soloActivos As Boolean = False,
+                                             Optional nombreEmpleado As String = Nothing) As String
             Dim corte As Date = currentDate.AddDays(1)
             Dim datos As DataTable
             If saldados Then
@@ -371,20 +389,22 @@ Namespace Global.ProBase
             Dim filtros As New List(Of String) From {If(saldados, "Saldados desde: ", "Hechos desde: ") & curConf.shortFecha(desde) &
                                                      "   Hasta: " & curConf.shortFecha(hasta),
                                                      If(oficinaID = 0, "Todas las sucursales", "Sucursal: " & oficinaID),
-                                                     lineaDeEmpleado(empleadoFiltro, Nothing, "Encargado: "),
+                                                     lineaDeEmpleado(empleadoFiltro, nombreEmpleado, "Encargado: "),
                                                      "Balance y vencido a hoy, " & curConf.shortFecha(currentDate)}
+            If soloActivos Then filtros.Add("Sólo los préstamos activos")
             Dim filas As New List(Of Object())
             Dim tMonto As Decimal = 0, tCargos As Decimal = 0, tCobrado As Decimal = 0, tVencido As Decimal = 0
             For Each fila As DataRow In datos.Rows
+                If soloActivos AndAlso Not etapasActivas.Contains(CInt(fila("Etapa"))) Then Continue For
                 Dim monto As Decimal = CDec(fila("MontoPrestamo")), cargos As Decimal = CDec(fila("Cargos"))
                 Dim cobrado As Decimal = CDec(fila("Cobrado")), vencido As Decimal = CDec(fila("Vencido"))
                 filas.Add(New Object() {fila("PrestamoID"), CDate(fila(If(saldados, "FechaSaldado", "Fecha"))).Date, fila("Cliente"), fila("Empleado"),
-                                        nombreDeEtapa(CInt(fila("Etapa"))), monto, cargos, cobrado, cargos - cobrado, vencido})
+                                        CInt(fila("OficinaID")), nombreDeEtapa(CInt(fila("Etapa"))), monto, cargos, cobrado, cargos - cobrado, vencido})
                 tMonto += monto : tCargos += cargos : tCobrado += cobrado : tVencido += vencido
             Next
             Return guardarInforme(archivo, titulo, filtros,
-                                  {"Préstamo", If(saldados, "Saldado", "Fecha"), "Cliente", "Encargado", "Etapa", "Prestado", "Cargos", "Cobrado", "Balance", "Vencido"},
-                                  filas, {"Totales", Nothing, Nothing, Nothing, Nothing, tMonto, tCargos, tCobrado, tCargos - tCobrado, tVencido},
+                                  {"Préstamo", If(saldados, "Saldado", "Fecha"), "Cliente", "Encargado", "Sucursal", "Etapa", "Prestado", "Cargos", "Cobrado", "Balance", "Vencido"},
+                                  filas, {"Totales", Nothing, Nothing, Nothing, Nothing, Nothing, tMonto, tCargos, tCobrado, tCargos - tCobrado, tVencido},
                                   {"Préstamos: " & filas.Count, "Total prestado: " & FormatNumber(tMonto, curConf.decimalPlaces),
                                    "Total cobrado: " & FormatNumber(tCobrado, curConf.decimalPlaces)})
         End Function
@@ -394,14 +414,15 @@ Namespace Global.ProBase
         ''' corte, saldo y vencido al corte.
         ''' </summary>
         Public Function reporteDesglosePrestamosAlCorte(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer,
-                                                        tipoDeReporte As reportesDeCobros, tipoDeCuenta As TipoDeCuenta) As String
+                                                        tipoDeReporte As reportesDeCobros, tipoDeCuenta As TipoDeCuenta,
+                                                        Optional sucursal As String = Nothing, Optional nombre As String = Nothing) As String
             Try
                 Dim oficinaID As Integer = 0, empleadoFiltro As Integer = 0
-                If Not ambitoDelInforme(tipoDeReporte, cargo, empleadoID, Nothing, oficinaID, empleadoFiltro) Then Return ""
+                If Not ambitoDelInforme(tipoDeReporte, cargo, empleadoID, sucursal, oficinaID, empleadoFiltro) Then Return ""
                 Dim datos As DataTable = spPrestamosInformesTA.spPrestamosAlCorte(hasta.Date.AddDays(1), desde.Date, oficinaID, empleadoFiltro)
                 Dim filtros As New List(Of String) From {"Período: " & curConf.shortFecha(desde) & " al " & curConf.shortFecha(hasta) & " (corte)",
                                                          If(oficinaID = 0, "Todas las sucursales", "Sucursal: " & oficinaID),
-                                                         lineaDeEmpleado(empleadoFiltro, Nothing, "Encargado: ")}
+                                                         lineaDeEmpleado(empleadoFiltro, nombre, "Encargado: ")}
                 Dim filas As New List(Of Object())
                 Dim tMonto As Decimal = 0, tCargos As Decimal = 0, tPeriodo As Decimal = 0, tCobrado As Decimal = 0, tVencido As Decimal = 0
                 Dim tCuotas As Integer = 0
@@ -429,7 +450,7 @@ Namespace Global.ProBase
         ''' Los préstamos en que el cliente es deudor, codeudor o segundo codeudor (con soloActivos,
         ''' sólo los vivos), con lo cobrado, el balance y lo vencido a hoy.
         ''' </summary>
-        Public Function DesgloseDeCobrosPorCliente(clienteID As Integer, soloActivos As Boolean) As String
+        Public Function DesgloseDeCobrosPorCliente(clienteID As Integer, soloActivos As Boolean, Optional enCSV As Boolean = False) As String
             Try
                 Dim datos As DataTable = spPrestamosInformesTA.spPrestamosCliente(currentDate.AddDays(1), clienteID, soloActivos)
                 Dim filtros As New List(Of String) From {"Cliente: " & spClientesTA.spClienteRetrieveNombre(clienteID) & " (" & clienteID & ")",
@@ -448,7 +469,7 @@ Namespace Global.ProBase
                                       {"Préstamo", "Papel", "Fecha", "Etapa", "Prestado", "Cargos", "Cobrado", "Balance", "Vencido", "Cuotas vencidas"},
                                       filas, {"Totales", Nothing, Nothing, Nothing, tMonto, tCargos, tCobrado, tCargos - tCobrado, tVencido, Nothing},
                                       {"Préstamos: " & filas.Count, "Balance: " & FormatNumber(tCargos - tCobrado, curConf.decimalPlaces),
-                                       "Vencido: " & FormatNumber(tVencido, curConf.decimalPlaces)})
+                                       "Vencido: " & FormatNumber(tVencido, curConf.decimalPlaces)}, enCSV)
             Catch ex As Exception
                 debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCobrosPorCliente")
                 Return ""
@@ -563,6 +584,713 @@ Namespace Global.ProBase
                                                 lineaDeEmpleado(empleadoFiltro, nombre),
                                                 "Transacciones " & If(estado = TransaccionesEstado.Vigente, "vigentes", "anuladas")}
             Return True
+        End Function
+
+#End Region
+
+#Region "Más informes de cobros pendientes"
+
+        ''' <summary>Las etapas de un préstamo vivo: activo, legal, ventanilla de cobranza, por legalizar y demanda por legalizar.</summary>
+        Private Shared ReadOnly etapasActivas As New HashSet(Of Integer) From {1, 4, 5, 8, 9}
+
+        ''' <summary>Las filas de datos que cumplen la condición, en una tabla de las mismas columnas.</summary>
+        Private Function filasDe(datos As DataTable, condicion As Func(Of DataRow, Boolean)) As DataTable
+            Dim tabla As DataTable = datos.Clone()
+            For Each fila As DataRow In datos.Rows
+                If condicion(fila) Then tabla.ImportRow(fila)
+            Next
+            Return tabla
+        End Function
+
+        ''' <summary>Cobrable en cartera: los cargos sin saldar de los préstamos de una cartera que vencen hasta la fecha.</summary>
+        Public Function InformeDeCobrosHasta(prestamosTable As prestamosDS.spPrestamosDataTable, tipoDeInforme As tipoDeInformes, titulo As String, fecha As Date) As String
+            Try
+                Dim prestamos() As String = prestamosTable.Select(Function(fila) fila.PrestamoID).ToArray()
+                Dim filtros As New List(Of String) From {If(tipoDeInforme = tipoDeInformes.porGrupo, "Cartera: " & titulo, titulo),
+                                                         "Préstamos en la cartera: " & prestamos.Length,
+                                                         "Vencidos hasta: " & curConf.shortFecha(fecha)}
+                Return informeDePendientes("Informe_De_Cobros_Hasta_Cartera", "Cobrable en cartera hasta el " & curConf.shortFecha(fecha), filtros,
+                                           spCobrosInformesTA.spCargosPendientesPrestamos(fecha.Date.AddDays(1), prestamos))
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "InformeDeCobrosHasta")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Los cargos sin saldar que vencen hasta la fecha de los préstamos de la sucursal del código dado (un no gerente, los suyos).</summary>
+        Public Function InformeDeCobrosHastaSucursal(sucursal As String, fecha As Date, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Dim oficinaID As Integer = oficinaDeCodigo(sucursal)
+                Dim empleadoFiltro As Integer = empleadoEnAlcance(cargo, empleadoID)
+                Dim filtros As New List(Of String) From {"Vencidos hasta: " & curConf.shortFecha(fecha), "Sucursal: " & oficinaID,
+                                                         lineaDeEmpleado(empleadoFiltro, Nothing)}
+                Return informeDePendientes("Informe_De_Cobros_Hasta_Sucursal", "Informe de cobros hasta el " & curConf.shortFecha(fecha) & " por sucursal",
+                                           filtros, spCobrosInformesTA.spCargosPendientesOficina(fecha.Date.AddDays(1), empleadoFiltro, oficinaID))
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "InformeDeCobrosHastaSucursal")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' Informe de cobros por opciones: los cargos sin saldar que vencen entre desde y hasta, de
+        ''' la sucursal (vacía o "000", todas) y de los préstamos del empleado elegido (de todos si
+        ''' su cargo es gerente).
+        ''' </summary>
+        Public Function InformeDeCobrosPorOpciones(desde As Date, hasta As Date, sucursal As String, nombre As String, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Dim oficinaID As Integer = 0
+                If sucursal IsNot Nothing AndAlso sucursal.Trim <> "" AndAlso Val(sucursal) <> 0 Then oficinaID = oficinaDeCodigo(sucursal)
+                Dim empleadoFiltro As Integer = empleadoEnAlcance(cargo, empleadoID)
+                Dim filtros As New List(Of String) From {"Vencen desde: " & curConf.shortFecha(desde) & "   Hasta: " & curConf.shortFecha(hasta),
+                                                         If(oficinaID = 0, "Todas las sucursales", "Sucursal: " & oficinaID),
+                                                         "Empleado: " & nombre & If(empleadoFiltro = 0, " (gerente: préstamos de todos los empleados)", " (sus préstamos)")}
+                Dim datos As DataTable = filasDe(spCobrosInformesTA.spCargosPendientesOficina(hasta.Date.AddDays(1), empleadoFiltro, oficinaID),
+                                                 Function(fila) CDate(fila("Fecha")) >= desde.Date)
+                Return informeDePendientes("Informe_De_Cobros_Por_Opciones", "Informe de cobros por opciones", filtros, datos)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "InformeDeCobrosPorOpciones")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Cobros potenciales: lo que se puede cobrar en el período, los cargos sin saldar que vencen entre desde y hasta (un no gerente, los suyos).</summary>
+        Public Function InformeDeCobrosPotenciales(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Dim empleadoFiltro As Integer = empleadoEnAlcance(cargo, empleadoID)
+                Dim filtros As New List(Of String) From {"Vencen desde: " & curConf.shortFecha(desde) & "   Hasta: " & curConf.shortFecha(hasta),
+                                                         lineaDeEmpleado(empleadoFiltro, Nothing)}
+                Dim datos As DataTable = filasDe(spCobrosInformesTA.spCargosPendientesEmpleado(hasta.Date.AddDays(1), empleadoFiltro),
+                                                 Function(fila) CDate(fila("Fecha")) >= desde.Date)
+                Return informeDePendientes("Informe_De_Cobros_Potenciales", "Informe de cobros potenciales", filtros, datos)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "InformeDeCobrosPotenciales")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Las cuotas (sin moras ni otros cargos) vencidas antes de hoy y sin saldar (un no gerente, las de sus préstamos).</summary>
+        Public Function InformeDeCuotasVencidas(cargo As Integer, empleadoID As Integer) As String
+            Try
+                Dim empleadoFiltro As Integer = empleadoEnAlcance(cargo, empleadoID)
+                Dim filtros As New List(Of String) From {"Cuotas vencidas antes del " & curConf.shortFecha(currentDate), lineaDeEmpleado(empleadoFiltro, Nothing)}
+                Dim datos As DataTable = filasDe(spCobrosInformesTA.spCargosPendientesEmpleado(currentDate, empleadoFiltro),
+                                                 Function(fila) CInt(fila("Orden")) = 0)
+                Return informeDePendientes("Informe_De_Cuotas_Vencidas", "Informe de cuotas vencidas", filtros, datos)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "InformeDeCuotasVencidas")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' Informe de nóminas: lo pendiente que vence hasta la fecha, por préstamo, agrupado por la
+        ''' empresa donde trabaja el cliente (la nómina que lo descuenta), con el total de cada
+        ''' nómina. Sin prestamosTable, los préstamos del empleado (todos si es gerente); con ella,
+        ''' los de esa cartera.
+        ''' </summary>
+        Public Function InformeDeNominasHasta(fecha As Date, prestamosTable As prestamosDS.spPrestamosDataTable, titulo As String,
+                                              cargo As Integer, empleadoID As Integer) As String
+            Try
+                Dim datos As DataTable
+                Dim filtros As New List(Of String) From {"Vencidos hasta: " & curConf.shortFecha(fecha)}
+                If prestamosTable Is Nothing Then
+                    Dim empleadoFiltro As Integer = empleadoEnAlcance(cargo, empleadoID)
+                    datos = spCobrosInformesTA.spCargosPendientesEmpleado(fecha.Date.AddDays(1), empleadoFiltro)
+                    filtros.Add(lineaDeEmpleado(empleadoFiltro, Nothing))
+                Else
+                    datos = spCobrosInformesTA.spCargosPendientesPrestamos(fecha.Date.AddDays(1), prestamosTable.Select(Function(fila) fila.PrestamoID).ToArray())
+                    filtros.Add("Cartera: " & titulo)
+                End If
+                Dim filas As New List(Of Object())
+                Dim tCargos As Integer = 0, tPendiente As Decimal = 0, nominas As Integer = 0
+                Dim pendientes = datos.Rows.Cast(Of DataRow).Select(Function(fila) New With {.Fila = fila,
+                                     .Pendiente = CDec(fila("Monto")) - CDec(fila("Descuento")) - CDec(fila("Abonado"))}).Where(Function(p) p.Pendiente > 0)
+                For Each nomina In pendientes.GroupBy(Function(p) CStr(p.Fila("Empresa")).Trim).OrderBy(Function(g) g.Key)
+                    nominas += 1
+                    Dim empresa As String = If(nomina.Key = "", "(sin empleo anotado)", nomina.Key)
+                    Dim sCargos As Integer = 0, sPendiente As Decimal = 0
+                    For Each prestamo In nomina.GroupBy(Function(p) CStr(p.Fila("PrestamoID"))).OrderBy(Function(g) g.Key)
+                        Dim pendiente As Decimal = prestamo.Sum(Function(p) p.Pendiente)
+                        filas.Add(New Object() {empresa, prestamo.First().Fila("Cliente"), prestamo.Key, prestamo.Count(), pendiente})
+                        sCargos += prestamo.Count() : sPendiente += pendiente
+                    Next
+                    filas.Add(New Object() {"  Total de " & empresa, Nothing, Nothing, sCargos, sPendiente})
+                    tCargos += sCargos : tPendiente += sPendiente
+                Next
+                Return guardarInforme("Informe_De_Nominas_Hasta", "Informe de nóminas hasta el " & curConf.shortFecha(fecha), filtros,
+                                      {"Nómina (empresa)", "Cliente", "Préstamo", "Cargos", "Pendiente"},
+                                      filas, {"Totales", Nothing, Nothing, tCargos, tPendiente},
+                                      {"Nóminas: " & nominas, "Total pendiente: " & FormatNumber(tPendiente, curConf.decimalPlaces)})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "InformeDeNominasHasta")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' Ingresos cobrables: lo pendiente que vence en el período separado en capital e ingreso
+        ''' (de una cuota, la parte de interés según Principal / Monto; de los demás cargos, todo).
+        ''' </summary>
+        Public Function reporteIngresosCobrables(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Dim empleadoFiltro As Integer = empleadoEnAlcance(cargo, empleadoID)
+                Dim datos As DataTable = spCobrosInformesTA.spCargosPendientesEmpleado(hasta.Date.AddDays(1), empleadoFiltro)
+                Dim filas As New List(Of Object())
+                Dim tPendiente As Decimal = 0, tCapital As Decimal = 0, tIngreso As Decimal = 0
+                For Each fila As DataRow In datos.Rows
+                    If CDate(fila("Fecha")) < desde.Date Then Continue For
+                    Dim monto As Decimal = CDec(fila("Monto")) - CDec(fila("Descuento"))
+                    Dim pendiente As Decimal = monto - CDec(fila("Abonado"))
+                    If pendiente <= 0 Then Continue For
+                    Dim capital As Decimal = 0
+                    If CInt(fila("Orden")) = 0 AndAlso CDec(fila("Monto")) > 0 Then capital = Math.Round(pendiente * CDec(fila("Principal")) / CDec(fila("Monto")), 2)
+                    filas.Add(New Object() {fila("Cliente"), fila("PrestamoID"), CInt(fila("Numero")), nombreDeCargo(CInt(fila("TipoDeCargo"))),
+                                            CDate(fila("Fecha")), pendiente, capital, pendiente - capital})
+                    tPendiente += pendiente : tCapital += capital : tIngreso += pendiente - capital
+                Next
+                Return guardarInforme("Ingresos_Cobrables", "Ingresos cobrables",
+                                      {"Vencen desde: " & curConf.shortFecha(desde) & "   Hasta: " & curConf.shortFecha(hasta), lineaDeEmpleado(empleadoFiltro, Nothing)},
+                                      {"Cliente", "Préstamo", "Cuota", "Cargo", "Vence", "Pendiente", "Capital", "Ingreso"},
+                                      filas, {"Totales", Nothing, Nothing, Nothing, Nothing, tPendiente, tCapital, tIngreso},
+                                      {"Cargos: " & filas.Count, "Ingresos cobrables: " & FormatNumber(tIngreso, curConf.decimalPlaces)})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "reporteIngresosCobrables")
+                Return ""
+            End Try
+        End Function
+
+#End Region
+
+#Region "Más desgloses de cobros"
+
+        ''' <summary>Lo cobrado en el período sumado por cobrador (un no gerente, sólo lo suyo).</summary>
+        Public Function DesgloseDeCobrosPorEmpleados(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return desgloseDeCobrosAgrupados("Cobrados_Por_Empleado", "Cobrados por empleado", desde, hasta,
+                                                 empleadoEnAlcance(cargo, empleadoID), 0, Nothing, agrupacionDeCobros.porEmpleado)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCobrosPorEmpleados")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Los abonos anulados (reversados) del período, por recibo (un no gerente, sólo los suyos).</summary>
+        Public Function DesgloseDeCobrosAnulados(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return desgloseDeCobrosAgrupados("Desglose_De_Cobros_Anulados", "Desglose de cobros anulados", desde, hasta,
+                                                 empleadoEnAlcance(cargo, empleadoID), 0, Nothing, agrupacionDeCobros.porRecibo, True)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCobrosAnulados")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Lo cobrado en el período sumado por la moneda del préstamo: de la empresa, de una sucursal o de un empleado.</summary>
+        Public Function DesgloseDeCobrosPorMoneda(desde As Date, hasta As Date, tipoDeReporte As reportesDeCobros, sucursal As String, nombre As String,
+                                                  cargo As Integer, empleadoID As Integer) As String
+            Try
+                Dim oficinaID As Integer = 0, empleadoFiltro As Integer = 0
+                If Not ambitoDelInforme(tipoDeReporte, cargo, empleadoID, sucursal, oficinaID, empleadoFiltro) Then Return ""
+                Return desgloseDeCobrosAgrupados("Desglose_Cambio_De_Moneda", "Desglose de cobros por moneda", desde, hasta,
+                                                 empleadoFiltro, oficinaID, nombre, agrupacionDeCobros.porMoneda)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCobrosPorMoneda")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Reporte SAR: lo cobrado en el período por recibo, con los intereses, moras e impuestos cobrados.</summary>
+        Public Function ReporteSAR(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return desgloseDeCobrosAgrupados("Reporte_SAR", "Reporte SAR: ingresos e impuestos cobrados", desde, hasta,
+                                                 empleadoEnAlcance(cargo, empleadoID), 0, Nothing, agrupacionDeCobros.porRecibo)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "ReporteSAR")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' Por mes del período: préstamos hechos y lo prestado, y lo cobrado separado en capital,
+        ''' interés, moras, gastos, impuestos, seguros y otros.
+        ''' </summary>
+        Private Function resumenPorMes(desde As Date, hasta As Date, empleadoFiltro As Integer) As List(Of Object())
+            Dim prestamos As DataTable = spPrestamosInformesTA.spPrestamosGestionados(currentDate.AddDays(1), desde.Date, hasta.Date.AddDays(1), 0, empleadoFiltro)
+            Dim cobros As DataTable = spCobrosInformesTA.spCobrosDetalle(desde.Date, hasta.Date.AddDays(1), empleadoFiltro, 0)
+            Dim filas As New List(Of Object())
+            Dim mes As New Date(desde.Year, desde.Month, 1)
+            While mes <= hasta.Date
+                Dim inicio As Date = mes
+                Dim hechos = prestamos.Rows.Cast(Of DataRow).Where(Function(fila) CDate(fila("Fecha")).Year = inicio.Year AndAlso CDate(fila("Fecha")).Month = inicio.Month).ToList()
+                Dim sumas(7) As Decimal
+                For Each fila As DataRow In cobros.Rows
+                    Dim fecha As Date = CDate(fila("FechaTransaccion"))
+                    If fecha.Year <> inicio.Year OrElse fecha.Month <> inicio.Month Then Continue For
+                    Dim partes() As Decimal = montosDeCobro(fila)
+                    For i As Integer = 0 To 6
+                        sumas(i) += partes(i)
+                    Next
+                    sumas(7) += CDec(fila("Abono"))
+                Next
+                filas.Add(New Object() {inicio.ToString("yyyy-MM"), hechos.Count, hechos.Sum(Function(fila) CDec(fila("MontoPrestamo")))}.Concat(sumas.Cast(Of Object)).ToArray())
+                mes = mes.AddMonths(1)
+            End While
+            Return filas
+        End Function
+
+        Private ReadOnly columnasPorMes() As String = {"Mes", "Préstamos", "Prestado", "Capital", "Interés", "Moras", "Gastos", "Impuestos", "Seguros", "Otros", "Total cobrado"}
+
+        Private Function inicioDeTrimestre(fecha As Date) As Date
+            Return New Date(fecha.Year, ((fecha.Month - 1) \ 3) * 3 + 1, 1)
+        End Function
+
+        ''' <summary>Informe trimestral (CSV): el resumen por mes del trimestre de la fecha dada.</summary>
+        Public Function InformeTrimestralPR(fecha As Date, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Dim inicio As Date = inicioDeTrimestre(fecha)
+                Return guardarInforme("Informe_Trimestral_PR", "Informe trimestral", {"Trimestre: " & curConf.shortFecha(inicio)},
+                                      columnasPorMes, resumenPorMes(inicio, inicio.AddMonths(3).AddDays(-1), empleadoEnAlcance(cargo, empleadoID)), Nothing, Nothing, True)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "InformeTrimestralPR")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Reporte trimestral SAR: el resumen por mes del trimestre de la fecha dada, con sus totales.</summary>
+        Public Function ReporteTrimestralSAR(fecha As Date, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Dim inicio As Date = inicioDeTrimestre(fecha)
+                Dim fin As Date = inicio.AddMonths(3).AddDays(-1)
+                Dim empleadoFiltro As Integer = empleadoEnAlcance(cargo, empleadoID)
+                Dim filas As List(Of Object()) = resumenPorMes(inicio, fin, empleadoFiltro)
+                Dim totales As New List(Of Object) From {"Totales"}
+                For i As Integer = 1 To columnasPorMes.Length - 1
+                    Dim columna As Integer = i
+                    If i = 1 Then
+                        totales.Add(filas.Sum(Function(fila) CInt(fila(columna))))
+                    Else
+                        totales.Add(filas.Sum(Function(fila) CDec(fila(columna))))
+                    End If
+                Next
+                Return guardarInforme("Reporte_Trimestral_SAR", "Reporte trimestral SAR",
+                                      {"Trimestre: " & curConf.shortFecha(inicio) & " al " & curConf.shortFecha(fin), lineaDeEmpleado(empleadoFiltro, Nothing)},
+                                      columnasPorMes, filas, totales.ToArray(),
+                                      {"Ingresos (total menos capital): " & FormatNumber(CDec(totales(10)) - CDec(totales(3)), curConf.decimalPlaces),
+                                       "Impuestos cobrados: " & FormatNumber(CDec(totales(7)), curConf.decimalPlaces)})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "ReporteTrimestralSAR")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Los gastos, costos legales y otros cobros cargados en el período, con lo abonado y lo pendiente (un no gerente, los de sus préstamos).</summary>
+        Public Function DesgloseDeCostosYGastos(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Dim empleadoFiltro As Integer = empleadoEnAlcance(cargo, empleadoID)
+                Dim datos As DataTable = spPrestamosInformesTA.spCostosYGastos(desde.Date, hasta.Date.AddDays(1), 0, empleadoFiltro)
+                Dim filas As New List(Of Object())
+                Dim tMonto As Decimal = 0, tAbonado As Decimal = 0, tPendiente As Decimal = 0
+                For Each fila As DataRow In datos.Rows
+                    Dim monto As Decimal = CDec(fila("Monto")) - CDec(fila("Descuento")), abonado As Decimal = CDec(fila("Abonado"))
+                    Dim pendiente As Decimal = If(CInt(fila("Estado")) = cargoSaldado, 0D, Math.Max(0D, monto - abonado))
+                    filas.Add(New Object() {CDate(fila("Fecha")), fila("PrestamoID"), fila("Cliente"), nombreDeCargo(CInt(fila("TipoDeCargo"))),
+                                            fila("TipoDeCosto"), monto, abonado, pendiente})
+                    tMonto += monto : tAbonado += abonado : tPendiente += pendiente
+                Next
+                Return guardarInforme("Desglose_De_Costos_Y_Gastos", "Desglose de costos y gastos",
+                                      {"Desde: " & curConf.shortFecha(desde) & "   Hasta: " & curConf.shortFecha(hasta), lineaDeEmpleado(empleadoFiltro, Nothing, "Encargado: ")},
+                                      {"Fecha", "Préstamo", "Cliente", "Cargo", "Tipo de costo", "Monto", "Abonado", "Pendiente"},
+                                      filas, {"Totales", Nothing, Nothing, Nothing, Nothing, tMonto, tAbonado, tPendiente},
+                                      {"Cargos: " & filas.Count, "Total cargado: " & FormatNumber(tMonto, curConf.decimalPlaces)})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCostosYGastos")
+                Return ""
+            End Try
+        End Function
+
+#End Region
+
+#Region "Más desgloses de préstamos"
+
+        ''' <summary>Los préstamos hechos en el período sumados por mes (un no gerente, sólo los suyos).</summary>
+        Public Function reportePrestamosPorMes(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Dim empleadoFiltro As Integer = empleadoEnAlcance(cargo, empleadoID)
+                Dim datos As DataTable = spPrestamosInformesTA.spPrestamosGestionados(currentDate.AddDays(1), desde.Date, hasta.Date.AddDays(1), 0, empleadoFiltro)
+                Dim filas As New List(Of Object())
+                Dim tCantidad As Integer = 0, tMonto As Decimal = 0, tCargos As Decimal = 0, tCobrado As Decimal = 0
+                For Each mes In datos.Rows.Cast(Of DataRow).GroupBy(Function(fila) CDate(fila("Fecha")).ToString("yyyy-MM")).OrderBy(Function(g) g.Key)
+                    Dim monto As Decimal = mes.Sum(Function(fila) CDec(fila("MontoPrestamo")))
+                    Dim cargos As Decimal = mes.Sum(Function(fila) CDec(fila("Cargos")))
+                    Dim cobrado As Decimal = mes.Sum(Function(fila) CDec(fila("Cobrado")))
+                    filas.Add(New Object() {mes.Key, mes.Count(), monto, cargos, cobrado, cargos - cobrado})
+                    tCantidad += mes.Count() : tMonto += monto : tCargos += cargos : tCobrado += cobrado
+                Next
+                Return guardarInforme("Prestamos_Por_Mes", "Préstamos por mes",
+                                      {"Hechos desde: " & curConf.shortFecha(desde) & "   Hasta: " & curConf.shortFecha(hasta), lineaDeEmpleado(empleadoFiltro, Nothing, "Encargado: ")},
+                                      {"Mes", "Préstamos", "Prestado", "Cargos", "Cobrado", "Balance"},
+                                      filas, {"Totales", tCantidad, tMonto, tCargos, tCobrado, tCargos - tCobrado},
+                                      {"Préstamos: " & tCantidad, "Total prestado: " & FormatNumber(tMonto, curConf.decimalPlaces)})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "reportePrestamosPorMes")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Los préstamos hechos en el período que siguen activos, de todas las sucursales (un no gerente, los suyos).</summary>
+        Public Function DesgloseDePrestamosActivos(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return desgloseDePrestamos("Desglose_De_Prestamos_Activos", "Desglose de préstamos gestionados activos", False, desde, hasta,
+                                           0, empleadoEnAlcance(cargo, empleadoID), True)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDePrestamosActivos")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Los préstamos hechos en el período en todas las sucursales, cada uno con la suya (un no gerente, los suyos).</summary>
+        Public Function DesgloseDePrestamosPorSucursales(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return desgloseDePrestamos("Desglose_De_Prestamos_Por_Sucursales", "Desglose de préstamos gestionados por sucursales", False, desde, hasta,
+                                           0, empleadoEnAlcance(cargo, empleadoID))
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDePrestamosPorSucursales")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Los préstamos hechos (o saldados) en el período que gestiona el encargado dado; sólo un gerente ve los de otro.</summary>
+        Public Function DesgloseDePrestamosPorEncargado(desde As Date, hasta As Date, nombre As String, cargo As Integer, empleadoID As Integer,
+                                                        saldados As Boolean) As String
+            Try
+                If Not puedeVerEmpleado(cargo, empleadoID) Then Return ""
+                Return desgloseDePrestamos(If(saldados, "Desglose_De_Prestamos_Saldados_Encargado", "Desglose_De_Prestamos_Encargado"),
+                                           If(saldados, "Desglose de préstamos saldados del encargado", "Desglose de préstamos gestionados del encargado"),
+                                           saldados, desde, hasta, 0, empleadoID, False, nombre)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDePrestamosPorEncargado")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' Escribe las filas de datos en un archivo CSV con las columnas dadas; además de las de
+        ''' datos: Saldo (Cargos menos Cobrado), SaldoAcumulado, Pendiente (Monto menos Descuento
+        ''' menos Abonado) y EtapaNombre.
+        ''' </summary>
+        Private Function tablaEnCSV(archivo As String, titulo As String, filtros As IEnumerable(Of String), datos As DataTable, columnas() As String) As String
+            Dim filas As New List(Of Object())
+            Dim acumulado As Decimal = 0
+            For Each fila As DataRow In datos.Rows
+                Dim saldo As Decimal = 0
+                If datos.Columns.Contains("Cargos") Then saldo = CDec(fila("Cargos")) - CDec(fila("Cobrado"))
+                acumulado += saldo
+                Dim valores As New List(Of Object)
+                For Each columna As String In columnas
+                    Select Case columna
+                        Case "Saldo" : valores.Add(saldo)
+                        Case "SaldoAcumulado" : valores.Add(acumulado)
+                        Case "Pendiente" : valores.Add(CDec(fila("Monto")) - CDec(fila("Descuento")) - CDec(fila("Abonado")))
+                        Case "EtapaNombre" : valores.Add(nombreDeEtapa(CInt(fila("Etapa"))))
+                        Case Else : valores.Add(fila(columna))
+                    End Select
+                Next
+                filas.Add(valores.ToArray())
+            Next
+            Return guardarInforme(archivo, titulo, filtros, columnas, filas, Nothing, Nothing, True)
+        End Function
+
+        Private Function prestamosAlCorte(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As DataTable
+            Return spPrestamosInformesTA.spPrestamosAlCorte(hasta.Date.AddDays(1), desde.Date, 0, empleadoEnAlcance(cargo, empleadoID))
+        End Function
+
+        ''' <summary>Saldos corrientes (CSV): los préstamos vivos a la fecha con su saldo y lo vencido.</summary>
+        Public Function SaldosCorrientesExcel(hasta As Date, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return tablaEnCSV("Saldos_Corrientes", "Saldos corrientes", Nothing, prestamosAlCorte(hasta, hasta, cargo, empleadoID),
+                                  {"PrestamoID", "Cliente", "Cedula", "EtapaNombre", "MontoPrestamo", "Cargos", "Cobrado", "Saldo", "Vencido"})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "SaldosCorrientesExcel")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Estados al corte (CSV): la etapa, las cuotas vencidas y lo vencido de cada préstamo al corte.</summary>
+        Public Function EstadosAlCorteExcel(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return tablaEnCSV("Estados_Al_Corte", "Estados al corte", Nothing, prestamosAlCorte(desde, hasta, cargo, empleadoID),
+                                  {"PrestamoID", "Fecha", "Cliente", "EtapaNombre", "FechaSaldado", "CuotasVencidas", "Vencido", "Saldo"})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "EstadosAlCorteExcel")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Montos al corte (CSV): prestado, cargos, cobrado en el período y hasta el corte, saldo y vencido.</summary>
+        Public Function MontosAlCorteExcel(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return tablaEnCSV("Montos_Al_Corte", "Montos al corte", Nothing, prestamosAlCorte(desde, hasta, cargo, empleadoID),
+                                  {"PrestamoID", "Fecha", "Cliente", "MontoPrestamo", "Cargos", "CobradoPeriodo", "Cobrado", "Saldo", "Vencido"})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "MontosAlCorteExcel")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Saldos acumulados al corte (CSV): el saldo de cada préstamo y la suma de los saldos hasta él.</summary>
+        Public Function SaldosAcumuladosAlCorteExcel(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return tablaEnCSV("Saldos_Acumulados_Al_Corte", "Saldos acumulados al corte", Nothing, prestamosAlCorte(desde, hasta, cargo, empleadoID),
+                                  {"PrestamoID", "Fecha", "Cliente", "MontoPrestamo", "Saldo", "SaldoAcumulado"})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "SaldosAcumuladosAlCorteExcel")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Recapitulación de contratos (CSV): los préstamos hechos en el período con sus condiciones.</summary>
+        Public Function RecapitulacionDeContratosExcel(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return tablaEnCSV("Recapitulacion_De_Contratos", "Recapitulación de contratos", Nothing,
+                                  spPrestamosInformesTA.spPrestamosGestionados(currentDate.AddDays(1), desde.Date, hasta.Date.AddDays(1), 0, empleadoEnAlcance(cargo, empleadoID)),
+                                  {"PrestamoID", "Fecha", "ClienteID", "Cliente", "Cedula", "GaranteID", "Empleado", "OficinaID", "Moneda", "MontoPrestamo",
+                                   "Interes", "CantidadDeCuotas", "FrecuenciaDePagos", "EtapaNombre"})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "RecapitulacionDeContratosExcel")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>El archivo para DataCrédito (CSV): cada préstamo vivo con la cédula del cliente, su saldo y su atraso a hoy.</summary>
+        Public Function reporteDataCredito(cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return tablaEnCSV("Reporte_DataCredito", "Reporte para DataCrédito", Nothing,
+                                  filasDe(prestamosAlCorte(currentDate, currentDate, cargo, empleadoID), Function(fila) etapasActivas.Contains(CInt(fila("Etapa")))),
+                                  {"Cedula", "Cliente", "PrestamoID", "Fecha", "Moneda", "MontoPrestamo", "Saldo", "Vencido", "CuotasVencidas", "EtapaNombre"})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "reporteDataCredito")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Relación de perfiles (CSV): los clientes con préstamos vivos, su identificación, teléfono y empleo; con capital, lo prestado y lo cobrado.</summary>
+        Public Function RelacionDePerfilesExcel(conCapital As Boolean, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Dim columnas As New List(Of String) From {"ClienteID", "Cliente", "Cedula", "Telefono", "Profesion", "Empresa", "Ingreso", "Prestamos"}
+                If conCapital Then columnas.AddRange({"Prestado", "Cobrado"})
+                Return tablaEnCSV(If(conCapital, "Relacion_De_Perfiles_Y_Capital", "Relacion_De_Perfiles"), "Relación de perfiles", Nothing,
+                                  spPrestamosInformesTA.spPerfilesDeClientes(0, empleadoEnAlcance(cargo, empleadoID), True), columnas.ToArray())
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "RelacionDePerfilesExcel")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Relación de valores de cuotas (CSV): las cuotas de los préstamos vivos con su capital, interés, lo abonado y lo pendiente.</summary>
+        Public Function RelacionDeValoresDeCuotasExcel(cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return tablaEnCSV("Relacion_De_Valores_De_Cuotas", "Relación de valores de cuotas", Nothing,
+                                  spPrestamosInformesTA.spCuotasDeVivos(empleadoEnAlcance(cargo, empleadoID)),
+                                  {"PrestamoID", "Cliente", "Numero", "Fecha", "Monto", "Principal", "Interes", "Descuento", "Abonado", "Pendiente"})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "RelacionDeValoresDeCuotasExcel")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Saldos proyectados por pagos (CSV): por cada cuota pendiente de un préstamo vivo, lo que el préstamo deberá en cuotas después de pagarla.</summary>
+        Public Function SaldosProyectadosPorPagosExcel(cargo As Integer, empleadoID As Integer) As String
+            Try
+                Dim datos As DataTable = spPrestamosInformesTA.spCuotasDeVivos(empleadoEnAlcance(cargo, empleadoID))
+                Dim filas As New List(Of Object())
+                For Each prestamo In datos.Rows.Cast(Of DataRow).GroupBy(Function(fila) CStr(fila("PrestamoID")))
+                    Dim pendientes = prestamo.Where(Function(fila) CInt(fila("Estado")) <> cargoSaldado) _
+                                             .Select(Function(fila) New With {.Fila = fila, .Pendiente = CDec(fila("Monto")) - CDec(fila("Descuento")) - CDec(fila("Abonado"))}) _
+                                             .Where(Function(p) p.Pendiente > 0).ToList()
+                    Dim saldo As Decimal = pendientes.Sum(Function(p) p.Pendiente)
+                    For Each cuota In pendientes
+                        saldo -= cuota.Pendiente
+                        filas.Add(New Object() {prestamo.Key, cuota.Fila("Cliente"), cuota.Fila("Numero"), CDate(cuota.Fila("Fecha")), cuota.Pendiente, saldo})
+                    Next
+                Next
+                Return guardarInforme("Saldos_Proyectados_Por_Pagos", "Saldos proyectados por pagos", Nothing,
+                                      {"PrestamoID", "Cliente", "Numero", "Fecha", "Pago", "SaldoDespues"}, filas, Nothing, Nothing, True)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "SaldosProyectadosPorPagosExcel")
+                Return ""
+            End Try
+        End Function
+
+#End Region
+
+#Region "Clientes y garantías"
+
+        ''' <summary>La lista de clientes con sus préstamos activos y lo prestado en ellos (un no gerente, contando sólo sus préstamos).</summary>
+        Public Function ListaDeClientes(cargo As Integer, empleadoID As Integer) As String
+            Try
+                Dim empleadoFiltro As Integer = empleadoEnAlcance(cargo, empleadoID)
+                Dim datos As DataTable = spPrestamosInformesTA.spPerfilesDeClientes(0, empleadoFiltro, False)
+                Dim filas As New List(Of Object())
+                Dim tPrestamos As Integer = 0, tPrestado As Decimal = 0
+                For Each fila As DataRow In datos.Rows
+                    filas.Add(New Object() {fila("ClienteID"), fila("Cliente"), fila("Cedula"), fila("Telefono"), CInt(fila("Prestamos")), CDec(fila("Prestado"))})
+                    tPrestamos += CInt(fila("Prestamos")) : tPrestado += CDec(fila("Prestado"))
+                Next
+                Return guardarInforme("Lista_De_Clientes", "Lista de clientes", {lineaDeEmpleado(empleadoFiltro, Nothing, "Préstamos de: ")},
+                                      {"Cliente", "Nombre", "Cédula", "Teléfono", "Préstamos activos", "Prestado"},
+                                      filas, {"Totales", Nothing, Nothing, Nothing, tPrestamos, tPrestado}, {"Clientes: " & filas.Count})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "ListaDeClientes")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' Historial de crédito corto del cliente: sus préstamos con las cuotas pagadas a tiempo y
+        ''' tarde, las vencidas, el mayor atraso en días, el balance y lo vencido a hoy.
+        ''' </summary>
+        Public Function HistorialDeCreditoCorto(clienteID As Integer) As String
+            Try
+                Dim datos As DataTable = spPrestamosInformesTA.spHistorialCliente(currentDate.AddDays(1), clienteID)
+                Dim filas As New List(Of Object())
+                Dim tATiempo As Integer = 0, tTarde As Integer = 0, tVencidas As Integer = 0, mayor As Integer = 0
+                For Each fila As DataRow In datos.Rows
+                    Dim aTiempo As Integer = CInt(fila("ATiempo")), tarde As Integer = CInt(fila("Tarde")), vencidas As Integer = CInt(fila("CuotasVencidas"))
+                    Dim atraso As Integer = CInt(fila("MaxAtraso"))
+                    filas.Add(New Object() {fila("PrestamoID"), CDate(fila("Fecha")).Date, nombreDeEtapa(CInt(fila("Etapa"))), CDec(fila("MontoPrestamo")),
+                                            aTiempo, tarde, vencidas, atraso, CDec(fila("Cargos")) - CDec(fila("Cobrado")), CDec(fila("Vencido"))})
+                    tATiempo += aTiempo : tTarde += tarde : tVencidas += vencidas : mayor = Math.Max(mayor, atraso)
+                Next
+                Return guardarInforme("Historial_De_Credito_" & clienteID, "Historial de crédito corto",
+                                      {"Cliente: " & spClientesTA.spClienteRetrieveNombre(clienteID) & " (" & clienteID & ")", "Al día " & curConf.shortFecha(currentDate)},
+                                      {"Préstamo", "Fecha", "Etapa", "Prestado", "Cuotas a tiempo", "Cuotas tarde", "Cuotas vencidas", "Mayor atraso (días)", "Balance", "Vencido"},
+                                      filas, Nothing,
+                                      {"Préstamos: " & filas.Count, "Cuotas pagadas a tiempo: " & tATiempo, "Cuotas pagadas tarde: " & tTarde,
+                                       "Cuotas vencidas sin pagar: " & tVencidas, "Mayor atraso: " & mayor & " días"})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "HistorialDeCreditoCorto")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' Las garantías de los clientes de la sucursal (vacía, todas). Con perfiles, una línea
+        ''' por cliente con garantías o préstamos activos: su identificación, empleo, lo prestado
+        ''' y el valor de sus garantías.
+        ''' </summary>
+        Public Function ReporteDeGarantias(sucursal As String, conPerfiles As Boolean) As String
+            Try
+                Dim oficinaID As Integer = 0
+                If sucursal IsNot Nothing AndAlso sucursal.Trim <> "" Then oficinaID = oficinaDeCodigo(sucursal)
+                Dim garantias As DataTable = spPrestamosInformesTA.spGarantiasInforme(oficinaID)
+                Dim filtros As New List(Of String) From {If(oficinaID = 0, "Todas las sucursales", "Sucursal: " & oficinaID)}
+                Dim filas As New List(Of Object())
+                Dim tValor As Decimal = 0
+                If Not conPerfiles Then
+                    For Each fila As DataRow In garantias.Rows
+                        filas.Add(New Object() {fila("Cliente"), fila("Articulo"), fila("Tipo"), fila("Detalle"), CInt(fila("Cantidad")), CDec(fila("ValorUnidad")), CDec(fila("Valor"))})
+                        tValor += CDec(fila("Valor"))
+                    Next
+                    Return guardarInforme(If(oficinaID = 0, "Garantias", "Garantias_Sucursal"), "Reporte de garantías", filtros,
+                                          {"Cliente", "Artículo", "Tipo", "Detalle", "Cantidad", "Valor unidad", "Valor"},
+                                          filas, {"Totales", Nothing, Nothing, Nothing, Nothing, Nothing, tValor},
+                                          {"Garantías: " & filas.Count, "Valor total: " & FormatNumber(tValor, curConf.decimalPlaces)})
+                End If
+                Dim tPrestado As Decimal = 0
+                For Each fila As DataRow In spPrestamosInformesTA.spPerfilesDeClientes(oficinaID, 0, False).Rows
+                    Dim clienteID As Integer = CInt(fila("ClienteID"))
+                    Dim suyas = garantias.Rows.Cast(Of DataRow).Where(Function(g) CInt(g("ClienteID")) = clienteID).ToList()
+                    If suyas.Count = 0 AndAlso CInt(fila("Prestamos")) = 0 Then Continue For
+                    Dim valor As Decimal = suyas.Sum(Function(g) CDec(g("Valor")))
+                    Dim prestado As Decimal = CDec(fila("Prestado"))
+                    filas.Add(New Object() {fila("Cliente"), fila("Cedula"), fila("Telefono"), fila("Empresa"), CInt(fila("Prestamos")), prestado,
+                                            suyas.Count, valor, If(prestado > 0, CObj(Math.Round(valor / prestado * 100, 2)), Nothing)})
+                    tValor += valor : tPrestado += prestado
+                Next
+                Return guardarInforme("Perfiles_Y_Garantias", "Perfiles y garantías", filtros,
+                                      {"Cliente", "Cédula", "Teléfono", "Empresa", "Préstamos activos", "Prestado", "Garantías", "Valor de garantías", "Cobertura %"},
+                                      filas, {"Totales", Nothing, Nothing, Nothing, Nothing, tPrestado, Nothing, tValor, Nothing},
+                                      {"Clientes: " & filas.Count, "Valor de garantías: " & FormatNumber(tValor, curConf.decimalPlaces)})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "ReporteDeGarantias")
+                Return ""
+            End Try
+        End Function
+
+#End Region
+
+#Region "Balances de cuentas y contabilidad"
+
+        ''' <summary>
+        ''' Los balances de las cuentas a la fecha (depósitos menos retiros vigentes hasta ese día):
+        ''' de la empresa (cobrables), de una sucursal o de las cuentas que gestiona un empleado.
+        ''' </summary>
+        Public Function reporteBalancesDeCuentas(fecha As Date, cargo As Integer, empleadoID As Integer, tipoDeReporte As reportesDeCobros,
+                                                 tipoDeCuenta As TipoDeCuenta, Optional sucursal As String = Nothing) As String
+            Try
+                Dim oficinaID As Integer = 0, empleadoFiltro As Integer = 0
+                If Not ambitoDelInforme(tipoDeReporte, cargo, empleadoID, sucursal, oficinaID, empleadoFiltro) Then Return ""
+                Dim datos As DataTable = spCuentasInformesTA.spBalancesDeCuentas(fecha.Date.AddDays(1), CInt(tipoDeCuenta), oficinaID, empleadoFiltro)
+                Dim filas As New List(Of Object())
+                Dim tTransacciones As Integer = 0, tBalance As Decimal = 0
+                For Each fila As DataRow In datos.Rows
+                    filas.Add(New Object() {fila("CuentaID"), fila("Cliente"), nombreDeTipoDeCuenta(CInt(fila("TipoDeCuenta"))), CInt(fila("SucursalID")),
+                                            CInt(fila("Transacciones")), If(IsDBNull(fila("Ultima")), Nothing, CObj(CDate(fila("Ultima")))), CDec(fila("Balance"))})
+                    tTransacciones += CInt(fila("Transacciones")) : tBalance += CDec(fila("Balance"))
+                Next
+                Return guardarInforme("Balances_De_Cuentas", "Balances de cuentas al " & curConf.shortFecha(fecha),
+                                      {"Tipo de cuenta: " & nombreDeTipoDeCuenta(CInt(tipoDeCuenta)), If(oficinaID = 0, "Todas las sucursales", "Sucursal: " & oficinaID),
+                                       lineaDeEmpleado(empleadoFiltro, Nothing, "Gestionadas por: ")},
+                                      {"Cuenta", "Titular", "Tipo de cuenta", "Sucursal", "Transacciones", "Última", "Balance"},
+                                      filas, {"Totales", Nothing, Nothing, Nothing, tTransacciones, Nothing, tBalance},
+                                      {"Cuentas: " & filas.Count, "Balance total: " & FormatNumber(tBalance, curConf.decimalPlaces)})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "reporteBalancesDeCuentas")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>Las entradas del diario del período, línea por línea, con los débitos y créditos y si cuadran.</summary>
+        Public Function reporteEntradasDeDiario(desde As Date, hasta As Date) As String
+            Try
+                Dim datos As DataTable = spCuentasInformesTA.spEntradasDeDiario(desde.Date, hasta.Date.AddDays(1))
+                Dim filas As New List(Of Object())
+                Dim tDebito As Decimal = 0, tCredito As Decimal = 0
+                For Each fila As DataRow In datos.Rows
+                    filas.Add(New Object() {CDate(fila("Fecha")), fila("CuentaContable"), CDec(fila("Debito")), CDec(fila("Credito")),
+                                            fila("Concepto"), fila("Referencia"), If(CBool(fila("Anulacion")), "Anulación", "")})
+                    tDebito += CDec(fila("Debito")) : tCredito += CDec(fila("Credito"))
+                Next
+                Return guardarInforme("Entradas_Desglosadas", "Entradas de diario desglosadas",
+                                      {"Desde: " & curConf.shortFecha(desde) & "   Hasta: " & curConf.shortFecha(hasta)},
+                                      {"Fecha", "Cuenta contable", "Débito", "Crédito", "Concepto", "Referencia", ""},
+                                      filas, {"Totales", Nothing, tDebito, tCredito, Nothing, Nothing, Nothing},
+                                      {"Líneas: " & filas.Count, If(tDebito = tCredito, "Los débitos y los créditos cuadran.", "Diferencia: " & FormatNumber(tDebito - tCredito, curConf.decimalPlaces))})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "reporteEntradasDeDiario")
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>El catálogo de cuentas contables del diario con sus débitos, créditos y saldo a la fecha.</summary>
+        Public Function reporteCatalogoDeCuentas(hasta As Date) As String
+            Try
+                Dim datos As DataTable = spCuentasInformesTA.spCatalogoDeCuentas(hasta.Date.AddDays(1))
+                Dim filas As New List(Of Object())
+                Dim tDebito As Decimal = 0, tCredito As Decimal = 0
+                For Each fila As DataRow In datos.Rows
+                    Dim debito As Decimal = CDec(fila("Debitos")), credito As Decimal = CDec(fila("Creditos"))
+                    filas.Add(New Object() {fila("CuentaContable"), CInt(fila("Lineas")), debito, credito, debito - credito})
+                    tDebito += debito : tCredito += credito
+                Next
+                Return guardarInforme("Catalogo_De_Cuentas", "Catálogo de cuentas al " & curConf.shortFecha(hasta), Nothing,
+                                      {"Cuenta contable", "Líneas", "Débitos", "Créditos", "Saldo"},
+                                      filas, {"Totales", Nothing, tDebito, tCredito, tDebito - tCredito}, {"Cuentas contables: " & filas.Count})
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, "reporteCatalogoDeCuentas")
+                Return ""
+            End Try
         End Function
 
 #End Region

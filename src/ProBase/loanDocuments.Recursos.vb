@@ -163,7 +163,7 @@ Namespace Global.ProBase
         ''' Busca clientes por el término: un formato de identificación (idFormatID = su tipo de
         ''' documento), "Número de Cédula", "Fecha De Nacimiento", "Nombres", "Apellidos", "Nombre
         ''' Completo", "Apodo", "Número de ..." (el ClienteID) o el código del préstamo ("Cuenta
-        ''' (Préstamo, Código)", "Préstamo", "Código"). Devuelve {cantidad, fila} si hay un cliente,
+        ''' (Préstamo, Código)", "Préstamo", "Código", "Código de Préstamo"). Devuelve {cantidad, fila} si hay un cliente,
         ''' {cantidad, tabla} si hay varios, {-1, tabla de préstamos} si se buscó por código y se
         ''' halló, o {0, Nothing}.
         ''' </summary>
@@ -174,7 +174,7 @@ Namespace Global.ProBase
 
             If idFormatID >= 0 Then
                 clientes = spClientesTA.spClientesIDCard(texto, CShort(idFormatID), CShort(Entidades.Clientes))
-            ElseIf nombre.StartsWith("Cuenta(Préstamo", StringComparison.OrdinalIgnoreCase) OrElse nombre = "Préstamo" OrElse nombre = "Código" OrElse nombre = "Cuenta" Then
+            ElseIf nombre.StartsWith("Cuenta(Préstamo", StringComparison.OrdinalIgnoreCase) OrElse nombre = "Préstamo" OrElse nombre.StartsWith("Código", StringComparison.OrdinalIgnoreCase) OrElse nombre = "Cuenta" Then
                 Dim prestamos As prestamosDS.spPrestamosDataTable = spPrestamosTA.spPrestamosBuscarID(texto)
                 If prestamos.Count = 0 Then Return New Object() {0, Nothing}
                 Return New Object() {-1, prestamos}

@@ -101,9 +101,7 @@ Namespace Global.coreTypes
 
         ''' <summary>Funciones que se autorizan por cargo (columna Funcion de spAutorizaciones).</summary>
         ''' <remarks>
-        ''' Empiezan en 1: ImplementarAutorizaciones (frmPresTent.2) compara la Funcion con el campo
-        ''' Boolean accesoMultisucursal (0 o -1), y ninguna Funcion debe caer allí por error.
-        ''' AplicarMora12 y CancelarDocumentos5 toman el número de su nombre; las demás siguen el
+        ''' Empiezan en 1. AplicarMora12 y CancelarDocumentos5 toman el número de su nombre; las demás siguen el
         ''' orden de la lista.
         ''' </remarks>
         Public Enum Funciones

@@ -203,7 +203,7 @@ Namespace Global.coreTypes
         ''' <summary>Qué se busca y qué vista se abre al buscar un préstamo.</summary>
         ''' <remarks>
         ''' porClienteID, porPrestamoID y porTitulo (0 a 2) vienen del archivo original. Cliente,
-        ''' Codeudor y Codeudor2do (menú Tipo De Deudor) son otra elección y no coinciden con ellos.
+        ''' Codeudor y Codeudor2do (menú Tipo De Deudor) los atiende también buscarPrestamo.
         ''' </remarks>
         Public Enum tipoDeBusqueda
             porClienteID = 0

@@ -38,7 +38,7 @@ Namespace Global.loanBase
             Dim total As Decimal = 0
             For Each abonoRow As cobrosDS.spAbonosRow In abonos
                 If abonoRow.Estado = estados.reversed Then Continue For
-                texto.AppendLine(Config.curConf.toPhrase(System.Enum.GetName(GetType(TipoDeCobro), CInt(abonoRow.TipoDeAbono))) & ": " & FormatCurrency(abonoRow.Abono))
+                texto.AppendLine(nombreDeAbono(abonoRow.TipoDeAbono) & ": " & FormatCurrency(abonoRow.Abono))
                 total += abonoRow.Abono
             Next
             If abonos.Count = 0 Then total = reciboRow.Monto
@@ -52,6 +52,20 @@ Namespace Global.loanBase
             oDoc.PrintOut()
             oDoc.Close(False)
         End Sub
+
+        ''' <summary>El concepto de un abono (TipoDeCobro repite valores: Moras = Cuota, interesVencido = Mora).</summary>
+        Private Shared Function nombreDeAbono(tipo As Short) As String
+            Select Case tipo
+                Case TipoDeCobro.Cuota : Return "Cuota"
+                Case TipoDeCobro.abonoDeCuotas : Return "Abono a cuota"
+                Case TipoDeCobro.Mora : Return "Mora"
+                Case TipoDeCobro.Gasto : Return "Gasto/Cargo"
+                Case TipoDeCobro.Impuestos : Return "Impuesto"
+                Case TipoDeCobro.OtroCobro : Return "Otro cobro"
+                Case TipoDeCobro.Seguro : Return "Seguro"
+                Case Else : Return "Cargo"
+            End Select
+        End Function
 
     End Class
 

@@ -384,6 +384,7 @@ Namespace Global.loanBase
                 End If
 
                 With saldosDelPrestamo
+                    .curPrestamoRow = prestamoRow
                     .rCapitalPrestado = If(capitalCuotas > 0, capitalCuotas, prestamoRow.MontoPrestamo)
                     .rCapitalCobrado = capitalCobrado
                     .rInteresCobrado = interesCobrado

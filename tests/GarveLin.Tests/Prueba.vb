@@ -6,8 +6,12 @@ Imports Config
 ''' </summary>
 Public Module Prueba
 
+    ''' <summary>Cierra, en el hilo de las pruebas, los mensajes que ninguna prueba atiende.</summary>
+    <ThreadStatic> Private guardia As IDisposable
+
     ''' <summary>Pone la configuración en una empresa nueva, en el servidor de las pruebas.</summary>
     Public Sub nuevaEmpresa()
+        If guardia Is Nothing Then guardia = New Contestador(Function(oForm) True, 5000)
         Dim nombre As String = "prueba" & Guid.NewGuid().ToString("N").Substring(0, 12)
         curConf.softwareRegRoot = "Software\GarveLinPruebas\" & nombre
         curConf.puertoDB = CInt(If(Environment.GetEnvironmentVariable("GARVELIN_PGPORT"), "5432"))
@@ -70,16 +74,25 @@ Public Module Prueba
         Private WithEvents oTimer As New Timer With {.Interval = 100}
         Private responder As Func(Of Form, Boolean)
         Private atendidas As New HashSet(Of Form)
+        ''' <summary>Cuánto espera un mensaje antes de cerrarlo (la guardia deja que la prueba conteste antes).</summary>
+        Private espera As Integer
+        Private vistas As New Dictionary(Of Form, Date)
 
-        Public Sub New(responder As Func(Of Form, Boolean))
+        Public Sub New(responder As Func(Of Form, Boolean), Optional espera As Integer = 0)
             Me.responder = responder
+            Me.espera = espera
             oTimer.Start()
         End Sub
 
         Private Sub oTimer_Tick(sender As Object, e As EventArgs) Handles oTimer.Tick
             For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                If Not oForm.Modal OrElse atendidas.Contains(oForm) Then Continue For
+                If Not oForm.Modal OrElse Not oForm.Visible OrElse atendidas.Contains(oForm) Then Continue For
+                If Not vistas.ContainsKey(oForm) Then vistas(oForm) = Now
+                If (Now - vistas(oForm)).TotalMilliseconds < espera Then Continue For
                 atendidas.Add(oForm)
+                ' Una forma que se vuelve a mostrar (el mismo calendario para Desde y Hasta) se contesta otra vez.
+                Dim oVista As Form = oForm
+                AddHandler oForm.VisibleChanged, Sub() If Not oVista.Visible Then atendidas.Remove(oVista) : vistas.Remove(oVista)
                 If oForm.GetType().Name.Contains("MessageBox") Then
                     ' El MessageBox de Mono dibuja su texto, guardado en el campo msgbox_text.
                     Dim oCampo = oForm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)

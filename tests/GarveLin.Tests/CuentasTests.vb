@@ -1,0 +1,337 @@
+Imports CoreDB
+Imports coreTypes
+
+''' <summary>La pestaña de cuentas: abrir una cuenta, depositar, retirar, anular, cambiar su estado y pasar páginas.</summary>
+Public Class CuentasTests
+
+    <Fact>
+    Public Sub LaCuentaSeCreaYSeLeeDeNuevo()
+        Dim PTent As GarveLin.frmPresTent = abrirCuentas()
+        Try
+            Dim oCuentas As GarveLin.DepositsControl = PTent.oCuentasControl
+            Dim titular As Integer = nuevoCliente(PTent, "Rosa", "Almonte")
+            Dim cotitular As Integer = nuevoCliente(PTent, "Juan", "Almonte")
+            Assert.Contains("Fecha De Nacimiento", oCuentas.busquedaComboBox.ComboBox.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+
+            ' Sin titular la cuenta no se guarda.
+            Prueba.mensajes.Clear()
+            crearCuenta(PTent, Nothing, Nothing, "5.5")
+            Assert.Contains("Falta agregar el titulado principal.", Prueba.mensajes)
+            Assert.Equal(0, PTent.oLoans.spCuentasTA.spCuentas().Count)
+
+            Dim cuentaID As String = crearCuenta(PTent, titular, cotitular, "5.5")
+            Dim oFila As CuentasDS.spCuentasRow = PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0)
+            Assert.Equal(titular, oFila.TituladoID)
+            Assert.Equal(cotitular, oFila.CoTituladoID)
+            Assert.Equal(0.055D, oFila.Tasa)
+            Assert.Equal(CInt(TipoDeCuenta.Ahorros), oFila.TipoDeCuenta)
+            Assert.Equal(CShort(estadoDeCuenta.pendiente), CShort(oFila.Estado))
+            Assert.True(oFila.IsTipoDePlazoNull)
+            Assert.Equal(0, PTent.oLoans.spCuentasCertificadoDepositosTA.spCertificadoDeDepositosCuentaID(cuentaID).Count)
+            Assert.Equal(cuentaID, oCuentas.ListCuentas.Items(0).Text)
+
+            ' Editar la cuenta congelada la muestra como se guardó y no la reactiva.
+            oFila.Estado = estadoDeCuenta.estado_Congelado
+            PTent.oLoans.spCuentasTA.Update(oFila)
+            oCuentas.loadCuentas(cuentaID, apartaciones.CuentaID)
+            elegir(oCuentas.ListCuentas, 0)
+            Dim tasa As String = Nothing
+            Using Prueba.contestar(Function(f)
+                                       Dim oForm = TryCast(f, GarveLin.frmCuenta)
+                                       If oForm Is Nothing Then Return False
+                                       oForm.BeginInvoke(Sub()
+                                                             tasa = oForm.txtTasa.Text
+                                                             oForm.cmdCrearCuenta.PerformClick()
+                                                             If Not oForm.IsDisposed Then oForm.Close()
+                                                         End Sub)
+                                       Return True
+                                   End Function)
+                oCuentas.EditarToolStripMenuItem.PerformClick()
+            End Using
+            Assert.Equal("5.5", tasa)
+            Assert.Equal(CShort(estadoDeCuenta.estado_Congelado), CShort(PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0).Estado))
+        Finally
+            cerrar(PTent)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DepositoYRetiroMuevenElBalance()
+        Dim PTent As GarveLin.frmPresTent = abrirCuentas()
+        Try
+            Dim oCuentas As GarveLin.DepositsControl = PTent.oCuentasControl
+            Dim cuentaID As String = crearCuenta(PTent, nuevoCliente(PTent, "Rosa", "Almonte"), Nothing, "3")
+
+            transaccion(oCuentas, oCuentas.lnkDepositos, "500")
+            Assert.Equal(500D, PTent.oLoans.spTransaccionesTA.spCuentaIDBalance(cuentaID, estadoDeItem.Current))
+            Assert.Equal(CShort(estadoDeCuenta.vigente), CShort(PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0).Estado))
+
+            ' El enlace de retiros abre un retiro.
+            transaccion(oCuentas, oCuentas.lnkRetiros, "200")
+            Assert.Equal(300D, PTent.oLoans.spTransaccionesTA.spCuentaIDBalance(cuentaID, estadoDeItem.Current))
+            Dim oFilas = PTent.oLoans.spTransaccionesTA.spTopXTransaccionesCuentaID(5, cuentaID, estadoDeItem.Current)
+            Assert.True(oFilas(0).EsRetiro)
+            Assert.Equal(300D, oFilas(0).Balance)
+            Assert.Equal(2, oCuentas.ListTransacciones.Items.Count)
+            Assert.StartsWith("Balance ", oCuentas.transaccionesBox.Text)
+
+            ' Un retiro mayor que el balance no se registra.
+            Prueba.mensajes.Clear()
+            transaccion(oCuentas, oCuentas.lnkRetiros, "400")
+            Assert.Contains(Prueba.mensajes, Function(m) m.Contains("excede el balance"))
+            Assert.Equal(300D, PTent.oLoans.spTransaccionesTA.spCuentaIDBalance(cuentaID, estadoDeItem.Current))
+        Finally
+            cerrar(PTent)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnularLaTransaccionMasRecienteLaRevierte()
+        Dim PTent As GarveLin.frmPresTent = abrirCuentas()
+        Try
+            Dim oCuentas As GarveLin.DepositsControl = PTent.oCuentasControl
+            Dim cuentaID As String = crearCuenta(PTent, nuevoCliente(PTent, "Rosa", "Almonte"), Nothing, "3")
+            transaccion(oCuentas, oCuentas.lnkDepositos, "500")
+            transaccion(oCuentas, oCuentas.lnkDepositos, "120")
+            Dim transID As Long = PTent.oLoans.spTransaccionesTA.spTopXTransaccionesCuentaID(1, cuentaID, estadoDeItem.Current)(0).TransaccionID
+
+            elegir(oCuentas.ListTransacciones, 0)
+            Using confirmar()
+                oCuentas.AnularTransacciónToolStripMenuItem.PerformClick()
+            End Using
+
+            Assert.Equal(CShort(TransaccionesEstado.Anulado), CShort(PTent.oLoans.spTransaccionesTA.spTransaccionID(transID)(0).Estado))
+            Assert.Equal(500D, PTent.oLoans.spTransaccionesTA.spCuentaIDBalance(cuentaID, estadoDeItem.Current))
+            Assert.Equal(1, oCuentas.ListTransacciones.Items.Count)
+            ' La entrada de diario contraria: la cuenta del cliente al débito.
+            Assert.Equal(120D, CDec(escalar(PTent, "SELECT Debito FROM spEntradasDeDiario WHERE Referencia = @p0 AND Anulacion AND CuentaContable = @p1",
+                                            CStr(transID), "Cuenta " & cuentaID)))
+
+            ' Sólo la más reciente se puede anular.
+            Prueba.mensajes.Clear()
+            transaccion(oCuentas, oCuentas.lnkDepositos, "10")
+            elegir(oCuentas.ListTransacciones, 1)
+            Using confirmar()
+                oCuentas.AnularTransacciónToolStripMenuItem.PerformClick()
+            End Using
+            Assert.Contains(Prueba.mensajes, Function(m) m.Contains("orden cronológico reverso"))
+            Assert.Equal(510D, PTent.oLoans.spTransaccionesTA.spCuentaIDBalance(cuentaID, estadoDeItem.Current))
+        Finally
+            cerrar(PTent)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CongelarLaCuentaLaCambiaDeFiltroYNoSeReactivaEnElDemo()
+        Dim PTent As GarveLin.frmPresTent = abrirCuentas()
+        Try
+            Dim oCuentas As GarveLin.DepositsControl = PTent.oCuentasControl
+            Dim cuentaID As String = crearCuenta(PTent, nuevoCliente(PTent, "Rosa", "Almonte"), Nothing, "3")
+            crearCuenta(PTent, nuevoCliente(PTent, "Luis", "Peña"), Nothing, "4")
+
+            oCuentas.loadCuentas(cuentaID, apartaciones.CuentaID)
+            elegir(oCuentas.ListCuentas, 0)
+            Using confirmar()
+                oCuentas.CongelarCuentaToolStripMenuItem.PerformClick()
+            End Using
+            Assert.Equal(CShort(estadoDeCuenta.estado_Congelado), CShort(PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0).Estado))
+
+            ' Cada filtro lista sólo las cuentas de su estado.
+            Using Prueba.contestar(Function(f) False)
+                oCuentas.CongeladasToolStrip.PerformClick()
+                Assert.Equal({cuentaID}, oCuentas.ListCuentas.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+                oCuentas.EnAperturaToolStripButton1.PerformClick()
+                Assert.Equal(1, oCuentas.ListCuentas.Items.Count)
+                Assert.NotEqual(cuentaID, oCuentas.ListCuentas.Items(0).Text)
+                oCuentas.TodoConToolStripB.PerformClick()
+                Assert.Equal(2, oCuentas.ListCuentas.Items.Count)
+            End Using
+
+            ' Reactivar pide una licencia; una cuenta congelada no recibe transacciones.
+            Prueba.mensajes.Clear()
+            oCuentas.loadCuentas(cuentaID, apartaciones.CuentaID)
+            elegir(oCuentas.ListCuentas, 0)
+            Using confirmar()
+                oCuentas.ReactivarToolStripMenuItem.PerformClick()
+                pulsar(oCuentas.lnkDepositos)
+            End Using
+            Assert.Contains(Prueba.mensajes, Function(m) m.Contains("DEMO"))
+            Assert.Equal(CShort(estadoDeCuenta.estado_Congelado), CShort(PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0).Estado))
+            Assert.Contains("no se le puede agregar transacciones", PTent.statusText.Text)
+        Finally
+            cerrar(PTent)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LasPaginasVanDeVeinteEnVeinte()
+        Dim PTent As GarveLin.frmPresTent = abrirCuentas()
+        Try
+            Dim oCuentas As GarveLin.DepositsControl = PTent.oCuentasControl
+            Dim cuentaID As String = crearCuenta(PTent, nuevoCliente(PTent, "Rosa", "Almonte"), Nothing, "3")
+            For i As Integer = 1 To 45
+                PTent.oLoans.spTransaccionesTA.spInsertarTransaccion(cuentaID, i, False, 0, 0, Now, 1, TransaccionesEstado.Vigente)
+            Next
+            oCuentas.loadCuentas(cuentaID, apartaciones.CuentaID)
+            Assert.Equal("45 26", pagina(oCuentas))
+            pulsar(oCuentas.lnkPrevias)
+            Assert.Equal("25 6", pagina(oCuentas))
+            pulsar(oCuentas.lnkPrevias)
+            Assert.Equal("5 1", pagina(oCuentas))
+            pulsar(oCuentas.lnkRecientes)
+            Assert.Equal("25 6", pagina(oCuentas))
+            pulsar(oCuentas.lnkLast)
+            Assert.Equal("45 26", pagina(oCuentas))
+            pulsar(oCuentas.lnkFirst)
+            Assert.Equal("20 1", pagina(oCuentas))
+        Finally
+            cerrar(PTent)
+        End Try
+    End Sub
+
+    ''' <summary>El Numero de la primera y de la última fila que la lista muestra.</summary>
+    Private Function pagina(oCuentas As GarveLin.DepositsControl) As String
+        Dim oItems = oCuentas.ListTransacciones.Items
+        Return oItems(0).SubItems(7).Text & " " & oItems(oItems.Count - 1).SubItems(7).Text
+    End Function
+
+    ''' <summary>Entra al programa y a la pestaña de cuentas.</summary>
+    Private Function abrirCuentas() As GarveLin.frmPresTent
+        Dim PTent As GarveLin.frmPresTent = Prueba.iniciarSesion()
+        ' La moneda de la empresa: sin ella frmCuenta no sabe nombrar la moneda nacional.
+        Config.curConf.curMoneda = "es-DO"
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-DO")
+        Using Prueba.contestar(Function(f) False)
+            PTent.tabFrame.SelectedTab = PTent.TabCuentas
+            Application.DoEvents()
+        End Using
+        Return PTent
+    End Function
+
+    Private Sub cerrar(PTent As GarveLin.frmPresTent)
+        Using Prueba.contestar(Function(f) False)
+            PTent.Dispose()
+        End Using
+    End Sub
+
+    ''' <summary>Un cliente escrito directamente en la base, para elegirlo en las listas.</summary>
+    Private Function nuevoCliente(PTent As GarveLin.frmPresTent, nombres As String, apellidos As String) As Integer
+        Dim oTabla As New ClientesDS.spClientesDataTable
+        Dim oFila As ClientesDS.spClientesRow = oTabla.NewspClientesRow()
+        oFila.Nombres = nombres
+        oFila.Apellidos = apellidos
+        oFila.FechaDeNacimiento = #3/4/1980#
+        oTabla.AddspClientesRow(oFila)
+        PTent.oLoans.spClientesTA.Update(oFila)
+        Return PTent.oLoans.spClientesTA.spClientesBuscarNombreCompleto(nombres & " " & apellidos)(0).ClienteID
+    End Function
+
+    ''' <summary>
+    ''' Crear Cuenta: una cuenta de ahorro mensual con ese titular, cotitular y tasa. Devuelve el
+    ''' número con que se guardó.
+    ''' </summary>
+    Private Function crearCuenta(PTent As GarveLin.frmPresTent, titular As Integer?, cotitular As Integer?, tasa As String) As String
+        Dim elegido As Integer? = Nothing
+        Using Prueba.contestar(Function(f)
+                                   If TypeOf f Is GarveLin.frmCuenta Then
+                                       Dim oForm = CType(f, GarveLin.frmCuenta)
+                                       oForm.BeginInvoke(Sub()
+                                                             oForm.cbxTipoDeCuenta.SelectedIndex = 1
+                                                             oForm.cbxFrecuencia.SelectedIndex = 5
+                                                             oForm.txtTasa.Text = tasa
+                                                             elegido = titular
+                                                             If titular.HasValue Then pulsar(oForm.lnkTitualdo)
+                                                             elegido = cotitular
+                                                             If cotitular.HasValue Then pulsar(oForm.lnkCoTitulado)
+                                                             oForm.cmdCrearCuenta.PerformClick()
+                                                             If Not oForm.IsDisposed Then oForm.Close()
+                                                         End Sub)
+                                   ElseIf TypeOf f Is CoreBase.frmItemList Then
+                                       Dim oLista = CType(f, CoreBase.frmItemList)
+                                       oLista.txtBuscar.Text = CStr(elegido)
+                                       oLista.btnAceptar.PerformClick()
+                                   Else
+                                       Return False
+                                   End If
+                                   Return True
+                               End Function)
+            PTent.oCuentasControl.CrearCuentaToolButton.PerformClick()
+        End Using
+        If Not titular.HasValue Then Return Nothing
+        Return PTent.oLoans.spCuentasTA.spCuentasTituladoID(titular.Value)(0).CuentaID
+    End Function
+
+    ''' <summary>Un depósito o un retiro por su enlace junto a la cuenta de la lista.</summary>
+    Private Sub transaccion(oCuentas As GarveLin.DepositsControl, oEnlace As LinkLabel, monto As String)
+        elegir(oCuentas.ListCuentas, 0)
+        Using Prueba.contestar(Function(f)
+                                   Dim oForm = TryCast(f, CoreBase.frmTrans)
+                                   If oForm Is Nothing Then Return False
+                                   oForm.BeginInvoke(Sub()
+                                                         oForm.txtMonto.Text = monto
+                                                         oForm.cmdAceptar.PerformClick()
+                                                         If Not oForm.IsDisposed Then oForm.Close()
+                                                     End Sub)
+                                   Return True
+                               End Function)
+            pulsar(oEnlace)
+        End Using
+    End Sub
+
+    Private Sub elegir(oLista As ListView, indice As Integer)
+        oLista.SelectedItems.Clear()
+        oLista.Items(indice).Focused = True
+        oLista.Items(indice).Selected = True
+    End Sub
+
+    ''' <summary>Pulsa un enlace como lo haría el usuario (LinkClicked).</summary>
+    Private Sub pulsar(oEnlace As LinkLabel)
+        GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(oEnlace, {New LinkLabelLinkClickedEventArgs(oEnlace.Links(0))})
+    End Sub
+
+    Private Function escalar(PTent As GarveLin.frmPresTent, sql As String, ParamArray valores() As Object) As Object
+        Using oConexion As New Npgsql.NpgsqlConnection(PTent.oLoans.spCuentasTA.ConnectionString)
+            oConexion.Open()
+            Using oComando As New Npgsql.NpgsqlCommand(sql, oConexion)
+                For i As Integer = 0 To valores.Length - 1
+                    oComando.Parameters.AddWithValue("p" & i, valores(i))
+                Next
+                Return oComando.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>Mientras dure, contesta Sí a cada MessageBox (y guarda su texto en Prueba.mensajes).</summary>
+    Private Function confirmar() As IDisposable
+        Return New Confirmador()
+    End Function
+
+    Private Class Confirmador
+        Implements IDisposable
+
+        Private WithEvents oTimer As New Timer With {.Interval = 100}
+        Private atendidas As New HashSet(Of Form)
+
+        Public Sub New()
+            oTimer.Start()
+        End Sub
+
+        Private Sub oTimer_Tick(sender As Object, e As EventArgs) Handles oTimer.Tick
+            For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                If Not oForm.Modal OrElse atendidas.Contains(oForm) OrElse Not oForm.GetType().Name.Contains("MessageBox") Then Continue For
+                atendidas.Add(oForm)
+                Dim oCampo = oForm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Prueba.mensajes.Add(If(oCampo Is Nothing, oForm.Text, CStr(oCampo.GetValue(oForm))))
+                oForm.DialogResult = DialogResult.Yes
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            oTimer.Stop()
+            oTimer.Dispose()
+        End Sub
+
+    End Class
+
+End Class

@@ -1,0 +1,205 @@
+Imports CoreDB
+Imports coreTypes
+
+''' <summary>
+''' Los documentos del préstamo desde el menú de la lista de préstamos: contratos, avisos,
+''' documentos personalizados, copias digitales y mensajes (buzón de salida).
+''' </summary>
+Public Class DocumentosTests
+
+    Private Const prestamoID As String = "P-0001"
+
+    ' Una clienta con celular y un préstamo de 12 cuotas de 1,100.00 (la primera el 5/4/2024, ya
+    ' vencidas), mostrado y enfocado en la lista de préstamos como lo deja un clic.
+    Private Function prepararPrestamo() As GarveLin.frmPresTent
+        Dim PTent As GarveLin.frmPresTent = Prueba.iniciarSesion()
+        Dim oLoans As ProBase.loanDocuments = PTent.oLoans
+        Dim oClientes As New ClientesDS.spClientesDataTable
+        Dim oCliente As ClientesDS.spClientesRow = oClientes.NewspClientesRow()
+        oCliente.Nombres = "Marta" : oCliente.Apellidos = "Reyes Gil"
+        oClientes.AddspClientesRow(oCliente)
+        oLoans.spClientesTA.Update(oCliente)
+        Dim clienteID As Integer = oLoans.spClientesTA.spClientesBuscarNombres("Marta")(0).ClienteID
+
+        Dim oTelefonos As New ContactsDS.spTelefoniaDataTable
+        Dim oTelefono As ContactsDS.spTelefoniaRow = oTelefonos.NewspTelefoniaRow()
+        oTelefono.EntidadID = clienteID : oTelefono.Entidad = Entidades.Clientes : oTelefono.Numero = "809-555-0101"
+        oTelefono.Tipo = EstadoTelefonico.celular : oTelefono.Estado = 1
+        oTelefonos.AddspTelefoniaRow(oTelefono)
+        Call New ContactsDSTableAdapters.spTelefoniaTableAdapter().Update(oTelefono)
+
+        Dim oPrestamos As New prestamosDS.spPrestamosDataTable
+        Dim p As prestamosDS.spPrestamosRow = oPrestamos.NewspPrestamosRow()
+        p.PrestamoID = prestamoID : p.ClienteID = clienteID : p.Moneda = "es-DO"
+        p.MontoPrestamo = 12000 : p.MontoAprobado = 12000 : p.MontoPorPagos = 1100 : p.MontoEstimadoAlTermino = 13200
+        p.CantidadDeCuotas = 12 : p.Interes = 2 : p.Termino = 12 : p.FrecuenciaDePagos = FrecuenciaDePagos.Mensual
+        p.Fecha = New Date(2024, 3, 5) : p.FechaInicioDeIncurrimiento = p.Fecha
+        p.Estado = estadoDePrestamo.atrasado : p.Etapa = 1 : p.EmpleadoID = 1 : p.DirectorID = 1
+        oPrestamos.AddspPrestamosRow(p)
+        oLoans.spPrestamosTA.Update(p)
+        Dim oCuotas As New prestamosDS.spCuotasDataTable
+        For n As Integer = 1 To 12
+            Dim c As prestamosDS.spCuotasRow = oCuotas.NewspCuotasRow()
+            c.PrestamoID = prestamoID : c.Numero = n : c.TipoDeCuota = 4
+            c.Fecha = p.Fecha.AddMonths(n) : c.FechaInicio = c.Fecha.AddMonths(-1)
+            c.Monto = 1100 : c.Principal = 1000 : c.Interes = 100
+            oCuotas.AddspCuotasRow(c)
+        Next
+        oLoans.spCuotasTA.Update(oCuotas)
+
+        Dim lc As GarveLin.LoanControl = PTent.ManageLoan
+        lc.downloadPrestamos(clienteID, apartaciones.Cliente, 0, True)
+        For i As Integer = 1 To 100
+            Application.DoEvents()
+            If lc.ListPrestamos.Items.Count > 0 Then Exit For
+            Threading.Thread.Sleep(50)
+        Next
+        lc.ListPrestamos.Items(0).Focused = True
+        lc.ListPrestamos.Items(0).Selected = True
+        Return PTent
+    End Function
+
+    ' Cierra la ventana principal y la de acceso que la abrió.
+    Private Sub cerrar(PTent As GarveLin.frmPresTent)
+        Dim oLogin As GarveLin.frmLogin = PTent.oLogin
+        PTent.Dispose()
+        oLogin.Dispose()
+    End Sub
+
+    ' Un clic en el menú, atendiendo con responder las ventanas que abre.
+    Private Sub clic(oItem As ToolStripItem, Optional responder As Func(Of Form, Boolean) = Nothing)
+        Prueba.mensajes.Clear()
+        Using Prueba.contestar(If(responder, Function(oForm) False))
+            oItem.PerformClick()
+            For i As Integer = 1 To 3
+                Application.DoEvents()
+                Threading.Thread.Sleep(50)
+            Next
+        End Using
+    End Sub
+
+    ' El documento más reciente del préstamo cuyo nombre empieza por el título.
+    Private Function documento(titulo As String) As String
+        Dim carpeta As String = IO.Path.Combine(Config.curConf.dataDir, "Documentos", "Prestamos", prestamoID)
+        Dim archivo As String = IO.Directory.GetFiles(carpeta, titulo & " " & prestamoID & "*").OrderBy(Function(f) f).Last()
+        Return IO.File.ReadAllText(archivo)
+    End Function
+
+    <Fact>
+    Public Sub ElContratoConTestigosLlevaClienteMontosFechasYTestigoYSeImprime()
+        Dim PTent As GarveLin.frmPresTent = prepararPrestamo()
+        Dim impresiones As String = IO.Path.Combine(Config.curConf.dataDir, "Impresora")
+        Environment.SetEnvironmentVariable("GARVELIN_PRINTDIR", impresiones)
+        Try
+            PTent.oLoans.changeParametro(Parametros.imprimir_Contratos, True)
+            ' El primer testigo se elige en la lista; al segundo se contesta que no.
+            clic(PTent.ManageLoan.ContratoDePréstamoToolStripMenuItem,
+                 Function(oForm)
+                     Dim oLista As CoreBase.frmItemList = TryCast(oForm, CoreBase.frmItemList)
+                     If oLista Is Nothing Then Return False
+                     oLista.itemListView.Items(0).Selected = True
+                     oLista.btnAceptar.PerformClick()
+                     Return True
+                 End Function)
+
+            Dim texto As String = documento("Contrato de Préstamo")
+            Assert.Contains("Marta Reyes Gil", texto)
+            Assert.Contains("RD$12,000.00", texto)
+            Assert.Contains("RD$1,100.00", texto)
+            Assert.Contains(Config.curConf.shortFecha(New Date(2024, 4, 5)), texto)
+            Assert.Contains(Config.curConf.shortFecha(New Date(2025, 3, 5)), texto)
+            Assert.Contains("Ana Pérez" & New String(" "c, 31) & vbLf & "Testigo", texto)
+            Assert.DoesNotContain("[", texto)
+            Assert.Contains(IO.Directory.GetFiles(impresiones), Function(f) IO.File.ReadAllText(f) = texto)
+        Finally
+            Environment.SetEnvironmentVariable("GARVELIN_PRINTDIR", Nothing)
+            cerrar(PTent)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LaNotificacionDeCobroLlevaLoVencidoYQuedaPendienteHastaConfirmarla()
+        Dim PTent As GarveLin.frmPresTent = prepararPrestamo()
+        Try
+            clic(PTent.ManageLoan.NotificacionDeCobroToolStripMenuItem)
+            Dim texto As String = documento("Notificación de Cobro")
+            Assert.Contains("Señor(a) Marta Reyes Gil", texto)
+            Assert.Contains("12 cuota(s) vencida(s)", texto)
+            Assert.Contains("(RD$13,200.00)", texto)
+            Assert.Contains(PTent.oLoans.currentDate.ToString("D", New Globalization.CultureInfo("es-DO")), texto)
+            Assert.Equal(CShort(estadoDePrestamo.enNotificacion), PTent.oLoans.retrievePrestamoRow(prestamoID).Estado)
+
+            clic(PTent.ManageLoan.ConfirmarNotificaciónToolStripMenuItem)
+            Assert.Equal(CShort(estadoDePrestamo.notificado), PTent.oLoans.retrievePrestamoRow(prestamoID).Estado)
+        Finally
+            cerrar(PTent)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ElDocumentoPersonalizadoSaleDelModeloDeSuRanura()
+        Dim PTent As GarveLin.frmPresTent = prepararPrestamo()
+        Try
+            ' Sin modelo, la ranura lo pide; si no se elige, no hay documento.
+            clic(PTent.ManageLoan.ActoPersonalizadoDosToolStripMenuItem45)
+            Assert.Contains(Prueba.mensajes, Function(m) m.StartsWith("No hay un modelo para ""Acto Personalizado Dos"""))
+
+            IO.File.WriteAllText(PTent.oLoans.modeloPersonalizado("Acto Personalizado Dos"), "Acto de [ClienteNombre] por [MontoAprobado], [CuotasAtrasadas] atrasadas.")
+            clic(PTent.ManageLoan.ActoPersonalizadoDosToolStripMenuItem45)
+            Assert.Equal("Acto de Marta Reyes Gil por RD$12,000.00, 12 atrasadas.", documento("Acto Personalizado Dos"))
+        Finally
+            cerrar(PTent)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LaCopiaDeDocumentoSeGuardaPorClienteYSeEncuentraDeNuevo()
+        Dim PTent As GarveLin.frmPresTent = prepararPrestamo()
+        Try
+            Dim original As String = IO.Path.Combine(Config.curConf.dataDir, "cedula escaneada.txt")
+            IO.File.WriteAllText(original, "cédula 001-0000001-1")
+            ' El diálogo de abrir archivo de Mono: se escribe la ruta y se pulsa Abrir.
+            clic(PTent.ManageLoan.AgregarCopiaDeDocumentoToolStripMenuItem,
+                 Function(oForm)
+                     Dim oCampo = oForm.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                     Dim oDialogo As FileDialog = If(oCampo Is Nothing, Nothing, TryCast(oCampo.GetValue(oForm), FileDialog))
+                     If oDialogo Is Nothing Then Return False
+                     Dim privado As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                     CType(GetType(FileDialog).GetField("fileNameComboBox", privado).GetValue(oDialogo), ComboBox).Text = original
+                     CType(GetType(FileDialog).GetField("openSaveButton", privado).GetValue(oDialogo), Button).PerformClick()
+                     Return True
+                 End Function)
+            Dim carpeta As String = IO.Path.Combine(Config.curConf.dataDir, "Copias Digitales", "Marta Reyes Gil", prestamoID, "CopiaDeDocumento")
+            Dim copia As String = IO.Directory.GetFiles(carpeta).Single()
+            Assert.Equal("cédula 001-0000001-1", IO.File.ReadAllText(copia))
+
+            PTent.oLoans.filePath = Nothing
+            clic(PTent.ManageLoan.VerCopiasDeDocumentosToolStripMenuItem1)
+            Assert.Equal(copia, PTent.oLoans.filePath)
+        Finally
+            cerrar(PTent)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LosSeguimientosPorWhatsAppQuedanEnElBuzonDeSalidaYMuevenElEstatus()
+        Dim PTent As GarveLin.frmPresTent = prepararPrestamo()
+        Try
+            clic(PTent.ManageLoan.SeguimientosPorWhatsAppToolStripMenuItem)
+            ' Corren en otro hilo, que informa su estatus en el de la ventana.
+            For i As Integer = 1 To 100
+                Application.DoEvents()
+                If PTent.statusText.Text.Contains("dejado(s) en") Then Exit For
+                Threading.Thread.Sleep(50)
+            Next
+            Assert.Equal("1 seguimiento(s) por WhatsApp dejado(s) en " & Config.curConf.outboxDir & ".", PTent.statusText.Text)
+            Dim texto As String = IO.File.ReadAllText(IO.Directory.GetFiles(Config.curConf.outboxDir, "* WhatsApp 8095550101.txt").Single())
+            Assert.Contains("Para: 8095550101", texto)
+            Assert.Contains("Saludos Marta Reyes Gil, de Financiera Prueba. Su préstamo P-0001 tiene 12 cuota(s) atrasada(s) por ", texto)
+            Assert.Contains(FormatCurrency(13200, Config.curConf.decimalPlaces), texto)
+        Finally
+            cerrar(PTent)
+        End Try
+    End Sub
+
+End Class
