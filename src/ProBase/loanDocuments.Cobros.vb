@@ -1204,11 +1204,13 @@ Namespace Global.ProBase
         Public Sub procesarEstadoDePrestamos(prestamos As prestamosDS.spPrestamosDataTable, frmPresTent As Object, mostrarProgreso As Boolean,
                                              plantilla As templateFiles, fecha As Date, porEmail As Boolean)
             procesarEstadoDePrestamos(prestamos.Cast(Of prestamosDS.spPrestamosRow).ToList(), plantilla, fecha, porEmail)
+            If porEmail Then enviarDocumentoPorCorreo(prestamos.Cast(Of prestamosDS.spPrestamosRow), "Estado de Préstamos", rutaEstadoDePrestamos)
         End Sub
 
         Public Sub procesarEstadoDePrestamos(prestamoRow As prestamosDS.spPrestamosRow, frmPresTent As Object, mostrarProgreso As Boolean,
                                              plantilla As templateFiles, fecha As Date, porEmail As Boolean, porWhatsApp As Boolean)
             procesarEstadoDePrestamos(New List(Of prestamosDS.spPrestamosRow) From {prestamoRow}, plantilla, fecha, porEmail Or porWhatsApp)
+            If porEmail Then enviarDocumentoPorCorreo({prestamoRow}, "Estado de Préstamos", rutaEstadoDePrestamos)
         End Sub
 
         Private Sub procesarEstadoDePrestamos(prestamos As List(Of prestamosDS.spPrestamosRow), plantilla As templateFiles, fecha As Date, paraEnviar As Boolean)
@@ -1224,6 +1226,7 @@ Namespace Global.ProBase
             rutaEstadoDePrestamos = Path.Combine(carpetaDeDatos("Estados"), nombre & " " & If(prestamos.Count = 1, prestamos(0).PrestamoID & " ", "") &
                                                  fecha.ToString("yyyy-MM-dd") & ".txt")
             File.WriteAllText(rutaEstadoDePrestamos, texto.ToString(), Encoding.UTF8)
+            oReportes.rutaDocDeEstado = rutaEstadoDePrestamos
             If Not paraEnviar Then imprimirArchivo(rutaEstadoDePrestamos)
         End Sub
 
@@ -1248,7 +1251,7 @@ Namespace Global.ProBase
             Next
             rutaEstadoDePrestamos = Path.Combine(carpetaDeDatos("Perfiles"), "Perfil de Préstamos " & currentTime.ToString("yyyy-MM-dd HHmmss") & ".txt")
             File.WriteAllText(rutaEstadoDePrestamos, texto.ToString(), Encoding.UTF8)
-            If Not porEmail Then imprimirArchivo(rutaEstadoDePrestamos)
+            If porEmail Then enviarDocumentoPorCorreo(prestamos.Cast(Of prestamosDS.spPrestamosRow), "Perfil de Préstamos", rutaEstadoDePrestamos) Else imprimirArchivo(rutaEstadoDePrestamos)
         End Sub
 #End Region
 
