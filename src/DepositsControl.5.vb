@@ -211,7 +211,7 @@ Partial Public Class DepositsControl
             ' dateFormat. Generating again for the same account on the same day targets the same
             ' path.
             outputFileName = "Contrato de Certificado Financiero " & curCuentaRow.CuentaID & " " &
-                oLoans.spClienteRow.Nombres & " " & oLoans.spClienteRow.Apellidos & " " & Format(oLoans.currentDate, dateFormat) & ".doc"
+                oLoans.spClienteRow.Nombres & " " & oLoans.spClienteRow.Apellidos & " " & Format(oLoans.currentDate, dateFormat).Replace("/", "-") & ".doc"
             templateFilePath = templateDir & "\CertificadoFinanciero.doc"
             docTypeToOpen = templateFiles.contratoCertificadoFinanciero
 
@@ -273,10 +273,10 @@ Partial Public Class DepositsControl
                                     oConfig.smoothDecimals(curCuentaRow.Tasa * 100)) & " por ciento (" & _
                                     oConfig.smoothDecimals(curCuentaRow.Tasa * 100) & "%) "
 
-            ' Only accounts in the es-DO culture get the "RD" prefix and the currency words
-            ' appended. All other cultures keep the generic forms built above.
+            ' Only accounts in the es-DO culture get the currency words appended (the figure
+            ' already shows the culture's RD$). All other cultures keep the generic forms above.
             If curCuentaRow.MonedaCulture = "es-DO" Then
-                montoInicial = "RD" & FormatCurrency(monto, oConfig.decimalPlaces)
+                montoInicial = FormatCurrency(monto, oConfig.decimalPlaces)
 
                 montoLetras = spellNumber.readNumber( _
                         CStr(Decimal.Round(monto, _
@@ -805,7 +805,7 @@ Partial Public Class DepositsControl
                                                  MatchSoundsLike:=False, MatchAllWordForms:=False, Forward:=True, Wrap:=wordWrap.wdFindContinue, _
                                                  Replace:=WdReplace.wdReplaceOne, _
                                                  ReplaceWith:= _
-                                                     oConfig.smoothDecimals(curCuentaRow.Tasa) & "%")
+                                                     oConfig.smoothDecimals(curCuentaRow.Tasa * 100) & "%")
 
                 End If
 
@@ -1060,7 +1060,8 @@ Partial Public Class DepositsControl
 
                 ' This drops this process's reference so that Word stays open for the user to edit
                 ' or print. After the release, oLoans.oWord must not be used again from this code.
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(oLoans.oWord)
+                ' Only a COM Word has a reference to release (the stand-in has none).
+                If System.Runtime.InteropServices.Marshal.IsComObject(oLoans.oWord) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oLoans.oWord)
 
             End If
 
@@ -1069,7 +1070,7 @@ Partial Public Class DepositsControl
                                                          developingMachine, developingMachine)
 
 
-            PTent.statusText.Text = "El contrato de aporte " & _
+            PTent.statusText.Text = "El contrato de certificado financiero " & _
                                 curCuentaRow.CuentaID & " ha sido procesado satisfactoriamente."
             Debug.debugg.handleMessage(PTent.statusText.Text)
 

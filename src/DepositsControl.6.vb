@@ -177,9 +177,9 @@ Partial Public Class DepositsControl
             Dim wordTemplate As String = Nothing
 
             ' The file name is made from the account, the client's full name and the current date
-            ' in dateFormat. Any character that dateFormat or the names produce that Windows does
-            ' not allow in file names makes targetFile invalid.
-            fname1 = "Contrato de Aportes " & Me.curCuentaRow.CuentaID & " " & Me.oLoans.spClienteRow.Nombres & " " & Me.oLoans.spClienteRow.Apellidos & " " & Format(Me.oLoans.currentDate, dateFormat) & ".doc"
+            ' in dateFormat, with "/" as "-" (a "/" would make folders). Any other character the
+            ' names produce that file names do not allow makes targetFile invalid.
+            fname1 = "Contrato de Aportes " & Me.curCuentaRow.CuentaID & " " & Me.oLoans.spClienteRow.Nombres & " " & Me.oLoans.spClienteRow.Apellidos & " " & Format(Me.oLoans.currentDate, dateFormat).Replace("/", "-") & ".doc"
 
 
             wordTemplate = wordTemplateDir & "\ContratoDeAportes.dll"
@@ -242,7 +242,7 @@ Partial Public Class DepositsControl
 
 
             Dim sTasa As String
-            sTasa = Config.spellNumber.readNumber(Me.curCuentaRow.Tasa) & " por ciento (" & oConfig.smoothDecimals(Me.curCuentaRow.Tasa) & "%) "
+            sTasa = Config.spellNumber.readNumber(Me.curCuentaRow.Tasa * 100) & " por ciento (" & oConfig.smoothDecimals(Me.curCuentaRow.Tasa * 100) & "%) "
 
 
             Dim sPlazo As String = Nothing
@@ -520,7 +520,7 @@ Partial Public Class DepositsControl
             If deletrearCifrasEnContratos Then
                 findit.Execute(FindText:="elPorciento", MatchCase:=True, MatchWholeWord:=True, MatchWildcards:=False, MatchSoundsLike:=False, MatchAllWordForms:=False, Forward:=True, Wrap:=wordWrap.wdFindContinue, Replace:=coreTypes.WdReplace.wdReplaceAll, ReplaceWith:=sTasa)
             Else
-                findit.Execute(FindText:="elPorciento", MatchCase:=True, MatchWholeWord:=True, MatchWildcards:=False, MatchSoundsLike:=False, MatchAllWordForms:=False, Forward:=True, Wrap:=wordWrap.wdFindContinue, Replace:=coreTypes.WdReplace.wdReplaceAll, ReplaceWith:=oConfig.smoothDecimals(Me.curCuentaRow.Tasa) & "%")
+                findit.Execute(FindText:="elPorciento", MatchCase:=True, MatchWholeWord:=True, MatchWildcards:=False, MatchSoundsLike:=False, MatchAllWordForms:=False, Forward:=True, Wrap:=wordWrap.wdFindContinue, Replace:=coreTypes.WdReplace.wdReplaceAll, ReplaceWith:=oConfig.smoothDecimals(Me.curCuentaRow.Tasa * 100) & "%")
 
             End If
             PTent.statusProgressBar.Value += 5
@@ -609,7 +609,7 @@ Partial Public Class DepositsControl
                 oLoans.oWord.Activate()
                 ' Only this process's reference is released; Word keeps running with the document
                 ' open because Quit is not called.
-                ReleaseComObject(oLoans.oWord)
+                If IsComObject(oLoans.oWord) Then ReleaseComObject(oLoans.oWord)
 
             End If
 

@@ -16,11 +16,11 @@ Partial Public Class DepositsControl
     Private Sub CrearContratoDeTitularToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CrearContratoDeTitularToolStripMenuItem.Click
         Try
 
-            ' Contract creation runs on a separate thread so the screen stays responsive. The
-            ' field keeps only the most recent thread, and a second click replaces the reference
-            ' while the first thread keeps running.
-            createContratoTitularThread = New Threading.Thread(AddressOf _
-            createContratoTitular)
+            ' The separate thread hands the contract to the window's thread (PTent.Invoke), because
+            ' the contract code updates the status bar and opens dialogs, which only that thread
+            ' may do. The field keeps only the most recent thread.
+            createContratoTitularThread = New Threading.Thread(Sub() PTent.Invoke(New MethodInvoker(AddressOf _
+            createContratoTitular)))
 
             createContratoTitularThread.Start()
 
@@ -154,8 +154,8 @@ Partial Public Class DepositsControl
     Private Sub ContratoCertificadoFinancieroToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ContratoCertificadoFinancieroToolStripMenuItem.Click
         Try
 
-            createContratoTitularThread = New Threading.Thread(AddressOf _
-            createContratoTitularCertificadoFinanciero)
+            createContratoTitularThread = New Threading.Thread(Sub() PTent.Invoke(New MethodInvoker(AddressOf _
+            createContratoTitularCertificadoFinanciero)))
 
             createContratoTitularThread.Start()
 

@@ -626,28 +626,29 @@ Partial Public Class LoanControl
                             curMorasView = New cuotasView
                         End If
 
-                        ' A processed mora counts in full as collected. An unpaid one counts only
+                        ' A processed mora counts as collected less its discount. An unpaid one counts only
                         ' its looked-up abono as collected, while its full amount goes to pending.
                         If PTent.oLoans.spPagosViewRow.Estado = Procesado Then
 
                             curAbonoCuota = oConfig.toDecimal(ListCuotas.Items(morasIndex).SubItems(listCuotaCobrado.Index).Text, False, False)
+                            Dim moraCobrada As Decimal = PTent.oLoans.spPagosViewRow.Monto - PTent.oLoans.spPagosViewRow.Descuento
 
                             curMorasView.moraCuotaID = PTent.oLoans.spPagosViewRow.PagoID
                             curMorasView.cuotaAbono += curGastosAbono
                             curMorasView.cuotaNumero = PTent.oLoans.spPagosViewRow.Numero
                             curMorasView.montoPago += PTent.oLoans.spPagosViewRow.Monto
-                            curMorasView.abonoMoratorio += PTent.oLoans.spPagosViewRow.Monto
-                            curMorasView.abonosAMoras += PTent.oLoans.spPagosViewRow.Monto
+                            curMorasView.abonoMoratorio += moraCobrada
+                            curMorasView.abonosAMoras += moraCobrada
                             curMorasView.recibo = PTent.oLoans.spPagosViewRow.Recibo
                             curMorasView.fechaSaldado = DateTime.Parse(PTent.oLoans.spPagosViewRow.FechaSaldada)
 
                             curMorasView.montoMoratorio = curAbonosTotal
                             curMorasView.DescuentosMoratorios = curImpuesto
-                            curMorasView.totalCobrado += PTent.oLoans.spPagosViewRow.Monto
+                            curMorasView.totalCobrado += moraCobrada
 
-                            curAbonoCuota += PTent.oLoans.spPagosViewRow.Monto
-                            curPagado += PTent.oLoans.spPagosViewRow.Monto
-                            curMorasCuotas += PTent.oLoans.spPagosViewRow.Monto
+                            curAbonoCuota += moraCobrada
+                            curPagado += moraCobrada
+                            curMorasCuotas += moraCobrada
 
                             ListCuotas.Items(morasIndex).SubItems(listCuotaCobrado.Index).Text = FormatCurrency(curAbonoCuota, oConfig.decimalPlaces)
 

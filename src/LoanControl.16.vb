@@ -213,6 +213,7 @@ Partial Public Class LoanControl
         Try
             ' The success message appears only if calcularInteres returns without throwing.
             PTent.oLoans.calcularInteres(curPrestamosTable.FindByPrestamoID(ListPrestamos.FocusedItem.Text), PTent.oLoans.currentTime, True, 0, False, True)
+            refrescarCuotas(ListPrestamos.FocusedItem.Text)
             handleMessage("Los montos han sido recalculados satisfactorimente.")
         Catch ex As Exception
             debugLog(ex, True, Nothing)

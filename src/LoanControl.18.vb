@@ -285,6 +285,7 @@ Partial Public Class LoanControl
                         If iCont = 1 Then
                             PTent.statusText.Text = "Al Préstamo " & ListPrestamos.FocusedItem.Text & " se le ha procesado los días festivos satisfactoriamente."
                             updatePrestamoList(ListPrestamos.FocusedItem.Text)
+                            refrescarCuotas(ListPrestamos.FocusedItem.Text)
 
                         ElseIf iCont > 1 Then
                             PTent.statusText.Text = "A " & iCont & " Préstamos se le han procesado los días festivos satisfactoriamente."

@@ -406,9 +406,9 @@ Partial Public Class LoanControl
 
             lvIndex = Me.ListCuotas.FocusedItem.Index
 
-            ' The ListView row index is used directly as the oCuotaViews index. oCuotaViews must
-            ' stay in the same order as ListCuotas' rows.
-            cuotaNumero = Me.oCuotaViews.GetValue(lvIndex).cuotaNumero
+            ' The installment number is the row's column 4; the ListView row index is used
+            ' directly as the oCuotaViews index for the seguro's ID (set once it has payments).
+            cuotaNumero = CShort(Me.ListCuotas.FocusedItem.SubItems(4).Text)
             SeguroPagoID = Me.oCuotaViews.GetValue(lvIndex).seguroCuotaID
 
             If curConf.developingMachine Then

@@ -66,6 +66,7 @@ Partial Public Class LoanControl
             frmResctructuracion = New frmRefinanciar(PTent, curPrestamosTable.FindByPrestamoID(Me.ListPrestamos.FocusedItem.Text), tipoDeRestructuracion.Revolver, oCoreCredit)
             frmResctructuracion.Owner = PTent
             frmResctructuracion.ShowDialog()
+            If frmResctructuracion.reestructurado Then refrescarCuotas(ListPrestamos.FocusedItem.Text)
 
         Catch ex As Exception
             debugg.debugLog(ex, True, Nothing)
@@ -110,7 +111,9 @@ Partial Public Class LoanControl
                 curPrestamoRow.Estado = oPrestamos.oPrestamos.saldarPrestamoEstado(curPrestamoRow.Estado, estadoCtaDeretiro.Otro)
                 curPrestamoRow.Etapa = etapaDePrestamo.Saldado
                 curPrestamoRow.enProid = True
-                oPrestamos.oPrestamos.actualizarPrestamo(curPrestamoRow)
+                ' Written without OnModificarPrestamo, whose list refresh would drop the row read
+                ' below; removeFromPrestamoList takes it out of the list at the end.
+                oPrestamos.spPrestamosTA.UpdatePrestamo(curPrestamoRow)
 
                 rowNuevoEstado = curConf.toPhrase(System.Enum.GetName(GetType(estadoDePrestamo), curPrestamoRow.Estado))
                 mensaje = "El estado del Préstamo " & curPrestamoRow.PrestamoID & " ha sido cambiado desde "

@@ -94,6 +94,7 @@ Partial Public Class LoanControl : Inherits coreCredits
     Private Sub RecalcularMorasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RecalcularMorasToolStripMenuItem.Click
         Try
             PTent.oLoans.recalcularMora(curPrestamosTable.FindByPrestamoID(ListPrestamos.FocusedItem.Text))
+            refrescarCuotas(ListPrestamos.FocusedItem.Text)
         Catch ex As Exception
             debugLog(ex, True, Nothing)
         End Try
@@ -141,6 +142,7 @@ Partial Public Class LoanControl : Inherits coreCredits
                         If pos = 1 Then
                             PTent.statusText.Text = "Al Préstamo " & ListPrestamos.FocusedItem.Text & " se le ha reorganizado las fechas satisfactoriamente."
                             updatePrestamoList(ListPrestamos.FocusedItem.Text)
+                            refrescarCuotas(ListPrestamos.FocusedItem.Text)
                         ElseIf pos > 1 Then
                             PTent.statusText.Text = "A " & CStr(pos) & " Préstamos se le han reorganizado las fechas satisfactoriamente."
                         End If
@@ -165,10 +167,10 @@ Partial Public Class LoanControl : Inherits coreCredits
 
     Private Sub RecalcularFechaInicialToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RecalcularFechaInicialToolStripMenuItem.Click
         Try
-            ' With more than one selection, every loan in curPrestamosTable is recalculated, not
-            ' just the selected ones; curPrestamoRow ends holding the last row.
+            ' With more than one selection, each selected loan is recalculated; curPrestamoRow
+            ' ends holding the last one.
             If ListPrestamos.SelectedItems.Count > 1 Then
-                For Each curPrestamoRow In curPrestamosTable
+                For Each curPrestamoRow In ListPrestamos.SelectedItems.Cast(Of ListViewItem).Select(Function(i) curPrestamosTable.FindByPrestamoID(i.Text)).ToList()
                     PTent.oLoans.spCuotasTable = PTent.oLoans.spCuotasTA.spCuotasPrestamoID(curPrestamoRow.PrestamoID)
                     ' The loop variable is PTent.oLoans.spCuotasRow, so after the loop that member
                     ' holds the loan's last installment.
@@ -336,36 +338,20 @@ Partial Public Class LoanControl : Inherits coreCredits
 
     Private Sub ReducirCapitalToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ReducirCapitalToolStripMenuItem.Click
         Try
-            If ListPrestamos.SelectedItems.Count > 1 Then
-                For Each curPrestamoRow In curPrestamosTable
-                    PTent.oLoans.spCuotasTable = PTent.oLoans.spCuotasTA.spCuotasPrestamoID(curPrestamoRow.PrestamoID)
-                    For Each PTent.oLoans.spCuotasRow In PTent.oLoans.spCuotasTable
-                        If PTent.oLoans.spCuotasRow.Numero = 1 Then
-                            PTent.oLoans.spCuotasRow.FechaInicio = curPrestamoRow.FechaInicioDeIncurrimiento
-                        Else
-                            PTent.oLoans.spCuotasRow.FechaInicio = CDate(PTent.oLoans.spCuotasTA.spCuotaFecha(curPrestamoRow.PrestamoID, PTent.oLoans.spCuotasRow.Numero - 1))
-                        End If
-                    Next
-                    PTent.oLoans.spCuotasTA.Update(PTent.oLoans.spCuotasTable)
-                    PTent.statusText.Text = "La fecha inicial del préstamo " & curPrestamoRow.PrestamoID & " ha sido recalculada satisafactoriamente."
-                    handleMessage(PTent.statusText.Text)
-                    PTent.Refresh()
-                Next
-            Else
-                curPrestamoRow = curPrestamosTable.FindByPrestamoID(ListPrestamos.FocusedItem.Text)
-                PTent.oLoans.spCuotasTable = PTent.oLoans.spCuotasTA.spCuotasPrestamoID(curPrestamoRow.PrestamoID)
-                For Each PTent.oLoans.spCuotasRow In PTent.oLoans.spCuotasTable
-                    If PTent.oLoans.spCuotasRow.Numero = 1 Then
-                        PTent.oLoans.spCuotasRow.FechaInicio = curPrestamoRow.FechaInicioDeIncurrimiento
-                    Else
-                        PTent.oLoans.spCuotasRow.FechaInicio = CDate(PTent.oLoans.spCuotasTA.spCuotaFecha(curPrestamoRow.PrestamoID, PTent.oLoans.spCuotasRow.Numero - 1))
-                    End If
-                Next
-                PTent.oLoans.spCuotasTA.Update(PTent.oLoans.spCuotasTable)
-                PTent.statusText.Text = "La fecha inicial del préstamo " & curPrestamoRow.PrestamoID & " ha sido recalculada satisafactoriamente."
-                handleMessage(PTent.statusText.Text)
-                PTent.Refresh()
+            ' Descuenta capital de la cuota enfocada: su monto y su capital bajan en lo descontado
+            ' y su interés se conserva (modificarMontoDeCargo, que lo anota).
+            Dim oItem As ListViewItem = ListCuotas.FocusedItem
+            If oItem Is Nothing OrElse CInt(oItem.SubItems(3).Text) <> TipoDeCuota.Cuota Then Exit Sub
+            Dim texto As String = pedirValor("Capital a descontar de la cuota " & oItem.SubItems(4).Text)
+            If texto Is Nothing Then Exit Sub
+            Dim descuento As Decimal = oConfig.toDecimal(texto, False, False)
+            Dim oCuota As CoreDB.prestamosDS.spPagosViewRow = PTent.oLoans.spPagosViewTA.spPagosViewPrestamoIDNotEstados(oItem.SubItems(2).Text, -1, -1).FindByPagoID(CLng(oItem.Text))
+            If descuento <= 0 Or descuento > oCuota.Principal Then
+                handleMessage("El capital a descontar debe ser mayor que cero y no mayor que el capital de la cuota (" & FormatCurrency(oCuota.Principal) & ").")
+                Exit Sub
             End If
+            PTent.oLoans.modificarMontoDeCargo(oCuota.PagoID, oCuota.Monto - descuento, PTent.oConfig.curEmpleadoID)
+            refrescarCuotas(oItem.SubItems(2).Text)
         Catch ex As Exception
             debugLog(ex, True, Nothing)
         End Try

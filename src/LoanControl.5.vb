@@ -55,7 +55,7 @@ Partial Public Class LoanControl
 
     Private Sub SaldadosColectandoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SaldadosColectandoToolStripMenuItem.Click
         Try
-
+            downloadPrestamos(saldadosColectando, apartaciones.PrestamosEstadoDePrestamo, 0, True)
         Catch ex As Exception
             debugLog(ex, True, Nothing)
         End Try
@@ -71,7 +71,7 @@ Partial Public Class LoanControl
         End Try
     End Sub
 
-    Private Sub DescontarMorasToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DescontarMorasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DescuentoManualToolStripMenuItem.Click
         Try
             ' FocusedItem is Nothing when no row has focus; the resulting exception is logged by
             ' the Catch. The item's Text must be the PrestamoID, because it is the lookup key into
@@ -315,7 +315,7 @@ Partial Public Class LoanControl
         End Try
     End Sub
 
-    Private Sub DescuentosMoratorioExcesivoToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DescuentosMoratorioExcesivoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ModificarMorasToolStripMenuItem.Click
         Try
             ' Differs from DescontarMorasToolStripMenuItem_Click only by passing False as the
             ' second argument of descontarMoras.

@@ -5,22 +5,26 @@ Imports Debug
 
 ''' <summary>
 ''' Los menús de cuotas, moras y cambios al préstamo que ningún código atendía: agregar cuotas,
-''' cambiar la fecha, los pagos, el término o el monto de una cuota, refinanciar, modificar y
-''' eliminar moras, las fechas cortas o largas de la lista de cuotas y la exportación de las
+''' cambiar la fecha, los pagos, el término o el monto de una cuota, refinanciar, eliminar
+''' moras, las fechas cortas o largas de la lista de cuotas y la exportación de las
 ''' cuotas a un archivo CSV.
 ''' </summary>
 Partial Public Class LoanControl
 
 #Region "Ayudas"
     ''' <summary>
-    ''' Los menús que el diseñador dejó ocultos porque nada los atendía se muestran; su permiso
+    ''' Los menús que el diseñador dejó ocultos y que los trabajos del préstamo usan se muestran; su permiso
     ''' (Enabled) lo siguen poniendo los permisos del usuario en la ventana principal.
     ''' </summary>
     Private Sub mostrarMenusDeCambios(sender As Object, e As EventArgs) Handles Me.Load
         Try
-            For Each oItem As ToolStripMenuItem In {AgregarCuotasToolStripMenuItem, ModificarTérminoToolStripMenuItem, ModificarMorasToolStripMenuItem, EliminarMoraToolStripMenuItem}
+            For Each oItem As ToolStripMenuItem In {AgregarCuotasToolStripMenuItem, ModificarTérminoToolStripMenuItem, ModificarMorasToolStripMenuItem, EliminarMoraToolStripMenuItem, DescuentoManualToolStripMenuItem,
+                                                       AnularCuotaDeSeguroToolStripMenuItem, EliminarPagoToolStripMenuItem, OfertaDeSaldoToolStripMenuItem, CertificaciónDeDescuentoToolStripMenuItem, MnuWhatsAppPagoAtrasado}
                 oItem.Visible = True
             Next
+            ' La lista de cuotas empieza con las fechas cortas.
+            FechaDeVencimientoCortaToolStripMenuItem.Checked = Not fechaDeVencimientoLarga
+            FechaDeSaldoCortaToolStripMenuItem.Checked = Not fechaDeSaldoLarga
         Catch ex As Exception
             debugg.debugLog(ex, Config.curConf.displayMessages, Nothing)
         End Try
@@ -165,20 +169,6 @@ Partial Public Class LoanControl
 #End Region
 
 #Region "Moras"
-    Private Sub ModificarMorasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ModificarMorasToolStripMenuItem.Click
-        Try
-            Dim oRow As prestamosDS.spPrestamosRow = prestamoEnfocado()
-            If oRow Is Nothing Then Exit Sub
-            ' Todas las moras del préstamo (cuota 0), con los cambios que el cargo autoriza.
-            Dim oDesglose As New frmDesgloseMoratorio(PTent, PTent.oLoans.estaAutorizado(Funciones.AplicarMora12, PTent.oConfig.curEmpleadoCargo), oRow, PTent.oConfig.curEmpleadoID, 0)
-            oDesglose.Owner = PTent
-            oDesglose.ShowDialog()
-            refrescarCuotas(oRow.PrestamoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
-    End Sub
-
     Private Sub EliminarMoraToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EliminarMoraToolStripMenuItem.Click
         Try
             If ListCuotas.SelectedItems.Count = 0 Then

@@ -5,7 +5,8 @@ Imports Debug
 ''' <summary>
 ''' Los menús de documentos del préstamo que ningún código atendía: los documentos personalizados
 ''' (actos, contratos y documentos de la ranura que el usuario fija), las copias digitales de
-''' contratos y documentos del préstamo, del cliente y del co-deudor, y el informe de cobros.
+''' contratos y documentos del préstamo, del cliente y del co-deudor, el informe de cobros, la oferta
+''' de saldo, la certificación de descuento y la alerta de atraso por WhatsApp.
 ''' </summary>
 Partial Public Class LoanControl
 
@@ -153,6 +154,67 @@ Partial Public Class LoanControl
             End If
             Dim personaID As Integer = If(esCoDeudor, oRow.GaranteID, oRow.ClienteID)
             PTent.oLoans.descargarDigitalCopia(personaID, PTent.oLoans.spClientesTA.spClienteRetrieveNombre(personaID) & subcarpeta, Entidades.Clientes, tipo)
+        Catch ex As Exception
+            debugg.debugLog(ex, True, Nothing)
+        End Try
+    End Sub
+#End Region
+
+#Region "Ofertas, certificaciones y alertas"
+    ' Oferta De Saldo: la carta que ofrece saldar el préstamo por el monto que se escribe (de entrada, el balance de hoy).
+    Private Sub OfertaDeSaldoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OfertaDeSaldoToolStripMenuItem.Click
+        Dim oFrmInput As New CoreBase.frmInput
+        Try
+            Dim oRow As prestamosDS.spPrestamosRow = prestamoDeUnaSeleccion()
+            If oRow Is Nothing Then Exit Sub
+            oFrmInput.lblMonto.Text = "el monto ofrecido para saldar el préstamo " & oRow.PrestamoID
+            oFrmInput.txtMonto.Text = CStr(PTent.oLoans.calcularSaldoDelDocumento(oRow.PrestamoID).balance)
+            oFrmInput.Owner = PTent
+            oFrmInput.StartPosition = FormStartPosition.CenterParent
+            oFrmInput.ShowDialog()
+            If oFrmInput.operacioCancelada Then Exit Sub
+            If Not IsNumeric(oFrmInput.txtMonto.Text) OrElse CDec(oFrmInput.txtMonto.Text) <= 0 Then
+                debugg.handleMessage("El monto ofrecido no es válido: " & oFrmInput.txtMonto.Text)
+                Exit Sub
+            End If
+            PTent.oLoans.ofertaDeSaldo(oRow, CDec(oFrmInput.txtMonto.Text))
+        Catch ex As Exception
+            debugg.debugLog(ex, True, Nothing)
+        Finally
+            oFrmInput.destroy()
+        End Try
+    End Sub
+
+    Private Sub CertificaciónDeDescuentoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CertificaciónDeDescuentoToolStripMenuItem.Click
+        Try
+            Dim oRow As prestamosDS.spPrestamosRow = prestamoDeUnaSeleccion()
+            If oRow Is Nothing Then Exit Sub
+            PTent.oLoans.certificacionDeDescuento(oRow)
+        Catch ex As Exception
+            debugg.debugLog(ex, True, Nothing)
+        End Try
+    End Sub
+
+    ' WhatsApp ▸ Pago Atrasado (su manejador de LoanControl.23 está vacío): la alerta de atraso de
+    ' cada préstamo seleccionado, escrita y enviada al teléfono de WhatsApp de su cliente.
+    Private Sub enviarAlertaDeAtrasoPorWhatsApp(sender As Object, e As EventArgs) Handles MnuWhatsAppPagoAtrasado.Click
+        Try
+            If ListPrestamos.SelectedItems.Count = 0 Then
+                debugg.handleMessage("Debe seleccionar por lo menos un préstamo.")
+                Exit Sub
+            End If
+            For Each oItem As ListViewItem In ListPrestamos.SelectedItems
+                curPrestamoRow = curPrestamosTable.FindByPrestamoID(oItem.Text)
+                If PTent.oLoans.calcularSaldoDelDocumento(curPrestamoRow.PrestamoID).montoAtrasado <= 0 Then
+                    debugg.handleMessage("El préstamo " & curPrestamoRow.PrestamoID & " no tiene pagos atrasados.")
+                    Continue For
+                End If
+                PTent.oLoans.curPrestamoID = curPrestamoRow.PrestamoID
+                PTent.oLoans.filePath = Nothing
+                PTent.oLoans.selectDoc(tipoDeDocumento.AlertaDePagoAtrasado, Nothing, 0D, TipoDeActo.ExportandoDocumentos)
+                If String.IsNullOrEmpty(PTent.oLoans.filePath) Then Continue For
+                PTent.oLoans.enviarImageEnWhatsApp(PTent.oLoans.retrieveWhatsAPPphoneNumber(curPrestamoRow.ClienteID), PTent.oLoans.filePath, False)
+            Next
         Catch ex As Exception
             debugg.debugLog(ex, True, Nothing)
         End Try

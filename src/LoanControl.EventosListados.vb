@@ -5,7 +5,7 @@ Imports Debug
 
 ''' <summary>
 ''' Los eventos de la lista de préstamos que ningún archivo atendía: el menú de la lista, las
-''' formas de pago que faltaban, % Cobrado y Sin Saldar de los contratos cargados, "Apartar Este"
+''' formas de pago que faltaban, % Cobrado, Sin Saldar, Empatados y Estados de los contratos cargados, Acto En Proceso, "Apartar Este"
 ''' por método de cálculo y tipo de contrato, y la asignación de abogado y alguacil.
 ''' </summary>
 Partial Public Class LoanControl
@@ -124,6 +124,80 @@ Partial Public Class LoanControl
     End Sub
 
 #End Region
+
+    ''' <summary>Empatados: de los contratos cargados, los que ya recuperaron el principal prestado.</summary>
+    Private Sub EmpatadosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EmpatadosToolStripMenuItem.Click
+        Try
+            apartarCargados(Function(fila) fila.MontoCobrado >= fila.MontoAprobado)
+        Catch ex As Exception
+            debugg.debugLog(ex, True, Nothing)
+        End Try
+    End Sub
+
+    ''' <summary>Reapartar ▸ Estados: lo mismo que su igual de Apartar ▸ Estados, sólo entre los contratos cargados.</summary>
+    Private Sub ReapartarEstados_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem3.Click, ToolStripMenuItem4.Click, ToolStripMenuItem5.Click,
+            ToolStripMenuItem6.Click, ToolStripMenuItem7.Click, ToolStripMenuItem9.Click, ToolStripMenuItem10.Click, ToolStripMenuItem11.Click, ToolStripMenuItem12.Click,
+            ToolStripMenuItem13.Click, ToolStripMenuItem15.Click, ToolStripMenuItem16.Click, ToolStripMenuItem17.Click, ToolStripMenuItem18.Click, ToolStripMenuItem19.Click,
+            ToolStripMenuItem22.Click, ToolStripMenuItem23.Click, ToolStripMenuItem24.Click, ToolStripMenuItem25.Click, ToolStripMenuItem26.Click, ToolStripMenuItem28.Click,
+            ToolStripMenuItem29.Click, ToolStripMenuItem30.Click, ToolStripMenuItem31.Click, ToolStripMenuItem32.Click, ToolStripMenuItem33.Click, ToolStripMenuItem34.Click,
+            ToolStripMenuItem35.Click, ToolStripMenuItem36.Click, ToolStripMenuItem38.Click, ToolStripMenuItem39.Click, ToolStripMenuItem40.Click, ToolStripMenuItem41.Click,
+            ToolStripMenuItem42.Click
+        Dim tipo As apartaciones = apartaciones.currentEstadosDePrestamos
+        Dim filtro As Object = Nothing
+        Try
+            Select Case CType(sender, ToolStripItem).Text
+                Case "Pendientes" : tipo = apartaciones.pendiente
+                Case "Confirmadas" : tipo = apartaciones.confirmada
+                Case "Anuladas" : tipo = apartaciones.anulada
+                Case "En Legal" : tipo = apartaciones.enlegal
+                Case "En Notificación" : filtro = estadoDePrestamo.enNotificacion
+                Case "En Advertencia" : filtro = estadoDePrestamo.enAdvertencia
+                Case "En Demanda" : filtro = estadoDePrestamo.enDemanda
+                Case "En Inticación" : filtro = estadoDePrestamo.enIntimacion
+                Case "Notificado" : filtro = estadoDePrestamo.notificado
+                Case "Advertido" : filtro = estadoDePrestamo.advertido
+                Case "Demandado" : filtro = estadoDePrestamo.demandado
+                Case "Intimado" : filtro = estadoDePrestamo.Intimado
+                Case "Notificación Anulada" : filtro = estadoDePrestamo.notificacionAnulada
+                Case "Advertencia Anulada" : filtro = estadoDePrestamo.advertenciaAnulada
+                Case "Demanda Anulada" : filtro = estadoDePrestamo.demandaAnulada
+                Case "Intimación Anulada" : filtro = estadoDePrestamo.intimacionAnulada
+                Case "Emitido" : filtro = estadoDePrestamo.emitido
+                Case "Cumpliendo" : filtro = estadoDePrestamo.cumpliendo
+                Case "Atrasado" : filtro = estadoDePrestamo.atrasado
+                Case "Incumpliendo" : filtro = estadoDePrestamo.incumpliendo
+                Case "Acto En Proceso" : filtro = actoEnProceso
+                Case "Saldados Cumpliendo" : filtro = estadoDePrestamo.saldadoCumpliendo
+                Case "Saldados Prematuros" : filtro = estadoDePrestamo.saldadoPrematuro
+                Case "Saldados Atrasados" : filtro = estadoDePrestamo.saldadoAtrasado
+                Case "Saldados Notificados" : filtro = estadoDePrestamo.SaldadoNotificado
+                Case "Saldados Advertidos" : filtro = estadoDePrestamo.SaldadoAdvertido
+                Case "Saldados Demandados" : filtro = estadoDePrestamo.SaldadoDemandado
+                Case "Saldados Intimados" : filtro = estadoDePrestamo.SaldadoIntimado
+                Case "Saldados Embargados" : filtro = estadoDePrestamo.SaldadoEmbargado
+                Case "Saldados Colectando" : filtro = saldadosColectando
+                Case "En Embargo" : filtro = estadoDePrestamo.embargando
+                Case "Embargado" : filtro = estadoDePrestamo.embargado
+                Case "En Fijación de Edicto" : filtro = estadoDePrestamo.EnFijacionDeEdicto
+                Case "En Subasta" : filtro = estadoDePrestamo.EnSubasta
+            End Select
+            reapartarEntreCargados = True
+            downloadPrestamos(filtro, tipo, 0, True)
+        Catch ex As Exception
+            debugg.debugLog(ex, True, Nothing)
+        Finally
+            reapartarEntreCargados = False
+        End Try
+    End Sub
+
+    ''' <summary>Apartar ▸ Estados ▸ Corrientes ▸ Acto En Proceso.</summary>
+    Private Sub ActoEnProcesoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ActoEnProcesoToolStripMenuItem.Click
+        Try
+            downloadPrestamos(actoEnProceso, apartaciones.currentEstadosDePrestamos, 0, True)
+        Catch ex As Exception
+            debugg.debugLog(ex, True, Nothing)
+        End Try
+    End Sub
 
 #Region "Apartar Este"
 

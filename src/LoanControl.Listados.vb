@@ -7,9 +7,12 @@ Partial Public Class LoanControl
 
     ''' <summary>Etapas de un préstamo vigente: las que la lista conserva (ver updatePrestamoList).</summary>
     Private Shared ReadOnly etapasVigentes() As Short = {etapaDePrestamo.Activo, etapaDePrestamo.Legal, etapaDePrestamo.ventanillaDeCobranza, etapaDePrestamo.Por_Legalizar, etapaDePrestamo.DemandaPorlegalizar}
-    ''' <summary>Estado de un cargo cobrado y de uno sin cobrar en spPagosView.</summary>
-    Public Const Procesado As Short = 4
-    Public Const NoPagado As Short = 0
+    ''' <summary>"Acto En Proceso": un acto de cobro emitido que todavía no se cumple.</summary>
+    Friend Shared ReadOnly actoEnProceso() As Short = {estadoDePrestamo.enNotificacion, estadoDePrestamo.enAdvertencia, estadoDePrestamo.enDemanda, estadoDePrestamo.enIntimacion, estadoDePrestamo.embargando}
+    ''' <summary>"Saldados Colectando": saldados estando en cobranza (ver loanDocuments.saldarPrestamoEstado).</summary>
+    Friend Shared ReadOnly saldadosColectando() As Short = {estadoDePrestamo.saldadoAtrasado, estadoDePrestamo.SaldadoNotificado, estadoDePrestamo.SaldadoAdvertido, estadoDePrestamo.SaldadoDemandado, estadoDePrestamo.SaldadoIntimado, estadoDePrestamo.SaldadoEmbargado}
+    ''' <summary>Con True, el próximo listado se aparta sólo de los contratos cargados (Reapartar).</summary>
+    Private reapartarEntreCargados As Boolean
 
     ''' <summary>
     ''' La condición SQL (sobre spPrestamos p) y sus valores para un filtro de downloadPrestamos:
@@ -42,6 +45,7 @@ Partial Public Class LoanControl
             Case apartaciones.pasadas
                 Return c("(p.GaranteID = @p0 OR p.PrestamoGID = @p1)", {CInt(filtro), CStr(filtro)})
             Case apartaciones.buscarPorEstatus, apartaciones.APARTADO_POR_ESTADO, apartaciones.currentEstadosDePrestamos, apartaciones.PrestamosEstadoDePrestamo
+                If TypeOf filtro Is Short() Then Return c("p.Estado = ANY(@p0)", {filtro})
                 Return c("p.Estado = @p0", {CShort(filtro)})
             Case apartaciones.Declinados
                 Return c("p.Estado = @p0", {CShort(estadoDePrestamo.Declinado)})
@@ -52,7 +56,8 @@ Partial Public Class LoanControl
             Case apartaciones.anulada
                 Return c("p.Estado = @p0", {CShort(estadoDePrestamo.notificacionAnulada)})
             Case apartaciones.currentEstadosDeCobros
-                Return c(vigentes & " AND p.Estado IN (@p1, @p2)", {etapasVigentes, CShort(estadoDePrestamo.atrasado), CShort(estadoDePrestamo.incumpliendo)})
+                ' El botón "En Legal" (EnColeciconToolStripButton): los préstamos en cobro legal.
+                Return c("p.Etapa IN (@p0, @p1, @p2)", {CShort(etapaDePrestamo.Legal), CShort(etapaDePrestamo.Por_Legalizar), CShort(etapaDePrestamo.DemandaPorlegalizar)})
             Case apartaciones.enTermino
                 ' Término vigente: la última cuota todavía no vence.
                 Return c(vigentes & " AND " & ultimaCuota & " >= current_date", {etapasVigentes})
@@ -105,7 +110,8 @@ Partial Public Class LoanControl
             Case apartaciones.preDesemAnual
                 Return c(entreCargados & "extract(year FROM p.Fecha) = @p1", {cargados, CInt(filtro)})
             Case apartaciones.cobros
-                Return c(conCobros & "::date BETWEEN @p0 AND @p1)", {CDate(filtro).Date, CDate(filtroDos).Date})
+                ' "En Fecha Saldados": los saldados entre esas fechas.
+                Return c("p.Etapa = @p0 AND p.FechaSaldado::date BETWEEN @p1 AND @p2", {CShort(etapaDePrestamo.Saldado), CDate(filtro).Date, CDate(filtroDos).Date})
             Case apartaciones.pagosMensual
                 Return c(conCobros & ">= date_trunc('month', @p0::timestamp) AND a.FechaTransaccion < date_trunc('month', @p0::timestamp) + interval '1 month')", {CDate(filtro)})
             Case apartaciones.pagosAnual
@@ -149,6 +155,7 @@ Partial Public Class LoanControl
         ' La condición se arma aquí, en el hilo de la ventana, con la lista tal como está.
         Dim cargados() As String = curPrestamosTable.Select(Function(fila) fila.PrestamoID).ToArray()
         Dim oCondicion As Tuple(Of String, Object()) = condicionDeListado(varfilterType, varfilter, varfilterTwo, cargados)
+        If reapartarEntreCargados Then oCondicion = Tuple.Create("p.PrestamoID = ANY(@p" & oCondicion.Item2.Length & ") AND (" & oCondicion.Item1 & ")", oCondicion.Item2.Concat(New Object() {cargados}).ToArray())
         Dim oHilo As Thread = Nothing
         oHilo = New Thread(Sub() cargarListado(oCondicion, oHilo))
         oHilo.IsBackground = True
@@ -184,6 +191,8 @@ Partial Public Class LoanControl
         Next
         ListPrestamos.EndUpdate()
         ListCuotas.Items.Clear()
+        ' La búsqueda por fecha de nacimiento (LoanControl.16) muestra las cuotas del cliente de un solo préstamo cuando llega su lista.
+        If varfilterType = apartaciones.buscarPorCliente AndAlso curPrestamosTable.Count = 1 Then distributeCuotas(curPrestamosTable(0))
         If showPrestamosTotals Then
             PTent.statusText.Text = curPrestamosTable.Count & " préstamos; aprobado " & FormatCurrency(curPrestamosTable.Sum(Function(fila) fila.MontoAprobado)) & "; cobrado " & FormatCurrency(curPrestamosTable.Sum(Function(fila) fila.MontoCobrado))
         Else

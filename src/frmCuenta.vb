@@ -109,12 +109,12 @@ Public Class frmCuenta
 
 
     ''' <summary>
-    ''' Same layout as processID, but it takes its index from retrieveNextIndex. It is used only to
-    ''' show a number while the form is open.
+    ''' Same layout as processID, but it only reads the next index (the counter's current value
+    ''' plus one) without taking it. It is used only to show a number while the form is open.
     ''' </summary>
     Public Function extractID(ByVal SucursalID As Short) As String
         Try
-            Return Format(SucursalID, curConf.ofinaIDFormat) & "-" & Format(PTent.oLoans.retrieveNextIndex(IndexesID.cuentaID), curConf.cuentaIDFormat)
+            Return Format(SucursalID, curConf.ofinaIDFormat) & "-" & Format(PTent.oLoans.processIndex(IndexesID.cuentaID, PTent.oConfig.curEmpleadoID, 0, IDtype.operativeID) + 1, curConf.cuentaIDFormat)
         Catch ex As Exception
             debugLog(ex, displayMessages)
             Throw ex
@@ -393,7 +393,13 @@ Public Class frmCuenta
                     Me.ControlBox = True
                     Exit Sub
                 Else
-
+                    ' With "Confirmar siempre" on (parameter confirmacionDeCuentaNueva), a new
+                    ' account is saved only after its data are confirmed one by one.
+                    If Not editar AndAlso PTent.oLoans.spParametrosTA.spParametroID(ParametrosID.confirmacionDeCuentaNueva) = "True" AndAlso Not confirmCuentaData() Then
+                        cmdCrearCuenta.Enabled = True
+                        Me.ControlBox = True
+                        Exit Sub
+                    End If
 
                     If Not editar Then
                         ' In edit mode the row loaded by the caller is updated in place. Only new

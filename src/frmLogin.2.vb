@@ -43,12 +43,15 @@ Partial Public Class frmLogin
     Private Sub modoDeInicio()
         oModoDeUso = New frmModoInicial
         oModoDeUso.Owner = Me
-        If oModoDeUso.ShowDialog() <> DialogResult.OK Then Exit Sub
+        Dim aceptado As Boolean = oModoDeUso.ShowDialog() = DialogResult.OK
+        Dim servidor As String = oModoDeUso.servidor
+        oModoDeUso.Dispose()
+        If Not aceptado Then Exit Sub
         curModoDeUso = oModoDeUso.modoDeUso
         If curModoDeUso = coreTypes.modoDeUsos.Servidor Then
             crearEmpresa()
         Else
-            curConf.servidorDB = oModoDeUso.servidor
+            curConf.servidorDB = servidor
             loadConnections()
             If IsNothing(oDataBase.oConfig.InstalacionID) Then debugg.handleMessage("No se encontró la empresa en el servidor " & curConf.servidorDB & ".")
         End If
@@ -65,6 +68,7 @@ Partial Public Class frmLogin
             txtUserName.Text = oFrmEmpresa.txtUsuario.Text
             txtPassWord.Focus()
         End If
+        oFrmEmpresa.Dispose()
     End Sub
 
     ''' <summary>Verifica el usuario y la clave, prepara la sesión y abre la ventana principal.</summary>

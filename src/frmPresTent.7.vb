@@ -536,7 +536,7 @@ Partial Public Class frmPresTent
                                  ByVal e As System.EventArgs) _
                                  Handles TabCuentas.Enter
         Try
-            oCuentasControl.loadCuentas(estadoDeCuenta.todos, )
+            If oLoans.spCuentasTA.spCuentas().Count > 0 Then oCuentasControl.loadCuentas(estadoDeCuenta.todos, apartaciones.todas)
         Catch ex As Exception
 
         End Try

@@ -164,7 +164,7 @@ Partial Public Class frmPresTent
     ''' End stops the whole application immediately, without running Dispose or Finalize on open
     ''' objects.
     ''' </summary>
-    Private Sub frmPresTent_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmPresTent_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
         End
     End Sub
 

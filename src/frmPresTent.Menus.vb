@@ -476,13 +476,6 @@ Partial Public Class frmPresTent
 
 #Region "Empresa: configuraciones"
 
-    ''' <summary>Parámetros de la empresa que sólo estos menús guardan (spParametros; lejos de los de coreTypes.Parametros).</summary>
-    Friend Enum parametrosDeMenus
-        distribucionDeExcedentes = 300
-        comprobantesFiscales = 301
-        diasFestivos = 302
-    End Enum
-
     ''' <summary>Pide un valor con frmInput, con el valor corriente escrito; Nothing si se cancela.</summary>
     Private Function pedirValor(titulo As String, etiqueta As String, Optional valor As String = "") As String
         Dim oFrmInput As New frmInput With {.Text = titulo}
@@ -513,7 +506,7 @@ Partial Public Class frmPresTent
     ''' <summary>El por ciento de los excedentes del año que se distribuye entre los socios.</summary>
     Private Sub DistribucionDeExcedentesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DistribucionDeExcedentesToolStripMenuItem.Click
         Try
-            cambiarParametro(parametrosDeMenus.distribucionDeExcedentes, "Distribución de Excedentes", "Por ciento a distribuir entre los socios",
+            cambiarParametro(Parametros.distribucionDeExcedentes, "Distribución de Excedentes", "Por ciento a distribuir entre los socios",
                              Function(v) esNumero(v) AndAlso CDec(v) <= 100)
         Catch ex As Exception
             debugg.debugLog(ex)
@@ -523,7 +516,7 @@ Partial Public Class frmPresTent
     ''' <summary>El próximo número de comprobante fiscal (NCF) de las facturas.</summary>
     Private Sub ComprobantesFiscalesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ComprobantesFiscalesToolStripMenuItem.Click
         Try
-            cambiarParametro(parametrosDeMenus.comprobantesFiscales, "Comprobantes Fiscales", "Próximo comprobante fiscal (NCF)")
+            cambiarParametro(Parametros.comprobantesFiscales, "Comprobantes Fiscales", "Próximo comprobante fiscal (NCF)")
         Catch ex As Exception
             debugg.debugLog(ex)
         End Try
@@ -566,7 +559,7 @@ Partial Public Class frmPresTent
     Friend Sub cargarDiasFestivos()
         Try
             oLoans.oLoans.diasFestivos.Clear()
-            For Each texto As String In CStr(If(oLoans.downloadParametro(parametrosDeMenus.diasFestivos, ""), "")).Split(","c)
+            For Each texto As String In CStr(If(oLoans.downloadParametro(Parametros.diasFestivos, ""), "")).Split(","c)
                 Dim fecha As Date
                 If Date.TryParseExact(texto.Trim, "yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, fecha) Then oLoans.oLoans.diasFestivos.Add(fecha)
             Next
@@ -590,7 +583,7 @@ Partial Public Class frmPresTent
                 If Not fechas.Contains(fecha.Date) Then fechas.Add(fecha.Date)
             Next
             fechas.Sort()
-            oLoans.changeParametro(parametrosDeMenus.diasFestivos, String.Join(",", fechas.Select(Function(d) d.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture))))
+            oLoans.changeParametro(Parametros.diasFestivos, String.Join(",", fechas.Select(Function(d) d.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture))))
             cargarDiasFestivos()
             statusText.Text = fechas.Count & " días feriados guardados."
         Catch ex As Exception
@@ -721,7 +714,7 @@ Partial Public Class frmPresTent
             oSolicitud.SolicitudCliente = oLista.individualName
             oSolicitud.SometidoPorEmpleadoID = oConfig.curEmpleadoID
             oSolicitud.Fecha = oLoans.currentDate
-            oSolicitud.Estatus = 0
+            oSolicitud.Estatus = estadoDeSolicitud.Sometidas
             oSolicitudes.Rows.Add(oSolicitud)
             aContract.oCoreData.spSolicitudesTA.Update(oSolicitud)
             statusText.Text = "La solicitud " & oSolicitud.SolicitudID & " de " & oLista.individualName & " ha sido sometida."
@@ -736,7 +729,7 @@ Partial Public Class frmPresTent
         Dim solicitudAnterior As CoreDB.prestamosDS.spSolicitudesRow = aContract.SolicitudRow
         Dim solicitudIDAnterior As Integer = aContract.PrestamoRow.SolicitudID
         Try
-            Dim oFrmSolicitudes As New frmSolicitudes(Me, CType(0, estadoDeSolicitud), startSolicitudMode.ElegirCliente)
+            Dim oFrmSolicitudes As New frmSolicitudes(Me, estadoDeSolicitud.Sometidas, startSolicitudMode.ElegirCliente)
             oFrmSolicitudes.Owner = Me
             oFrmSolicitudes.ShowDialog()
             If Not oFrmSolicitudes.succesfulSelection Then Exit Sub

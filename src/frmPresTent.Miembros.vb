@@ -137,7 +137,7 @@ Partial Public Class frmPresTent
             Exit Sub
         End If
         oLoans.aplicarDescuentoEnMoras(prestamoRow, descuento)
-        ManageLoan.updatePrestamoList(prestamoRow.PrestamoID)
+        ManageLoan.refrescarCuotas(prestamoRow.PrestamoID)
         statusText.Text = "Se descontaron " & FormatCurrency(descuento) & " de las moras del préstamo " & prestamoRow.PrestamoID & "."
     End Sub
 

@@ -343,6 +343,7 @@ Partial Public Class LoanControl
             ' Balances are recalculated at the current time after the dialog closes, so costs
             ' entered there count right away; the row is looked up again by the focused item.
             PTent.oLoans.ActualizarPrestamoBalances(curPrestamosTable.FindByPrestamoID(ListPrestamos.FocusedItem.Text), PTent.oLoans.currentTime, Nothing, False)
+            refrescarCuotas(ListPrestamos.FocusedItem.Text)
         Catch ex As Exception
             debugg.debugLog(ex, True)
         End Try

@@ -639,15 +639,6 @@ Namespace Global.Config
             End Set
         End Property
 
-        Public Shared Property carpetaDeImpresiones As String
-            Get
-                Return CStr(leerValor("carpetaDeImpresiones", IO.Path.Combine(IO.Path.GetTempPath(), "Impresiones")))
-            End Get
-            Set(value As String)
-                guardarValor("carpetaDeImpresiones", value)
-            End Set
-        End Property
-
 
         Public Shared Property servidorFTP As String
             Get

@@ -32,9 +32,10 @@ Namespace Global.CoreBase
         Public fechaDeVencimientoLarga As Boolean = False
         Public fechaDeSaldoLarga As Boolean = False
 
-        ' Estados de un cargo en spPagosView, y el tipo de cobro de los gastos.
-        Protected Const Procesado As Short = 4
-        Protected Const NoPagado As Short = 0
+        ' Estados de un cargo en spPagosView (saldado; desactivado, que no se cobrará: gris en la
+        ' lista), y el tipo de cobro de los gastos. Un cargo pendiente (0) no es ninguno de ellos.
+        Public Const Procesado As Short = 4
+        Public Const NoPagado As Short = 5
         Protected Const curCostosCuotaCobro As Short = TipoDeCobro.Gasto
 
         Private curFormaDePagos As FrecuenciaDePagos = FrecuenciaDePagos.mensual

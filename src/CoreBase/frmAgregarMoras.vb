@@ -147,6 +147,7 @@ Namespace Global.CoreBase
                                           tipoDeSeguimientos.Prestamo, False, Nothing, Config.curConf.curEmpleadoID, True)
                 oLoans.ActualizarPrestamoBalances(curPrestamoRow, oLoans.currentTime, Nothing, False)
                 lblEstatus.Text = "Mora de " & FormatCurrency(oMora.Monto) & " agregada a la cuota " & oCuota.Numero & "."
+                PTent.ManageLoan.refrescarCuotas(curPrestamoRow.PrestamoID)
                 txtMonto.Text = ""
             Catch ex As Exception
                 debugg.debugLog(ex, True, Nothing)

@@ -57,7 +57,7 @@ Namespace Global.CoreBase
                     oItem.SubItems.Add(FormatCurrency(oSolicitud.Monto))
                     ListSolicitudes.Items.Add(oItem)
                 Next
-                If ListSolicitudes.Items.Count = 0 Then debugg.handleMessage("No hay solicitudes aprobadas para gestionar.")
+                If ListSolicitudes.Items.Count = 0 Then debugg.handleMessage("No hay solicitudes " & If(estado = estadoDeSolicitud.Aprovadas, "aprobadas", "sometidas") & " para gestionar.")
             Catch ex As Exception
                 debugg.debugLog(ex, True, Nothing)
             End Try

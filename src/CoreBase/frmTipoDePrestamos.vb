@@ -27,7 +27,7 @@ Namespace Global.CoreBase
 
         Public Sub New(PTent As GarveLin.frmPresTent, oLoans As loanBase.loanManager)
             Me.PTent = PTent
-            oLoans = CObj(PTent).oLoans
+            Me.oLoans = CObj(PTent).oLoans
             Me.oLoansDelLlamador = oLoans
             Text = "Tipos de Préstamos"
             FormBorderStyle = FormBorderStyle.FixedDialog

@@ -178,6 +178,16 @@ Namespace Global.ProBase
             Return moneda(monto, cultura)
         End Function
 
+        ' El nombre del tipo de cargo: TipoDeCobro da varios nombres a un valor (Cuota y Moras son 4).
+        Private Function nombreDeCobro(tipo As Integer) As String
+            Select Case tipo
+                Case TipoDeCobro.Cuota : Return "Cuota"
+                Case TipoDeCobro.Mora : Return "Mora"
+                Case TipoDeCobro.Gasto : Return "Gasto"
+                Case Else : Return CStr([Enum].GetName(GetType(TipoDeCobro), tipo))
+            End Select
+        End Function
+
         Private Function nombreDeEmpleado(empleadoID As Integer) As String
             If empleadoID = 0 Then Return ""
             Return CStr(spEmpleadosTA.spEmpleadoNombre(empleadoID))
@@ -266,6 +276,8 @@ Namespace Global.ProBase
             m("[CuotasAtrasadas]") = CStr(oSaldo.cuotasAtrasadas)
             m("[ProximoVencimiento]") = If(oSaldo.proximoVencimiento = Date.MinValue, "", Config.curConf.shortFecha(oSaldo.proximoVencimiento))
             m("[MontoProximaCuota]") = moneda(oSaldo.montoProximaCuota, cultura)
+            ' Con todas las cuotas vencidas no hay próxima cuota: la frase no va.
+            m("[ProximaCuota]") = If(oSaldo.proximoVencimiento = Date.MinValue, "", " Su próxima cuota de " & m("[MontoProximaCuota]") & " vence el " & m("[ProximoVencimiento]") & ".")
             Return m
         End Function
 
@@ -532,7 +544,7 @@ Namespace Global.ProBase
                 For Each oCargo As prestamosDS.spPagosViewRow In oCargos
                     Dim pagoID As Long = oCargo.PagoID
                     Dim abonado As Decimal = oAbonos.Where(Function(a) a.CuotaID = pagoID).Sum(Function(a) a.Abono)
-                    cargos.AppendLine(CStr([Enum].GetName(GetType(TipoDeCobro), oCargo.TipoDeCuota)).PadRight(13) & oCargo.Numero.ToString.PadRight(5) &
+                    cargos.AppendLine(nombreDeCobro(oCargo.TipoDeCuota).PadRight(13) & oCargo.Numero.ToString.PadRight(5) &
                                       Config.curConf.shortFecha(oCargo.Fecha).PadRight(13) & moneda(oCargo.Monto - oCargo.Descuento, oRow.Moneda).PadRight(17) &
                                       moneda(abonado, oRow.Moneda).PadRight(17) & If(oCargo.Estado = estadoSaldado, "Saldado", "Pendiente"))
                 Next
@@ -607,6 +619,52 @@ Namespace Global.ProBase
             Catch ex As Exception
                 debugg.debugLog(ex, True, Nothing)
             End Try
+        End Sub
+
+        ''' <summary>La oferta de saldar el préstamo por montoOfrecido: el balance de hoy y el descuento que se le hace.</summary>
+        Public Sub ofertaDeSaldo(oRow As prestamosDS.spPrestamosRow, montoOfrecido As Decimal)
+            Try
+                Dim m As Dictionary(Of String, String) = marcadoresDePrestamo(oRow)
+                Dim balance As Decimal = calcularSaldoDelDocumento(oRow.PrestamoID).balance
+                m("[MontoDelDocumento]") = cifra(montoOfrecido, oRow.Moneda)
+                m("[Descuento]") = moneda(Math.Max(balance - montoOfrecido, 0D), oRow.Moneda)
+                documentoDelPrestamo(oRow, "Oferta de Saldo", m)
+            Catch ex As Exception
+                debugg.debugLog(ex, True, Nothing)
+            End Try
+        End Sub
+
+        ''' <summary>La certificación de los descuentos hechos a los cargos del préstamo, uno por línea, y su total.</summary>
+        Public Sub certificacionDeDescuento(oRow As prestamosDS.spPrestamosRow)
+            Try
+                Dim m As Dictionary(Of String, String) = marcadoresDePrestamo(oRow)
+                Dim lineas As New Text.StringBuilder
+                Dim total As Decimal = 0
+                lineas.AppendLine("Cargo        No.  Fecha        Monto            Descuento")
+                For Each oCargo As prestamosDS.spPagosViewRow In spCuotasListViewTA.spCuotasPrestamoIDListView(oRow.PrestamoID, TipoDeCobro.Cuota).Where(Function(c) c.Descuento > 0)
+                    total += oCargo.Descuento
+                    lineas.AppendLine(nombreDeCobro(oCargo.TipoDeCuota).PadRight(13) & oCargo.Numero.ToString.PadRight(5) &
+                                      Config.curConf.shortFecha(oCargo.Fecha).PadRight(13) & moneda(oCargo.Monto, oRow.Moneda).PadRight(17) & moneda(oCargo.Descuento, oRow.Moneda))
+                Next
+                If total = 0 Then
+                    debugg.handleMessage("El préstamo " & oRow.PrestamoID & " no tiene descuentos que certificar.")
+                    Exit Sub
+                End If
+                m("[Descuentos]") = lineas.ToString
+                m("[TotalDescuentos]") = cifra(total, oRow.Moneda)
+                documentoDelPrestamo(oRow, "Certificación de Descuento", m)
+            Catch ex As Exception
+                debugg.debugLog(ex, True, Nothing)
+            End Try
+        End Sub
+
+        ' El documento titulo del préstamo, de su modelo Prestamos\<titulo>.txt, en la carpeta del préstamo.
+        Private Sub documentoDelPrestamo(oRow As prestamosDS.spPrestamosRow, titulo As String, m As Dictionary(Of String, String))
+            m("[Titulo]") = titulo
+            Dim imprimir As Boolean = imprimirDocumentos()
+            Dim ruta As String = crearDocumento("Prestamos\" & titulo & ".txt", carpetaDeDocumentos("Prestamos", oRow.PrestamoID),
+                                                titulo & " " & oRow.PrestamoID & " " & Format(currentTime, "yyyy-MM-dd HHmmss"), m, imprimir)
+            avisarDocumento(titulo, ruta, imprimir)
         End Sub
 #End Region
 
@@ -928,7 +986,7 @@ Namespace Global.ProBase
                 texto.AppendLine("Recibo " & oRecibo.ReciboID & "   " & Config.curConf.shortFecha(oRecibo.Fecha))
                 texto.AppendLine("Préstamo " & oRecibo.PrestamoID & If(oPrestamo Is Nothing, "", "   " & spClientesTA.spClienteRetrieveNombre(oPrestamo.ClienteID)))
                 For Each oAbono As cobrosDS.spAbonosRow In spAbonosTA.spAbonosPrestamoIDEstadoRows(estados.vigente, oRecibo.PrestamoID).Where(Function(a) a.Recibo = recibo)
-                    texto.AppendLine("  " & CStr([Enum].GetName(GetType(TipoDeCobro), oAbono.TipoDeAbono)).PadRight(20) & moneda(oAbono.Abono, cultura))
+                    texto.AppendLine("  " & nombreDeCobro(oAbono.TipoDeAbono).PadRight(20) & moneda(oAbono.Abono, cultura))
                 Next
                 texto.AppendLine("Total: " & moneda(oRecibo.Monto, cultura))
                 texto.AppendLine("Cobrado por: " & nombreDeEmpleado(oRecibo.EmpleadoID))

@@ -84,7 +84,12 @@ Namespace Global.ProBase
         Public spEmpleadosRow As RecursosHDS.spEmpleadosRow
         Public spAutorizacionRow As RecursosHDS.spAutorizacionesRow
         Public curAutorizacionesTable As New RecursosHDS.spAutorizacionesDataTable
-        Public spInstalacionRow As PresTentDS.spInstalacionRow
+        ''' <summary>La fila de la instalación (el país de la empresa), leída cuando se pide.</summary>
+        Public ReadOnly Property spInstalacionRow As PresTentDS.spInstalacionRow
+            Get
+                Return New PresTentDSTableAdapters.spInstalacionTableAdapter().spInstalacion().FirstOrDefault()
+            End Get
+        End Property
         Public spDireccionesTable As ContactsDS.spDireccionesDataTable
         Public spDireccionesRow As ContactsDS.spDireccionesRow
         Public spTelefoniaTable As ContactsDS.spTelefoniaDataTable

@@ -69,6 +69,10 @@ Namespace Global.coreTypes
             imprimir_Contratos = 128
             imprimirRecibosPorDefecto = 129
             fechaAsFecha = 130
+            ' Menús de Empresa de la ventana principal
+            distribucionDeExcedentes = 300
+            comprobantesFiscales = 301
+            diasFestivos = 302
         End Enum
 
         ''' <summary>Parámetros de cuentas que se leen con spParametrosTA.spParametroID.</summary>

@@ -242,8 +242,12 @@ Namespace Global.coreTypes
         End Enum
 
         ''' <summary>Estado de las solicitudes que lista frmSolicitudes.</summary>
-        ''' <remarks>Aprovadas = 3: LoanControl.10 guarda la solicitud automática con Estatus 3 (aprobada).</remarks>
+        ''' <remarks>
+        ''' Aprovadas = 3: LoanControl.10 guarda la solicitud automática con Estatus 3 (aprobada).
+        ''' Sometidas = 0: Someter Solicitud las guarda así y Manejar Solicitudes las lista.
+        ''' </remarks>
         Public Enum estadoDeSolicitud
+            Sometidas = 0
             Aprovadas = 3
         End Enum
 

@@ -352,7 +352,8 @@ Namespace Global.loanBase
                             End If
                         Case TipoDeCobro.Mora
                             morasCobradas += cobrado
-                            If pendiente > 0 And vencido Then
+                            ' Una mora se debe desde el día en que se carga.
+                            If pendiente > 0 And oPago.Fecha.Date <= fechaDeCorte.Date Then
                                 morasVencidas += pendiente
                                 cantidadMoras += 1
                             End If

@@ -80,13 +80,14 @@ Public Class CobrosTests
     End Sub
 
     ' Cobra ese monto desde Préstamo ▸ Registrar Pago.
-    Private Sub cobrar(PTent As GarveLin.frmPresTent, monto As String)
+    Private Sub cobrar(PTent As GarveLin.frmPresTent, monto As String, Optional descuento As String = "0")
         clic(PTent.ManageLoan.CobrarToolStripMenuItem,
              Function(oForm)
                  Dim oCobros As CoreBase.frmCobros = TryCast(oForm, CoreBase.frmCobros)
                  If oCobros Is Nothing Then Return False
                  oCobros.chkImprimir.Checked = False
                  oCobros.txtMonto.Text = monto
+                 oCobros.txtDescuento.Text = descuento
                  ' Después de contestar: un aviso del cobro lo cierra el contestador.
                  oCobros.BeginInvoke(Sub()
                                          oCobros.btnCobrar.PerformClick()
@@ -126,6 +127,8 @@ Public Class CobrosTests
             Assert.Equal("GC-0", celda(PTent, 12, lc.listCuotaNumero))
             Assert.Equal(FormatCurrency(200), celda(PTent, 12, lc.listCuotaTotal))
             Assert.Equal(16, lc.ListCuotas.Items(12).SubItems.Count)
+            ' La cuota vencida sin pagar sale en rojo, no en el gris de lo desactivado.
+            Assert.Equal(Drawing.Color.Red, lc.ListCuotas.Items(0).ForeColor)
 
             Assert.Equal("1", lc.lblAtrassadoCantidadCuotas.Text)
             Assert.Equal(FormatCurrency(1000), lc.lblAtrassadoCapital.Text)
@@ -217,6 +220,74 @@ Public Class CobrosTests
             Assert.Equal(16, lineas.Length)
             Assert.StartsWith("""", lineas(0))
             Assert.Contains("""14""", lineas(14))
+        Finally
+            PTent.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UnaMoraAgregadaPorElMenuSeMuestraYSuDescuentoLaSalda()
+        Dim PTent As GarveLin.frmPresTent = prepararPrestamo()
+        Try
+            Dim lc As GarveLin.LoanControl = PTent.ManageLoan
+            ' La mora de hoy ya se debe: entra en el balance (12,000 + 100 + 50 + 200 + 110).
+            Assert.Equal(FormatCurrency(12460), lc.lblBalanceCorriente.Text)
+            clic(lc.AgregarMorasToolStripMenuItem,
+                 Function(oForm)
+                     Dim oMoras As CoreBase.frmAgregarMoras = TryCast(oForm, CoreBase.frmAgregarMoras)
+                     If oMoras Is Nothing Then Return False
+                     oMoras.ListCuotas.Items(0).Selected = True
+                     oMoras.txtMonto.Text = "25"
+                     oMoras.btnAgregar.PerformClick()
+                     Return False
+                 End Function)
+            Assert.Equal(FormatCurrency(135), celda(PTent, 0, lc.listCuotaMoras))
+            Assert.Equal(FormatCurrency(135), lc.lblAtrassadoMoras.Text)
+            Assert.Equal(FormatCurrency(12485), lc.lblBalanceCorriente.Text)
+
+            ' Moras ▸ Modificar Moras descuenta hasta todas las moras pendientes (frmPresTent.descontarMoras).
+            Dim descontar = Function(monto As String) Function(oForm As Form)
+                                                          Dim oInput As CoreBase.frmInput = TryCast(oForm, CoreBase.frmInput)
+                                                          If oInput Is Nothing Then Return False
+                                                          oInput.txtMonto.Text = monto
+                                                          oInput.btnAceptar.PerformClick()
+                                                          Return True
+                                                      End Function
+            clic(lc.ModificarMorasToolStripMenuItem, descontar("136"))
+            Assert.Contains(Prueba.mensajes, Function(m) m.Contains("no pasar de " & FormatCurrency(135)))
+            clic(lc.ModificarMorasToolStripMenuItem, descontar("135"))
+            Dim oMorasDB = New cobrosDSTableAdapters.spMorasTableAdapter().spMorasPrestamoID(prestamoID)
+            Assert.All(oMorasDB, Sub(m) Assert.Equal(ProBase.loanDocuments.cargoSaldado, m.Estado))
+            Assert.Equal(135D, oMorasDB.Sum(Function(m) m.Descuento))
+            Dim oSaldos As New loanBase.Saldos
+            PTent.oLoans.oLoans.calcularSaldo(prestamo(PTent), PTent.oLoans.currentDate, False, True, oSaldos, False)
+            Assert.Equal(12350D, oSaldos.curBalance)
+            Assert.Equal(0D, oSaldos.rMorasCobradas)
+        Finally
+            PTent.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ConConfirmarCobrosUnCobroSinConfirmarNoSeRegistraYElDescuentoPagaLaMora()
+        Dim PTent As GarveLin.frmPresTent = prepararPrestamo()
+        Try
+            PTent.oLoans.changeParametro(parametroID.Confirmar_Cobros_Por_Mensaje, True)
+            ' El contestador cierra la pregunta sin decir que sí.
+            cobrar(PTent, "1350", "110")
+            Assert.Contains(Prueba.mensajes, Function(m) m.StartsWith("¿Desea cobrar " & FormatCurrency(1350) & " con un descuento en moras de " & FormatCurrency(110)))
+            Assert.Empty(PTent.oLoans.spAbonosTA.spAbonosPrestamoIDEstadoRows(estados.vigente, prestamoID))
+
+            PTent.oLoans.changeParametro(parametroID.Confirmar_Cobros_Por_Mensaje, False)
+            cobrar(PTent, "1350", "110")
+            Dim oAbonos = PTent.oLoans.spAbonosTA.spAbonosPrestamoIDEstadoRows(estados.vigente, prestamoID)
+            Assert.Equal({50D, 200D, 1100D}, oAbonos.Select(Function(a) a.Abono).ToArray())
+            Dim oMora = New cobrosDSTableAdapters.spMorasTableAdapter().spMorasPrestamoID(prestamoID).Single()
+            Assert.Equal(ProBase.loanDocuments.cargoSaldado, oMora.Estado)
+            Assert.Equal(110D, oMora.Descuento)
+            Assert.Equal(Drawing.Color.Green, PTent.ManageLoan.ListCuotas.Items(0).ForeColor)
+            ' Lo descontado no se cuenta como cobrado: la cuota y el seguro.
+            Assert.Equal(FormatCurrency(1150), celda(PTent, 0, PTent.ManageLoan.listCuotaCobrado))
         Finally
             PTent.Dispose()
         End Try

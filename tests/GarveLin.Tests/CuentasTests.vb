@@ -189,6 +189,131 @@ Public Class CuentasTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub LosContratosSeEscribenConLosDatosDeLaCuenta()
+        Dim PTent As GarveLin.frmPresTent = abrirCuentas()
+        Try
+            Dim oCuentas As GarveLin.DepositsControl = PTent.oCuentasControl
+            Dim titular As Integer = nuevoCliente(PTent, "Rosa", "Almonte")
+            crearCuenta(PTent, titular, Nothing, "5.5")
+            escalar(PTent, "INSERT INTO spDirecciones (EntidadID, Entidad, Estado, Direccion, Ciudad, Provincia) VALUES (@p0, 1, 0, 'Calle Uno 5', 'Santiago', 'Santiago')", CLng(titular))
+            escalar(PTent, "INSERT INTO spDirecciones (EntidadID, Entidad, Estado, Direccion, Ciudad, Provincia) VALUES (@p0, 3, 1, 'Av. Central 10', 'La Vega', 'La Vega')", CLng(Config.curConf.curEmpleadoOficinaID))
+            transaccion(oCuentas, oCuentas.lnkDepositos, "500")
+
+            Dim oHilo = GetType(GarveLin.DepositsControl).GetField("createContratoTitularThread", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Using Prueba.contestar(Function(f) False)
+                For Each oItem As ToolStripMenuItem In {oCuentas.CrearContratoDeTitularToolStripMenuItem, oCuentas.ContratoCertificadoFinancieroToolStripMenuItem}
+                    Prueba.mensajes.Clear()
+                    elegir(oCuentas.ListCuentas, 0)
+                    oItem.PerformClick()
+                    Dim t As Threading.Thread = CType(oHilo.GetValue(oCuentas), Threading.Thread)
+                    While t.IsAlive
+                        Application.DoEvents()
+                    End While
+                    Assert.Contains(Prueba.mensajes, Function(m) m.Contains("procesado satisfactoriamente"))
+                Next
+            End Using
+            ' Uno por contrato en la carpeta de contratos (la fecha del nombre no abre carpetas), con la tasa en por ciento.
+            Dim oArchivos = IO.Directory.GetFiles(IO.Path.Combine(Config.curConf.dataDir, "Contratos"))
+            Assert.Equal(2, oArchivos.Length)
+            For Each oArchivo As String In oArchivos
+                Dim texto As String = IO.File.ReadAllText(oArchivo)
+                Assert.Contains("(5.5%)", texto)
+                Assert.Contains("Rosa Almonte", texto)
+                Assert.Contains("Calle Uno 5", texto)
+                Assert.Contains("RD$500.00", texto)
+                Assert.DoesNotContain("RDRD", texto)
+            Next
+        Finally
+            cerrar(PTent)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ElMontoCongeladoNoSePuedeRetirar()
+        Dim PTent As GarveLin.frmPresTent = abrirCuentas()
+        Try
+            Dim oCuentas As GarveLin.DepositsControl = PTent.oCuentasControl
+            Dim cuentaID As String = crearCuenta(PTent, nuevoCliente(PTent, "Rosa", "Almonte"), Nothing, "3")
+            transaccion(oCuentas, oCuentas.lnkDepositos, "500")
+
+            elegir(oCuentas.ListCuentas, 0)
+            Using Prueba.contestar(Function(f)
+                                       Dim oForm = TryCast(f, CoreBase.frmFrizarCuenta)
+                                       If oForm Is Nothing Then Return False
+                                       oForm.BeginInvoke(Sub()
+                                                             oForm.txtMonto.Text = "300"
+                                                             oForm.cmdCongelar.PerformClick()
+                                                             oForm.Close()
+                                                         End Sub)
+                                       Return True
+                                   End Function)
+                oCuentas.CongelarCuentaToolStripMenuItem1.PerformClick()
+            End Using
+            Assert.Equal(300D, PTent.oLoans.spCuentasTA.spCuentaIDMontoCongelado(cuentaID))
+
+            Prueba.mensajes.Clear()
+            transaccion(oCuentas, oCuentas.lnkRetiros, "250")
+            Assert.Contains(Prueba.mensajes, Function(m) m.Contains("excede el balance disponible"))
+            transaccion(oCuentas, oCuentas.lnkRetiros, "200")
+            Assert.Equal(300D, PTent.oLoans.spTransaccionesTA.spCuentaIDBalance(cuentaID, estadoDeItem.Current))
+        Finally
+            cerrar(PTent)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LaCuentaNuevaPideTasaYConfirmacionYGuardaElNumeroMostrado()
+        Prueba.mensajes.Clear()
+        Dim PTent As GarveLin.frmPresTent = abrirCuentas()
+        Try
+            ' Una empresa sin cuentas entra a la pestaña sin mensajes.
+            Assert.DoesNotContain("La cuenta o el parámetro elegido no se pudo encontrar.", Prueba.mensajes)
+            Dim titular As Integer = nuevoCliente(PTent, "Rosa", "Almonte")
+
+            ' Sin tasa no se guarda.
+            crearCuenta(PTent, titular, Nothing, "")
+            Assert.Equal("Debe revisar los datos antes de proceder.", PTent.statusText.Text)
+            Assert.Equal(0, PTent.oLoans.spCuentasTA.spCuentas().Count)
+
+            ' Con "Confirmar siempre", se guarda sólo tras confirmar cada dato, con el número que mostró.
+            PTent.oLoans.changeParametro(ParametrosID.confirmacionDeCuentaNueva, "True")
+            Dim mostrado As String = Nothing, confirmados As Integer = 0
+            Using Prueba.contestar(Function(f)
+                                       If TypeOf f Is GarveLin.frmCuenta Then
+                                           Dim oForm = CType(f, GarveLin.frmCuenta)
+                                           oForm.BeginInvoke(Sub()
+                                                                 mostrado = oForm.lnkCuenta.Text
+                                                                 oForm.cbxFrecuencia.SelectedIndex = 5
+                                                                 oForm.txtTasa.Text = "3"
+                                                                 pulsar(oForm.lnkTitualdo)
+                                                                 oForm.cmdCrearCuenta.PerformClick()
+                                                                 If Not oForm.IsDisposed Then oForm.Close()
+                                                             End Sub)
+                                       ElseIf TypeOf f Is CoreBase.frmItemList Then
+                                           CType(f, CoreBase.frmItemList).txtBuscar.Text = CStr(titular)
+                                           CType(f, CoreBase.frmItemList).btnAceptar.PerformClick()
+                                       ElseIf TypeOf f Is CoreBase.frmConfirmDatos Then
+                                           Dim oConfirmar = CType(f, CoreBase.frmConfirmDatos)
+                                           confirmados = oConfirmar.itemListView.Items.Count
+                                           For Each oItem As ListViewItem In oConfirmar.itemListView.Items
+                                               oItem.Checked = True
+                                           Next
+                                           oConfirmar.btnConfirmar.PerformClick()
+                                       Else
+                                           Return False
+                                       End If
+                                       Return True
+                                   End Function)
+                PTent.oCuentasControl.CrearCuentaToolButton.PerformClick()
+            End Using
+            Assert.Equal(8, confirmados)
+            Assert.Equal(mostrado, PTent.oLoans.spCuentasTA.spCuentasTituladoID(titular)(0).CuentaID)
+        Finally
+            cerrar(PTent)
+        End Try
+    End Sub
+
     ''' <summary>El Numero de la primera y de la última fila que la lista muestra.</summary>
     Private Function pagina(oCuentas As GarveLin.DepositsControl) As String
         Dim oItems = oCuentas.ListTransacciones.Items
@@ -258,7 +383,7 @@ Public Class CuentasTests
             PTent.oCuentasControl.CrearCuentaToolButton.PerformClick()
         End Using
         If Not titular.HasValue Then Return Nothing
-        Return PTent.oLoans.spCuentasTA.spCuentasTituladoID(titular.Value)(0).CuentaID
+        Return PTent.oLoans.spCuentasTA.spCuentasTituladoID(titular.Value).FirstOrDefault()?.CuentaID
     End Function
 
     ''' <summary>Un depósito o un retiro por su enlace junto a la cuenta de la lista.</summary>

@@ -69,14 +69,29 @@ Public Class DocumentosTests
     ' Un clic en el menú, atendiendo con responder las ventanas que abre.
     Private Sub clic(oItem As ToolStripItem, Optional responder As Func(Of Form, Boolean) = Nothing)
         Prueba.mensajes.Clear()
-        Using Prueba.contestar(If(responder, Function(oForm) False))
+        Dim vistas As New List(Of Form)
+        Using Prueba.contestar(Function(oForm)
+                                   vistas.Add(oForm)
+                                   Return responder IsNot Nothing AndAlso responder(oForm)
+                               End Function)
             oItem.PerformClick()
             For i As Integer = 1 To 3
                 Application.DoEvents()
                 Threading.Thread.Sleep(50)
             Next
         End Using
+        ' Se liberan aquí: el finalizador de Mono de una ventana con dueño falla si el dueño ya se liberó.
+        vistas.ForEach(Sub(oForm) oForm.Dispose())
     End Sub
+
+    ' Un responder que atiende con la acción las ventanas de tipo T y cierra las demás.
+    Private Function atender(Of T As Form)(accion As Action(Of T)) As Func(Of Form, Boolean)
+        Return Function(oForm As Form)
+                   If Not TypeOf oForm Is T Then Return False
+                   accion(CType(oForm, T))
+                   Return True
+               End Function
+    End Function
 
     ' El documento más reciente del préstamo cuyo nombre empieza por el título.
     Private Function documento(titulo As String) As String
@@ -93,14 +108,11 @@ Public Class DocumentosTests
         Try
             PTent.oLoans.changeParametro(Parametros.imprimir_Contratos, True)
             ' El primer testigo se elige en la lista; al segundo se contesta que no.
-            clic(PTent.ManageLoan.ContratoDePréstamoToolStripMenuItem,
-                 Function(oForm)
-                     Dim oLista As CoreBase.frmItemList = TryCast(oForm, CoreBase.frmItemList)
-                     If oLista Is Nothing Then Return False
-                     oLista.itemListView.Items(0).Selected = True
-                     oLista.btnAceptar.PerformClick()
-                     Return True
-                 End Function)
+            clic(PTent.ManageLoan.ContratoDePréstamoToolStripMenuItem, atender(Of CoreBase.frmItemList)(
+                 Sub(f)
+                     f.itemListView.Items(0).Selected = True
+                     f.btnAceptar.PerformClick()
+                 End Sub))
 
             Dim texto As String = documento("Contrato de Préstamo")
             Assert.Contains("Marta Reyes Gil", texto)
@@ -113,6 +125,120 @@ Public Class DocumentosTests
             Assert.Contains(IO.Directory.GetFiles(impresiones), Function(f) IO.File.ReadAllText(f) = texto)
         Finally
             Environment.SetEnvironmentVariable("GARVELIN_PRINTDIR", Nothing)
+            cerrar(PTent)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ElMandamientoPideLosRecursosQueFaltanYElEmbargoSeConfirma()
+        Dim PTent As GarveLin.frmPresTent = prepararPrestamo()
+        Dim lc As GarveLin.LoanControl = PTent.ManageLoan
+        Try
+            Dim oEmpleados As New RecursosHDSTableAdapters.spEmpleadosTableAdapter
+            oEmpleados.InsertEmpleado("Alba", "Mena", RecursoRol.Alguacil, 1, "")
+            oEmpleados.InsertEmpleado("Nora", "Díaz", RecursoRol.Notario, 1, "")
+            oEmpleados.InsertEmpleado("Fabio", "Cruz", RecursoRol.FirmaLegal, 1, "")
+            ' El préstamo no tiene notario, firma ni alguacil: cada uno se elige en frmGetRecurso.
+            clic(lc.IntimacionDePagoToolStripMenuItem, atender(Of CoreBase.frmGetRecurso)(Sub(f) f.btnAceptar.PerformClick()))
+            Dim texto As String = documento("Mandamiento de Pago")
+            Assert.Contains("Yo, Alba Mena, Alguacil, a requerimiento de Financiera Prueba, representada por su abogado Fabio Cruz", texto)
+            Assert.Contains("Notario actuante: Nora Díaz", texto)
+            Assert.Equal(CShort(estadoDePrestamo.enIntimacion), PTent.oLoans.retrievePrestamoRow(prestamoID).Estado)
+
+            ' Los recursos elegidos quedan en el préstamo y van en el embargo, con lo llenado en frmEmbargo.
+            clic(lc.EmbargoEjecutivoToolStripMenuItem, atender(Of ProBase.frmEmbargo)(
+                 Sub(f)
+                     f.txtLugar.Text = "Calle 5 No. 12" : f.txtBienes.Text = "Una nevera" : f.nudCosto.Value = 1500
+                     f.cmdAceptar.PerformClick()
+                 End Sub))
+            texto = documento("Embargo Ejecutivo")
+            Assert.Contains("yo, Alba Mena, Alguacil, a requerimiento de Financiera Prueba, representada por su abogado Fabio Cruz, en virtud del préstamo No. P-0001, me he trasladado a Calle 5 No. 12", texto)
+            Assert.Contains("Una nevera", texto)
+            Assert.Contains("(RD$1,500.00)", texto)
+            Assert.Equal(CShort(estadoDePrestamo.embargando), PTent.oLoans.retrievePrestamoRow(prestamoID).Estado)
+            clic(lc.ConfirmarEmbargoToolStripMenuItem)
+            Assert.Equal(CShort(estadoDePrestamo.embargado), PTent.oLoans.retrievePrestamoRow(prestamoID).Estado)
+        Finally
+            cerrar(PTent)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LaOfertaDeSaldoYLaCertificacionDeDescuentoLlevanBalanceYDescuentos()
+        Dim PTent As GarveLin.frmPresTent = prepararPrestamo()
+        Dim lc As GarveLin.LoanControl = PTent.ManageLoan
+        Try
+            clic(lc.OfertaDeSaldoToolStripMenuItem, atender(Of CoreBase.frmInput)(
+                 Sub(f)
+                     f.txtMonto.Text = "10000"
+                     f.btnAceptar.PerformClick()
+                 End Sub))
+            Assert.Contains("balance a la fecha es de RD$13,200.00, con un único pago de diez mil (RD$10,000.00), lo que representa un descuento de RD$3,200.00", documento("Oferta de Saldo"))
+
+            ' Sin descuentos no hay qué certificar; con uno en la primera cuota, va con su total.
+            clic(lc.CertificaciónDeDescuentoToolStripMenuItem)
+            Assert.Contains("El préstamo P-0001 no tiene descuentos que certificar.", Prueba.mensajes)
+            Dim oCuotas As prestamosDS.spCuotasDataTable = PTent.oLoans.spCuotasTA.spCuotasPrestamoID(prestamoID)
+            oCuotas(0).Descuento = 100
+            PTent.oLoans.spCuotasTA.Update(oCuotas)
+            clic(lc.CertificaciónDeDescuentoToolStripMenuItem)
+            Dim texto As String = documento("Certificación de Descuento")
+            Assert.Contains("Cuota        1    " & Config.curConf.shortFecha(New Date(2024, 4, 5)) & "   RD$1,100.00      RD$100.00", texto)
+            Assert.Contains("Total descontado: cien (RD$100.00). Balance a la fecha: RD$13,100.00.", texto)
+        Finally
+            cerrar(PTent)
+        End Try
+    End Sub
+
+    ' Un servidor SMTP de prueba en el puerto de la configuración: acepta un correo y devuelve lo que recibió.
+    Private Function servidorSmtp() As Threading.Tasks.Task(Of String)
+        Dim oListener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        oListener.Start()
+        Config.curConf.servidorSMTP = "127.0.0.1"
+        Config.curConf.puertoSMTP = CType(oListener.LocalEndpoint, Net.IPEndPoint).Port
+        Return Threading.Tasks.Task.Run(
+            Function()
+                Dim datos As New Text.StringBuilder
+                Dim enDatos As Boolean = False
+                Using oCliente = oListener.AcceptTcpClient(), oLector As New IO.StreamReader(oCliente.GetStream()), oEscritor As New IO.StreamWriter(oCliente.GetStream()) With {.AutoFlush = True, .NewLine = vbCrLf}
+                    oEscritor.WriteLine("220 prueba")
+                    Do
+                        Dim linea As String = oLector.ReadLine()
+                        If linea Is Nothing OrElse (Not enDatos AndAlso linea.StartsWith("QUIT")) Then Exit Do
+                        datos.Append(linea)
+                        If enDatos Then
+                            If linea = "." Then enDatos = False : oEscritor.WriteLine("250 OK")
+                        Else
+                            enDatos = linea.StartsWith("DATA")
+                            oEscritor.WriteLine(If(enDatos, "354 Fin con .", "250 OK"))
+                        End If
+                    Loop
+                End Using
+                oListener.Stop()
+                Return datos.ToString()
+            End Function)
+    End Function
+
+    <Fact>
+    Public Sub ElPerfilPorEmailLlegaAlCorreoDelClienteConElArchivoEscrito()
+        Dim PTent As GarveLin.frmPresTent = prepararPrestamo()
+        Try
+            Dim oCorreos As New ContactsDS.spEmailDataTable
+            Dim oCorreo As ContactsDS.spEmailRow = oCorreos.NewspEmailRow()
+            oCorreo.EntidadID = PTent.oLoans.retrievePrestamoRow(prestamoID).ClienteID : oCorreo.Entidad = Entidades.Clientes : oCorreo.Email = "marta@example.com"
+            oCorreos.AddspEmailRow(oCorreo)
+            Call New ContactsDSTableAdapters.spEmailTableAdapter().Update(oCorreo)
+
+            Dim oSmtp As Threading.Tasks.Task(Of String) = servidorSmtp()
+            clic(PTent.ManageLoan.PerfilDePréstamoPorEmailToolStripMenuItem)
+            Assert.True(oSmtp.Wait(5000))
+            Assert.Contains("RCPT TO:<marta@example.com>", oSmtp.Result)
+            ' El adjunto es el perfil escrito.
+            Dim archivo As String = PTent.oLoans.rutaEstadoDePrestamos
+            Assert.Contains("Préstamo P-0001 - Marta Reyes Gil", IO.File.ReadAllText(archivo))
+            Assert.Contains(Convert.ToBase64String(IO.File.ReadAllBytes(archivo)), oSmtp.Result)
+            Assert.Contains("""Perfil de Préstamos"" se envió a marta@example.com.", Prueba.mensajes)
+        Finally
             cerrar(PTent)
         End Try
     End Sub

@@ -9,10 +9,11 @@ Imports System.Reflection
 Public Class ListadosTests
 
     ''' <summary>Agrega el cliente y devuelve su ClienteID (lo pone la base de datos).</summary>
-    Private Shared Function cliente(oPTent As GarveLin.frmPresTent, nombres As String, apellidos As String) As Integer
+    Private Shared Function cliente(oPTent As GarveLin.frmPresTent, nombres As String, apellidos As String, Optional nacido As Date = Nothing) As Integer
         Dim oTabla As New ClientesDS.spClientesDataTable
         Dim oFila As ClientesDS.spClientesRow = oTabla.NewspClientesRow
         oFila.Nombres = nombres : oFila.Apellidos = apellidos
+        If nacido <> Nothing Then oFila.FechaDeNacimiento = nacido
         oTabla.AddspClientesRow(oFila)
         oPTent.oLoans.spClientesTA.Update(oFila)
         Return oPTent.oLoans.spClientesTA.spClientesBuscarNombreCompleto(nombres & " " & apellidos)(0).ClienteID
@@ -127,6 +128,60 @@ Public Class ListadosTests
                                    End Function)
                 Assert.Equal("P1", buscar("Nombres", "Ana"))
             End Using
+        Finally
+            cerrar(oPTent)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BuscaPorFechaDeNacimiento()
+        Dim oPTent As GarveLin.frmPresTent = Prueba.iniciarSesion()
+        Try
+            Dim oLoan As GarveLin.LoanControl = oPTent.ManageLoan
+            prestamo(oPTent, "N1", cliente(oPTent, "Luis", "Paz", New Date(1980, 5, 17)))
+            prestamo(oPTent, "N2", cliente(oPTent, "Rosa", "Mena"))
+            Dim oCuotas As New prestamosDS.spCuotasDataTable
+            Dim oCuota As prestamosDS.spCuotasRow = oCuotas.NewspCuotasRow
+            oCuota.CuotaID = 9002 : oCuota.PrestamoID = "N1" : oCuota.Numero = 1 : oCuota.Monto = 300 : oCuota.Fecha = Today.AddDays(30)
+            oCuotas.AddspCuotasRow(oCuota)
+            oPTent.oLoans.spCuotasTA.Update(oCuota)
+            oLoan.busquedaComboBox.ComboBox.SelectedItem = "Fecha De Nacimiento"
+            Using Prueba.contestar(Function(oForm)
+                                       Dim oCal = TryCast(oForm, CoreBase.frmCalendar)
+                                       If oCal Is Nothing Then Return False
+                                       oCal.calMes.SetDate(New Date(1980, 5, 17))
+                                       oCal.btnAceptar.PerformClick()
+                                       Return True
+                                   End Function)
+                Assert.Equal("N1", listar(oLoan, Sub() cerrarCombo(oLoan.busquedaComboBox)))
+            End Using
+            ' Su único préstamo: se muestran sus cuotas.
+            Assert.NotEmpty(oLoan.ListCuotas.Items)
+        Finally
+            cerrar(oPTent)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReapartaPorEstadoYApartaSaldadosColectando()
+        Dim oPTent As GarveLin.frmPresTent = Prueba.iniciarSesion()
+        Try
+            Dim oLoan As GarveLin.LoanControl = oPTent.ManageLoan
+            Dim rosa As Integer = cliente(oPTent, "Rosa", "Mena")
+            prestamo(oPTent, "E1", rosa, Sub(f) f.Estado = estadoDePrestamo.atrasado)
+            prestamo(oPTent, "E2", rosa)
+            prestamo(oPTent, "E3", rosa, Sub(f)
+                                            f.Etapa = etapaDePrestamo.Saldado
+                                            f.Estado = estadoDePrestamo.atrasado
+                                        End Sub)
+            prestamo(oPTent, "E4", rosa, Sub(f)
+                                            f.Etapa = etapaDePrestamo.Saldado
+                                            f.Estado = estadoDePrestamo.SaldadoIntimado
+                                        End Sub)
+            Assert.Equal("E1,E2", listar(oLoan, AddressOf oLoan.allContractsToolStripB.PerformClick))
+            ' Reapartar > Estados > Pendientes > Atrasado: E3 también está atrasado, pero no está cargado.
+            Assert.Equal("E1", listar(oLoan, AddressOf oLoan.ToolStripMenuItem24.PerformClick))
+            Assert.Equal("E4", listar(oLoan, AddressOf oLoan.SaldadosColectandoToolStripMenuItem.PerformClick))
         Finally
             cerrar(oPTent)
         End Try

@@ -190,7 +190,8 @@ Public Class LoginTests
             Assert.True(oLogin.chkAutoUpdate.Checked)
             Assert.True(curConf.checkNewVersion)
 
-            ' Encapsular: la ventana principal entra en el marco MDI; cerrar el marco cierra el programa.
+            ' Encapsular: la ventana principal entra en el marco MDI; sin ella, la entrada se cierra
+            ' (se desechan sin cerrarlas: cerrar la ventana principal termina el programa).
             oLogin.EncapsularToolStripMenuItem.PerformClick()
             Assert.True(curConf.encapsular)
             oLogin.txtPassWord.Text = "secreta"
@@ -199,7 +200,8 @@ Public Class LoginTests
             End Using
             Assert.Same(oLogin.PTentEncap, oLogin.PTent.MdiParent)
             Assert.True(curConf.estaEncapsulado)
-            oLogin.PTentEncap.Close()
+            oLogin.PTent.Dispose()
+            oLogin.PTentEncap.Dispose()
             Dim limite As Date = Now.AddSeconds(10)
             Do Until oLogin.IsDisposed Or Now > limite
                 Application.DoEvents()

@@ -21,6 +21,8 @@ Public Class PrincipalTests
         Implements IDisposable
         Private WithEvents oTimer As New Timer With {.Interval = 100}
         Private textos As Queue(Of String)
+        ''' <summary>Atiende las demás ventanas modales (listas, diálogos) que se muestran.</summary>
+        Public elegir As Action(Of Form)
         Public Sub New(ParamArray textos() As String)
             Me.textos = New Queue(Of String)(textos)
             oTimer.Start()
@@ -33,6 +35,8 @@ Public Class PrincipalTests
                 ElseIf TypeOf oForm Is CoreBase.frmInput Then
                     If textos.Count > 0 Then CType(oForm, CoreBase.frmInput).txtMonto.Text = textos.Dequeue()
                     CType(oForm, CoreBase.frmInput).btnAceptar.PerformClick()
+                ElseIf elegir IsNot Nothing AndAlso oForm.Visible Then
+                    elegir(oForm)
                 End If
             Next
         End Sub
@@ -179,7 +183,7 @@ Public Class PrincipalTests
                            oPTent.DiasFeriadosToolStripMenuItem.PerformClick()
                            oPTent.TipoDeCostosToolStripMenuItem.PerformClick()
                        End Using
-                       Assert.Equal("2026-12-25,2027-01-01", oPTent.oLoans.downloadParametro(GarveLin.frmPresTent.parametrosDeMenus.diasFestivos))
+                       Assert.Equal("2026-12-25,2027-01-01", oPTent.oLoans.downloadParametro(coreTypes.Parametros.diasFestivos))
                        ' Al iniciar se cargan en el calendario de los préstamos: el 25 no es día hábil.
                        oPTent.oLoans.oLoans.diasFestivos.Clear()
                        oPTent.cargarDiasFestivos()
@@ -281,6 +285,79 @@ Public Class PrincipalTests
                        Dim oGarantias = oLoans.spGarantiasTA.spGarantiasClienteID(clienteID)
                        Assert.Equal({"Nevera"}, oGarantias.Select(Function(g) g.Articulo).ToArray)
                        Assert.Equal(15000D, oGarantias(0).ValorUnidad)
+                   End Sub)
+    End Sub
+
+    ''' <summary>Elige el primer renglón de la lista de la ventana y la acepta.</summary>
+    Private Shared Sub elegirPrimero(oForm As Form)
+        Dim oLista As ListView = oForm.Controls.OfType(Of ListView)().FirstOrDefault()
+        If oLista Is Nothing OrElse oLista.Items.Count = 0 Then oForm.Close() : Exit Sub
+        oLista.Items(0).Selected = True
+        CType(oForm.AcceptButton, Button).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub LasSolicitudesSometidasSeManejanYSeAprueban()
+        conVentana(Sub(oPTent)
+                       Dim oClientes As New ClientesDS.spClientesDataTable
+                       oClientes.AddspClientesRow(oClientes.NewspClientesRow())
+                       oClientes(0).Nombres = "Rosa" : oClientes(0).Apellidos = "Díaz"
+                       oPTent.oLoans.spClientesTA.Update(oClientes(0))
+                       Dim oSolicitudes As New cobrosDSTableAdapters.spSolicitudesEstatusTableAdapter
+                       ' Sin solicitudes sometidas, el aviso dice cuáles faltan.
+                       Prueba.mensajes.Clear()
+                       Using Prueba.contestar(Function(oForm) False)
+                           oPTent.ManejarSolicitudesToolStripMenuItem.PerformClick()
+                       End Using
+                       Assert.Contains("No hay solicitudes sometidas para gestionar.", Prueba.mensajes)
+                       Using New ContestarSi("2500") With {.elegir = AddressOf elegirPrimero}
+                           oPTent.PréstamoToolStripMenuItem.PerformClick()
+                           Dim oSometida = Assert.Single(oSolicitudes.spSolicitudesEstatus(coreTypes.estadoDeSolicitud.Sometidas))
+                           Assert.Equal(2500D, oSometida.Monto)
+                           Assert.Equal("Rosa Díaz", oSometida.SolicitudCliente)
+                           ' Sí la aprueba: pasa a las aprobadas que Agregar Préstamo ofrece.
+                           oPTent.ManejarSolicitudesToolStripMenuItem.PerformClick()
+                       End Using
+                       Assert.Empty(oSolicitudes.spSolicitudesEstatus(coreTypes.estadoDeSolicitud.Sometidas))
+                       Assert.Single(oSolicitudes.spSolicitudesEstatus(coreTypes.estadoDeSolicitud.Aprovadas))
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReasignarPasaLosPrestamosElegidosAOtroRepYOtroEncargado()
+        conVentana(Sub(oPTent)
+                       Dim luisID As Integer = oPTent.oLoans.spEmpleadosTA.InsertEmpleado("Luis", "Gómez", 2, 1, "luis@example.com")
+                       Dim oPrestamos As New prestamosDS.spPrestamosDataTable
+                       For Each id As String In {"R-1", "R-2"}
+                           Dim p As prestamosDS.spPrestamosRow = oPrestamos.NewspPrestamosRow()
+                           p.PrestamoID = id : p.ClienteID = 1 : p.EmpleadoID = curConf.curEmpleadoID : p.DirectorID = curConf.curEmpleadoID
+                           oPrestamos.AddspPrestamosRow(p)
+                           oPTent.oLoans.spPrestamosTA.Update(p)
+                       Next
+                       Dim elegirR1 = Sub()
+                                          oPTent.ManageLoan.ListPrestamos.Items.Clear()
+                                          oPTent.ManageLoan.ListPrestamos.Items.Add("R-1").Selected = True
+                                      End Sub
+                       ' frmAssign elige el representante; frmItemList, el encargado.
+                       Using New ContestarSi With {.elegir = Sub(oForm)
+                                                                  Dim oAsignar = TryCast(oForm, ProBase.frmAssign)
+                                                                  If oAsignar Is Nothing Then
+                                                                      Dim oLista = CType(oForm, CoreBase.frmItemList)
+                                                                      oLista.itemListView.Items.Cast(Of ListViewItem).First(Function(i) i.Text = CStr(luisID)).Selected = True
+                                                                      oLista.btnAceptar.PerformClick()
+                                                                  Else
+                                                                      oAsignar.cbxEmpleados.SelectedItem = oAsignar.cbxEmpleados.Items.Cast(Of KeyValuePair(Of Integer, String)).First(Function(k) k.Key = luisID)
+                                                                      oAsignar.btnAsignar.PerformClick()
+                                                                  End If
+                                                              End Sub}
+                           elegirR1()
+                           oPTent.ReasignarRepToolStripMenuItem.PerformClick()
+                           elegirR1()
+                           oPTent.ReasignarSuperiorToolStripMenuItem.PerformClick()
+                       End Using
+                       Dim r1 = oPTent.oLoans.retrievePrestamoRow("R-1"), r2 = oPTent.oLoans.retrievePrestamoRow("R-2")
+                       Assert.Equal({luisID, luisID}, {r1.EmpleadoID, r1.DirectorID})
+                       Assert.Equal({curConf.curEmpleadoID, curConf.curEmpleadoID}, {r2.EmpleadoID, r2.DirectorID})
                    End Sub)
     End Sub
 
