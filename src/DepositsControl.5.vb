@@ -991,9 +991,8 @@ Partial Public Class DepositsControl
                     End If
 
 
-                    ' This placeholder starts with upper-case "CO". With MatchCase on, the
-                    ' template must use the same case.
-                    .Execute(FindText:="COtitularTitle", MatchCase:=True, MatchWholeWord:=True, MatchWildcards:=False, _
+                    ' Spelled as in the clause deleted above when there is no co-holder.
+                    .Execute(FindText:="cotitularTitle", MatchCase:=True, MatchWholeWord:=True, MatchWildcards:=False, _
                         MatchSoundsLike:=False, MatchAllWordForms:=False, Forward:=True, Wrap:=wordWrap.wdFindContinue, _
                         ReplaceWith:=cLOTHer, _
                         Replace:=WdReplace.wdReplaceOne)

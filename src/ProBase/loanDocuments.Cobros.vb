@@ -67,7 +67,7 @@ Namespace Global.ProBase
 
 #Region "Cargos pendientes y distribución de un cobro"
         ''' <summary>
-        ''' El orden en que un cobro paga los cargos: moras, seguros, gastos y costos, y después las
+        ''' El orden en que un cobro paga los cargos vencidos (y los que vencen un mismo día): moras, seguros, gastos y costos, y después las
         ''' cuotas (con los impuestos y otros cobros de cada una), de la más vieja a la más nueva.
         ''' </summary>
         Public Shared Function grupoDeCobro(cargo As cargoDeCobro) As Integer
@@ -100,9 +100,10 @@ Namespace Global.ProBase
             End Select
         End Function
 
-        ''' <summary>Pone los cargos en el orden en que se cobran.</summary>
-        Public Shared Function ordenarCargos(cargos As IEnumerable(Of cargoDeCobro)) As List(Of cargoDeCobro)
-            Return cargos.OrderBy(Function(c) grupoDeCobro(c)) _
+        ''' <summary>Pone los cargos en el orden en que se cobran: primero lo vencido a esa fecha, después lo que vence más tarde, por su vencimiento.</summary>
+        Public Shared Function ordenarCargos(cargos As IEnumerable(Of cargoDeCobro), hoy As Date) As List(Of cargoDeCobro)
+            Return cargos.OrderBy(Function(c) If(c.Fecha.Date <= hoy.Date, Date.MinValue, c.Fecha.Date)) _
+                         .ThenBy(Function(c) grupoDeCobro(c)) _
                          .ThenBy(Function(c) If(grupoDeCobro(c) = 3, c.Numero, 0)) _
                          .ThenBy(Function(c) If(grupoDeCobro(c) = 3, ordenDentroDeCuota(c), 0)) _
                          .ThenBy(Function(c) c.Fecha) _
@@ -132,7 +133,7 @@ Namespace Global.ProBase
                     .Abonado = If(oAbonado.ContainsKey(oPago.PagoID), oAbonado(oPago.PagoID), 0D)}
                 If oCargo.Pendiente > 0 Then oCargos.Add(oCargo)
             Next
-            Return ordenarCargos(oCargos)
+            Return ordenarCargos(oCargos, currentDate)
         End Function
 
         ''' <summary>

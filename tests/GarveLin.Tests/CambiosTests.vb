@@ -13,15 +13,10 @@ Public Class CambiosTests
     Private Function prepararPrestamo() As GarveLin.frmPresTent
         Dim PTent As GarveLin.frmPresTent = Prueba.iniciarSesion()
         Dim oLoans As ProBase.loanDocuments = PTent.oLoans
-        Dim oClientes As New ClientesDS.spClientesDataTable
-        Dim oCliente As ClientesDS.spClientesRow = oClientes.NewspClientesRow()
-        oCliente.Nombres = "Luis" : oCliente.Apellidos = "Gil"
-        oClientes.AddspClientesRow(oCliente)
-        oLoans.spClientesTA.Update(oCliente)
         Dim hoy As Date = oLoans.currentDate
         Dim oPrestamos As New prestamosDS.spPrestamosDataTable
         Dim p As prestamosDS.spPrestamosRow = oPrestamos.NewspPrestamosRow()
-        p.PrestamoID = prestamoID : p.ClienteID = oLoans.spClientesTA.spClientesBuscarNombres("Luis")(0).ClienteID : p.Moneda = "es-DO"
+        p.PrestamoID = prestamoID : p.ClienteID = Prueba.nuevoCliente(oLoans, "Luis", "Gil") : p.Moneda = "es-DO"
         p.MontoPrestamo = 6000 : p.MontoAprobado = 6000 : p.MontoPorPagos = 1100 : p.CantidadDeCuotas = 6 : p.Interes = 10
         p.FrecuenciaDePagos = FrecuenciaDePagos.mensual : p.Incurrimiento = Incurrimiento.CapitalLineal
         p.Fecha = hoy.AddMonths(-1) : p.FechaInicioDeIncurrimiento = p.Fecha

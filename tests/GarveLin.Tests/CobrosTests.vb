@@ -43,11 +43,7 @@ Public Class CobrosTests
             oCuotas.AddspCuotasRow(c)
         Next
         oLoans.spCuotasTA.Update(oCuotas)
-        Dim oSeguros As New segurosDS.spSegurosPagosDataTable
-        Dim s As segurosDS.spSegurosPagosRow = oSeguros.NewspSegurosPagosRow()
-        s.PrestamoID = prestamoID : s.Numero = 1 : s.TipoDeCuota = TipoDeCobro.Seguro : s.Fecha = hoy.AddDays(-30) : s.Monto = 50
-        oSeguros.AddspSegurosPagosRow(s)
-        oLoans.spSegurosPagosTA.Update(oSeguros)
+        agregarSeguro(oLoans, 1, hoy.AddDays(-30))
         oLoans.costosLegales(prestamoID, 200, hoy.AddDays(-10), 0)
 
         Dim lc As GarveLin.LoanControl = PTent.ManageLoan
@@ -66,6 +62,15 @@ Public Class CobrosTests
         Assert.Empty(Prueba.mensajes)
         Return PTent
     End Function
+
+    ' Un seguro de 50.00 en esa cuota.
+    Private Sub agregarSeguro(oLoans As ProBase.loanDocuments, numero As Integer, vence As Date)
+        Dim oSeguros As New segurosDS.spSegurosPagosDataTable
+        Dim s As segurosDS.spSegurosPagosRow = oSeguros.NewspSegurosPagosRow()
+        s.PrestamoID = prestamoID : s.Numero = numero : s.TipoDeCuota = TipoDeCobro.Seguro : s.Fecha = vence : s.Monto = 50
+        oSeguros.AddspSegurosPagosRow(s)
+        oLoans.spSegurosPagosTA.Update(oSeguros)
+    End Sub
 
     ' Un clic en un botón o menú, contestando las ventanas que abre.
     Private Sub clic(oItem As Object, responder As Func(Of Form, Boolean))
@@ -146,6 +151,8 @@ Public Class CobrosTests
         Try
             Dim lc As GarveLin.LoanControl = PTent.ManageLoan
             Dim cuota1 As String = lc.ListCuotas.Items(0).Text
+            ' El seguro de la cuota 2, que vence el mes próximo, se cobra después de la cuota 1 vencida.
+            agregarSeguro(PTent.oLoans, 2, PTent.oLoans.currentDate.AddMonths(1))
             cobrar(PTent, "1460")
 
             Assert.Equal(ProBase.loanDocuments.cargoSaldado, estadoDe(PTent, cuota1))

@@ -223,6 +223,8 @@ Public Class CuentasTests
                 Assert.Contains("Calle Uno 5", texto)
                 Assert.Contains("RD$500.00", texto)
                 Assert.DoesNotContain("RDRD", texto)
+                ' Ningún marcador queda sin llenar; sin cotitular su cláusula se va sin dejar "y ;".
+                Assert.DoesNotMatch("titular| ;", texto)
             Next
         Finally
             cerrar(PTent)
@@ -309,6 +311,38 @@ Public Class CuentasTests
             End Using
             Assert.Equal(8, confirmados)
             Assert.Equal(mostrado, PTent.oLoans.spCuentasTA.spCuentasTituladoID(titular)(0).CuentaID)
+        Finally
+            cerrar(PTent)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ElEstadoDeCuentaPorEmailLlegaAlTitularConElEstadoAdjunto()
+        Dim PTent As GarveLin.frmPresTent = abrirCuentas()
+        Try
+            Dim oCuentas As GarveLin.DepositsControl = PTent.oCuentasControl
+            Dim titular As Integer = nuevoCliente(PTent, "Rosa", "Almonte")
+            Dim cuentaID As String = crearCuenta(PTent, titular, Nothing, "3")
+            transaccion(oCuentas, oCuentas.lnkDepositos, "500")
+            escalar(PTent, "INSERT INTO spEmail (EntidadID, Entidad, Email) VALUES (@p0, 1, 'rosa@example.com')", CLng(titular))
+
+            Dim oSmtp As Threading.Tasks.Task(Of String) = Prueba.servidorSmtp()
+            Prueba.mensajes.Clear()
+            ' Desde y Hasta: hoy en los dos calendarios.
+            Using Prueba.contestar(Function(f)
+                                       If Not TypeOf f Is CoreBase.frmCalendar Then Return False
+                                       CType(f, CoreBase.frmCalendar).btnAceptar.PerformClick()
+                                       Return True
+                                   End Function)
+                elegir(oCuentas.ListCuentas, 0)
+                oCuentas.PorEmailToolStripMenuItem.PerformClick()
+            End Using
+            Assert.True(oSmtp.Wait(5000))
+            Assert.Contains("RCPT TO:<rosa@example.com>", oSmtp.Result)
+            Dim archivo As String = IO.Directory.GetFiles(Config.curConf.dataDir, "Estado de Cuenta " & cuentaID & "*", IO.SearchOption.AllDirectories).Single()
+            Assert.Contains("Balance final: RD$500.00", IO.File.ReadAllText(archivo))
+            Assert.Contains(Convert.ToBase64String(IO.File.ReadAllBytes(archivo)), oSmtp.Result)
+            Assert.Contains("El estado de cuenta se envió a rosa@example.com.", Prueba.mensajes)
         Finally
             cerrar(PTent)
         End Try

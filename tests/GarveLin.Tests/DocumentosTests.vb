@@ -14,12 +14,7 @@ Public Class DocumentosTests
     Private Function prepararPrestamo() As GarveLin.frmPresTent
         Dim PTent As GarveLin.frmPresTent = Prueba.iniciarSesion()
         Dim oLoans As ProBase.loanDocuments = PTent.oLoans
-        Dim oClientes As New ClientesDS.spClientesDataTable
-        Dim oCliente As ClientesDS.spClientesRow = oClientes.NewspClientesRow()
-        oCliente.Nombres = "Marta" : oCliente.Apellidos = "Reyes Gil"
-        oClientes.AddspClientesRow(oCliente)
-        oLoans.spClientesTA.Update(oCliente)
-        Dim clienteID As Integer = oLoans.spClientesTA.spClientesBuscarNombres("Marta")(0).ClienteID
+        Dim clienteID As Integer = Prueba.nuevoCliente(oLoans, "Marta", "Reyes Gil")
 
         Dim oTelefonos As New ContactsDS.spTelefoniaDataTable
         Dim oTelefono As ContactsDS.spTelefoniaRow = oTelefonos.NewspTelefoniaRow()
@@ -190,35 +185,6 @@ Public Class DocumentosTests
         End Try
     End Sub
 
-    ' Un servidor SMTP de prueba en el puerto de la configuración: acepta un correo y devuelve lo que recibió.
-    Private Function servidorSmtp() As Threading.Tasks.Task(Of String)
-        Dim oListener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        oListener.Start()
-        Config.curConf.servidorSMTP = "127.0.0.1"
-        Config.curConf.puertoSMTP = CType(oListener.LocalEndpoint, Net.IPEndPoint).Port
-        Return Threading.Tasks.Task.Run(
-            Function()
-                Dim datos As New Text.StringBuilder
-                Dim enDatos As Boolean = False
-                Using oCliente = oListener.AcceptTcpClient(), oLector As New IO.StreamReader(oCliente.GetStream()), oEscritor As New IO.StreamWriter(oCliente.GetStream()) With {.AutoFlush = True, .NewLine = vbCrLf}
-                    oEscritor.WriteLine("220 prueba")
-                    Do
-                        Dim linea As String = oLector.ReadLine()
-                        If linea Is Nothing OrElse (Not enDatos AndAlso linea.StartsWith("QUIT")) Then Exit Do
-                        datos.Append(linea)
-                        If enDatos Then
-                            If linea = "." Then enDatos = False : oEscritor.WriteLine("250 OK")
-                        Else
-                            enDatos = linea.StartsWith("DATA")
-                            oEscritor.WriteLine(If(enDatos, "354 Fin con .", "250 OK"))
-                        End If
-                    Loop
-                End Using
-                oListener.Stop()
-                Return datos.ToString()
-            End Function)
-    End Function
-
     <Fact>
     Public Sub ElPerfilPorEmailLlegaAlCorreoDelClienteConElArchivoEscrito()
         Dim PTent As GarveLin.frmPresTent = prepararPrestamo()
@@ -229,7 +195,7 @@ Public Class DocumentosTests
             oCorreos.AddspEmailRow(oCorreo)
             Call New ContactsDSTableAdapters.spEmailTableAdapter().Update(oCorreo)
 
-            Dim oSmtp As Threading.Tasks.Task(Of String) = servidorSmtp()
+            Dim oSmtp As Threading.Tasks.Task(Of String) = Prueba.servidorSmtp()
             clic(PTent.ManageLoan.PerfilDePréstamoPorEmailToolStripMenuItem)
             Assert.True(oSmtp.Wait(5000))
             Assert.Contains("RCPT TO:<marta@example.com>", oSmtp.Result)

@@ -49,6 +49,45 @@ Public Module Prueba
     ''' Primer inicio de una empresa nueva y entrada de su usuario, como lo hace el programa:
     ''' devuelve la ventana principal abierta.
     ''' </summary>
+    ''' <summary>Guarda un cliente con sus nombres y apellidos; devuelve su ClienteID.</summary>
+    Public Function nuevoCliente(oLoans As ProBase.loanDocuments, nombres As String, apellidos As String) As Integer
+        Dim oClientes As New CoreDB.ClientesDS.spClientesDataTable
+        Dim oCliente As CoreDB.ClientesDS.spClientesRow = oClientes.NewspClientesRow()
+        oCliente.Nombres = nombres : oCliente.Apellidos = apellidos
+        oClientes.AddspClientesRow(oCliente)
+        oLoans.spClientesTA.Update(oCliente)
+        Return oLoans.spClientesTA.spClientesBuscarNombres(nombres)(0).ClienteID
+    End Function
+
+    ''' <summary>Un servidor SMTP de prueba en el puerto de la configuración: acepta un correo y devuelve lo que recibió.</summary>
+    Public Function servidorSmtp() As Threading.Tasks.Task(Of String)
+        Dim oListener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        oListener.Start()
+        Config.curConf.servidorSMTP = "127.0.0.1"
+        Config.curConf.puertoSMTP = CType(oListener.LocalEndpoint, Net.IPEndPoint).Port
+        Return Threading.Tasks.Task.Run(
+            Function()
+                Dim datos As New Text.StringBuilder
+                Dim enDatos As Boolean = False
+                Using oCliente = oListener.AcceptTcpClient(), oLector As New IO.StreamReader(oCliente.GetStream()), oEscritor As New IO.StreamWriter(oCliente.GetStream()) With {.AutoFlush = True, .NewLine = vbCrLf}
+                    oEscritor.WriteLine("220 prueba")
+                    Do
+                        Dim linea As String = oLector.ReadLine()
+                        If linea Is Nothing OrElse (Not enDatos AndAlso linea.StartsWith("QUIT")) Then Exit Do
+                        datos.Append(linea)
+                        If enDatos Then
+                            If linea = "." Then enDatos = False : oEscritor.WriteLine("250 OK")
+                        Else
+                            enDatos = linea.StartsWith("DATA")
+                            oEscritor.WriteLine(If(enDatos, "354 Fin con .", "250 OK"))
+                        End If
+                    Loop
+                End Using
+                oListener.Stop()
+                Return datos.ToString()
+            End Function)
+    End Function
+
     Public Function iniciarSesion() As GarveLin.frmPresTent
         Dim oLogin As GarveLin.frmLogin = primerInicio("ana", "secreta")
         oLogin.txtPassWord.Text = "secreta"

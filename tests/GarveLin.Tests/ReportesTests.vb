@@ -16,17 +16,11 @@ Public Class ReportesTests
     Private Function prestamoConUnCobro(oPT As GarveLin.frmPresTent) As prestamosDS.spPrestamosRow
         Dim oLoans As ProBase.loanDocuments = oPT.oLoans
         Dim hoy As Date = oLoans.currentDate
-        Dim oClientes As New ClientesDS.spClientesDataTable
-        Dim oCliente As ClientesDS.spClientesRow = oClientes.NewspClientesRow()
-        oCliente.Nombres = "Rosa"
-        oCliente.Apellidos = "Díaz"
-        oClientes.AddspClientesRow(oCliente)
-        oLoans.spClientesTA.Update(oClientes)
 
         Dim oPrestamos As New prestamosDS.spPrestamosDataTable
         Dim oPrestamo As prestamosDS.spPrestamosRow = oPrestamos.NewspPrestamosRow()
         oPrestamo.PrestamoID = "P-1"
-        oPrestamo.ClienteID = oLoans.spClientesTA.spClientes()(0).ClienteID
+        oPrestamo.ClienteID = Prueba.nuevoCliente(oLoans, "Rosa", "Díaz")
         oPrestamo.EmpleadoID = curConf.curEmpleadoID
         oPrestamo.MontoPrestamo = 1000D
         oPrestamo.CantidadDeCuotas = 2
