@@ -201,12 +201,13 @@ Partial Public Class frmPresTent
 
 #Region "Datos"
 
-    ''' <summary>Respalda la base de datos de la empresa en la carpeta de respaldos.</summary>
-    Private Sub RespaldarDatosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RespaldarDatosToolStripMenuItem.Click
+    ''' <summary>
+    ''' Hace una tarea de los menús de respaldos: un error se avisa y la barra de estado deja siempre de
+    ''' estar ocupada, aunque la tarea termine antes de empezar el respaldo (empezarRespaldo).
+    ''' </summary>
+    Private Sub tareaDeRespaldo(tarea As Action)
         Try
-            switchStatus(True)
-            If oRespaldo Is Nothing Then oRespaldo = New Respaldos.backuPTent
-            debugg.handleMessage("Los datos han sido respaldados en " & oRespaldo.respaldar() & ".")
+            tarea()
         Catch ex As Exception
             debugg.debugLog(ex, True)
         Finally
@@ -214,30 +215,36 @@ Partial Public Class frmPresTent
         End Try
     End Sub
 
+    ''' <summary>Pone la barra de estado ocupada y devuelve el respaldador de la ventana (oRespaldo), que se crea la primera vez.</summary>
+    Private Function empezarRespaldo() As Respaldos.backuPTent
+        switchStatus(True)
+        If oRespaldo Is Nothing Then oRespaldo = New Respaldos.backuPTent
+        Return oRespaldo
+    End Function
+
+    ''' <summary>Respalda la base de datos de la empresa en la carpeta de respaldos.</summary>
+    Private Sub RespaldarDatosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RespaldarDatosToolStripMenuItem.Click
+        tareaDeRespaldo(Sub() debugg.handleMessage("Los datos han sido respaldados en " & empezarRespaldo().respaldar() & "."))
+    End Sub
+
     ''' <summary>Restaura un respaldo (el más reciente, o el archivo que el usuario escriba) sobre los datos de la empresa.</summary>
     Private Sub RestaurarDatosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RestaurarDatosToolStripMenuItem.Click
-        Try
-            Dim oFrmInput As New frmInput
-            oFrmInput.Text = "Restaurar Datos"
-            oFrmInput.lblMonto.Text = "Respaldo"
-            oFrmInput.txtMonto.Text = Respaldos.backuPTent.respaldosCreados().FirstOrDefault()
-            oFrmInput.Owner = Me
-            oFrmInput.ShowDialog()
-            If oFrmInput.operacioCancelada OrElse oFrmInput.txtMonto.Text.Trim = "" Then
-                debugg.handleMessage("La operación ha sido cancelada")
-                Exit Sub
-            End If
-            If MsgBox("Los datos corrientes serán reemplazados por los del respaldo " & Path.GetFileName(oFrmInput.txtMonto.Text.Trim) & ".  ¿Desea proseguir?", MsgBoxStyle.YesNo, "Restaurar Datos") <> MsgBoxResult.Yes Then Exit Sub
-            switchStatus(True)
-            If oRespaldo Is Nothing Then oRespaldo = New Respaldos.backuPTent
-            oRespaldo.restaurar(oFrmInput.txtMonto.Text.Trim)
-            ManageLoan.readPrestamos()
-            debugg.handleMessage("Los datos han sido restaurados.")
-        Catch ex As Exception
-            debugg.debugLog(ex, True)
-        Finally
-            switchStatus(False)
-        End Try
+        tareaDeRespaldo(Sub()
+                            Dim oFrmInput As New frmInput
+                            oFrmInput.Text = "Restaurar Datos"
+                            oFrmInput.lblMonto.Text = "Respaldo"
+                            oFrmInput.txtMonto.Text = Respaldos.backuPTent.respaldosCreados().FirstOrDefault()
+                            oFrmInput.Owner = Me
+                            oFrmInput.ShowDialog()
+                            If oFrmInput.operacioCancelada OrElse oFrmInput.txtMonto.Text.Trim = "" Then
+                                debugg.handleMessage("La operación ha sido cancelada")
+                                Exit Sub
+                            End If
+                            If MsgBox("Los datos corrientes serán reemplazados por los del respaldo " & Path.GetFileName(oFrmInput.txtMonto.Text.Trim) & ".  ¿Desea proseguir?", MsgBoxStyle.YesNo, "Restaurar Datos") <> MsgBoxResult.Yes Then Exit Sub
+                            empezarRespaldo().restaurar(oFrmInput.txtMonto.Text.Trim)
+                            ManageLoan.readPrestamos()
+                            debugg.handleMessage("Los datos han sido restaurados.")
+                        End Sub)
     End Sub
 
     Private Sub RespaldosCreadosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RespaldosCreadosToolStripMenuItem.Click
@@ -271,16 +278,10 @@ Partial Public Class frmPresTent
 
     ''' <summary>Respalda los datos y sube el respaldo al servidor FTP de la configuración.</summary>
     Private Sub RespaldosFTPToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RespaldosFTPToolStripMenuItem.Click
-        Try
-            switchStatus(True)
-            If oRespaldo Is Nothing Then oRespaldo = New Respaldos.backuPTent
-            Dim archivo As String = oRespaldo.respaldar()
-            debugg.handleMessage("El respaldo " & Path.GetFileName(archivo) & " ha sido enviado a " & oRespaldo.subirPorFTP(archivo) & ".")
-        Catch ex As Exception
-            debugg.debugLog(ex, True)
-        Finally
-            switchStatus(False)
-        End Try
+        tareaDeRespaldo(Sub()
+                            Dim archivo As String = empezarRespaldo().respaldar()
+                            debugg.handleMessage("El respaldo " & Path.GetFileName(archivo) & " ha sido enviado a " & oRespaldo.subirPorFTP(archivo) & ".")
+                        End Sub)
     End Sub
 
     Private Sub ClientesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ClientesToolStripMenuItem.Click
@@ -917,35 +918,31 @@ Partial Public Class frmPresTent
         Return cobrados
     End Function
 
+    ''' <summary>Los cobros del archivo que el usuario elija (importarPagos), con el resumen bajo el título del menú.</summary>
     Private Sub pagosDesdeArchivo(titulo As String)
-        Dim archivo As String = pedirArchivo(titulo, "Préstamo; Monto; Fecha")
-        If archivo Is Nothing Then Exit Sub
-        switchStatus(True)
-        Dim errores As Integer = 0
-        Dim cobrados As Integer = importarPagos(archivo, errores)
-        switchStatus(False)
-        debugg.handleMessage(cobrados & " pago(s) registrado(s)." & If(errores > 0, "  " & errores & " fila(s) no se pudieron cobrar (ver el registro).", ""), titulo)
-        If progLoaded Then ManageLoan.readPrestamos()
+        Try
+            Dim archivo As String = pedirArchivo(titulo, "Préstamo; Monto; Fecha")
+            If archivo Is Nothing Then Exit Sub
+            switchStatus(True)
+            Dim errores As Integer = 0
+            Dim cobrados As Integer = importarPagos(archivo, errores)
+            switchStatus(False)
+            debugg.handleMessage(cobrados & " pago(s) registrado(s)." & If(errores > 0, "  " & errores & " fila(s) no se pudieron cobrar (ver el registro).", ""), titulo)
+            If progLoaded Then ManageLoan.readPrestamos()
+        Catch ex As Exception
+            switchStatus(False)
+            debugg.debugLog(ex, True)
+        End Try
     End Sub
 
     ''' <summary>Importar Pagos Por Desglose: un cobro por fila del archivo.</summary>
     Private Sub ToolStripMenuItem47_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem47.Click
-        Try
-            pagosDesdeArchivo("Importar Pagos Por Desglose")
-        Catch ex As Exception
-            switchStatus(False)
-            debugg.debugLog(ex, True)
-        End Try
+        pagosDesdeArchivo("Importar Pagos Por Desglose")
     End Sub
 
     ''' <summary>Confirmar Nómina: el archivo de los descuentos que la nómina hizo se registra como cobros.</summary>
     Private Sub ConfirmarNóminaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ConfirmarNóminaToolStripMenuItem.Click
-        Try
-            pagosDesdeArchivo("Confirmar Nómina")
-        Catch ex As Exception
-            switchStatus(False)
-            debugg.debugLog(ex, True)
-        End Try
+        pagosDesdeArchivo("Confirmar Nómina")
     End Sub
 
     ''' <summary>Nómina Gobierno: lo que vence hasta fin de mes, por nómina, para descontarlo.</summary>

@@ -155,189 +155,173 @@ Partial Public Class frmPresTent
         End Try
     End Sub
 
+    ''' <summary>Los seguimientos (o los avisos por WhatsApp) de la cartera elegida en el cuadro, si hay una.</summary>
+    Private Sub seguimientosDeCartera(oBox As ToolStripComboBox, porWhatsApp As Boolean)
+        Dim prestamosTable As prestamosDS.spPrestamosDataTable = Nothing
+        If carteraElegida(oBox, prestamosTable) IsNot Nothing Then procesarSeguimientos(prestamosTable, porWhatsApp)
+    End Sub
+
+#End Region
+
+#Region "Cómo corre cada manejador"
+
+    ''' <summary>
+    ''' Hace lo que un manejador de este archivo pide; un error se anota y se avisa con
+    ''' debugg.debugLog, como en todos ellos.
+    ''' </summary>
+    Private Sub conAviso(accion As Action)
+        Try
+            accion()
+        Catch ex As Exception
+            debugg.debugLog(ex, True, Nothing)
+        End Try
+    End Sub
+
+    ''' <summary>Pide una fecha (con el texto del calendario) y hace el informe con ella; cancelar lo deja sin hacer.</summary>
+    Private Sub informeDeLaFecha(texto As String, informe As Action(Of Date))
+        conAviso(Sub()
+                     Dim fecha As Date
+                     If pedirFecha(texto, fecha) Then informe(fecha)
+                 End Sub)
+    End Sub
+
+    ''' <summary>Pide el período (Desde y Hasta) y hace el informe con él; cancelar lo deja sin hacer.</summary>
+    Private Sub informeDelPeriodo(informe As Action(Of Date, Date))
+        conAviso(Sub()
+                     Dim desde, hasta As Date
+                     If pedirFechas(desde, hasta) Then informe(desde, hasta)
+                 End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Pide el período y luego un empleado activo, y hace el informe de ese empleado (con su ID y su
+    ''' nombre) para el gerente; cancelar cualquiera de las dos ventanas lo deja sin hacer.
+    ''' </summary>
+    Private Sub informeDelPeriodoPorEmpleado(informe As Action(Of Date, Date, Integer, String))
+        informeDelPeriodo(Sub(desde, hasta)
+                              Dim empleadoID, cargo As Integer, nombre As String = Nothing
+                              If Not pedirEmpleado(loadingOption.EmpleadosActivos, empleadoID, nombre, cargo) Then Exit Sub
+                              paraGerente = True
+                              informe(desde, hasta, empleadoID, nombre)
+                          End Sub)
+    End Sub
+
+    ''' <summary>Pide un cliente y hace el informe de él; cancelar lo deja sin hacer.</summary>
+    Private Sub informeDelCliente(informe As Action(Of Integer))
+        conAviso(Sub()
+                     Dim clienteID As Integer
+                     If pedirCliente(clienteID) Then informe(clienteID)
+                 End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' El informe de la cartera elegida en el cuadro hasta la fecha que se pida (con los préstamos y el
+    ''' nombre de la cartera); sin cartera, o si se cancela el calendario, no se hace.
+    ''' </summary>
+    Private Sub informeDeCarteraHasta(oBox As ToolStripComboBox, informe As Action(Of prestamosDS.spPrestamosDataTable, String, Date))
+        conAviso(Sub()
+                     Dim prestamosTable As prestamosDS.spPrestamosDataTable = Nothing
+                     Dim cartera As String = carteraElegida(oBox, prestamosTable)
+                     If cartera Is Nothing Then Exit Sub
+                     Dim fecha As Date
+                     If pedirFecha("Hasta ", fecha) Then informe(prestamosTable, cartera, fecha)
+                 End Sub)
+    End Sub
+
 #End Region
 
 #Region "Informes"
 
     Private Sub InformeParaCobrosHastaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InformeParaCobrosHastaToolStripMenuItem.Click
-        Try
-            ' informeDeCobrosHasta pide la fecha y el empleado; como Informe para Cobros, su error se
-            ' recoge aquí.
-            informeDeCobrosHasta()
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        ' informeDeCobrosHasta pide la fecha y el empleado; como Informe para Cobros, su error se
+        ' recoge aquí.
+        conAviso(AddressOf informeDeCobrosHasta)
     End Sub
 
     Private Sub infoCobrosHastaComboBox_Click(sender As Object, e As EventArgs) Handles infoCobrosHastaComboBox.Click
-        Try
-            ManageLoan.updatingBoxes = False
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        ' El Click de los cuadros de carteras de estos menús hace lo que el del cuadro de Borrar Grupo:
+        ' limpia updatingBoxes para que el DropDownClosed que le sigue haga el informe de la cartera.
+        ToolStriBorrarGrupoBox_Click(sender, e)
     End Sub
 
     Private Sub infoCobrosHastaComboBox_DropDownClosed(sender As Object, e As EventArgs) Handles infoCobrosHastaComboBox.DropDownClosed
-        Try
-            Dim prestamosTable As prestamosDS.spPrestamosDataTable = Nothing
-            Dim cartera As String = carteraElegida(infoCobrosHastaComboBox, prestamosTable)
-            If cartera Is Nothing Then Exit Sub
-            Dim fecha As Date
-            If Not pedirFecha("Hasta ", fecha) Then Exit Sub
-            oLoans.InformeDeCobrosHasta(prestamosTable, tipoDeInformes.porGrupo, cartera, fecha)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDeCarteraHasta(infoCobrosHastaComboBox, Sub(prestamosTable, cartera, fecha) oLoans.InformeDeCobrosHasta(prestamosTable, tipoDeInformes.porGrupo, cartera, fecha))
     End Sub
 
     Private Sub InformeDeCobroHastaPorSucursalToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InformeDeCobroHastaPorSucursalToolStripMenuItem.Click
-        Try
-            Dim fecha As Date
-            If Not pedirFecha("Hasta ", fecha) Then Exit Sub
-            Dim codigo As String = Nothing
-            If Not pedirSucursal(codigo) Then Exit Sub
-            oLoans.InformeDeCobrosHastaSucursal(codigo, fecha, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDeLaFecha("Hasta ", Sub(fecha)
+                                       Dim codigo As String = Nothing
+                                       If pedirSucursal(codigo) Then oLoans.InformeDeCobrosHastaSucursal(codigo, fecha, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
+                                   End Sub)
     End Sub
 
     Private Sub InformesNominasHastaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InformesNóminasHastaToolStripMenuItem.Click
-        Try
-            Dim fecha As Date
-            If Not pedirFecha("Hasta ", fecha) Then Exit Sub
-            oLoans.InformeDeNominasHasta(fecha, Nothing, Nothing, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDeLaFecha("Hasta ", Sub(fecha) oLoans.InformeDeNominasHasta(fecha, Nothing, Nothing, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub NominasPorCarterasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NóminasPorCarterasToolStripMenuItem.Click
-        Try
-            ' Sin una cartera elegida en el cuadro: las nóminas de los préstamos de todas las carteras del
-            ' empleado.
-            Dim fecha As Date
-            If Not pedirFecha("Hasta ", fecha) Then Exit Sub
-            oLoans.InformeDeNominasHasta(fecha, oLoans.spPrestamosInformesTA.spPrestamosEnCarteras(oConfig.curEmpleadoID), "todas las carteras", oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        ' Sin una cartera elegida en el cuadro: las nóminas de los préstamos de todas las carteras del
+        ' empleado.
+        informeDeLaFecha("Hasta ", Sub(fecha) oLoans.InformeDeNominasHasta(fecha, oLoans.spPrestamosInformesTA.spPrestamosEnCarteras(oConfig.curEmpleadoID), "todas las carteras", oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub nominasCarterasComboBox_Click(sender As Object, e As EventArgs) Handles nominasCarterasComboBox.Click
-        Try
-            ManageLoan.updatingBoxes = False
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        ToolStriBorrarGrupoBox_Click(sender, e)
     End Sub
 
     Private Sub nominasCarterasComboBox_DropDownClosed(sender As Object, e As EventArgs) Handles nominasCarterasComboBox.DropDownClosed
-        Try
-            Dim prestamosTable As prestamosDS.spPrestamosDataTable = Nothing
-            Dim cartera As String = carteraElegida(nominasCarterasComboBox, prestamosTable)
-            If cartera Is Nothing Then Exit Sub
-            Dim fecha As Date
-            If Not pedirFecha("Hasta ", fecha) Then Exit Sub
-            oLoans.InformeDeNominasHasta(fecha, prestamosTable, cartera, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDeCarteraHasta(nominasCarterasComboBox, Sub(prestamosTable, cartera, fecha) oLoans.InformeDeNominasHasta(fecha, prestamosTable, cartera, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub SegumientosPendientesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SegumientosPendientesToolStripMenuItem.Click
-        Try
-            procesarSeguimientos(oLoans.spPrestamosInformesTA.spPrestamosConAtrasos(oLoans.currentDate, empleadoDelAlcance()), False)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        conAviso(Sub() procesarSeguimientos(oLoans.spPrestamosInformesTA.spPrestamosConAtrasos(oLoans.currentDate, empleadoDelAlcance()), False))
     End Sub
 
     Private Sub SegDeCarterasComboBox_Click(sender As Object, e As EventArgs) Handles SegDeCarterasComboBox.Click
-        Try
-            ManageLoan.updatingBoxes = False
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        ToolStriBorrarGrupoBox_Click(sender, e)
     End Sub
 
     Private Sub SegDeCarterasComboBox_DropDownClosed(sender As Object, e As EventArgs) Handles SegDeCarterasComboBox.DropDownClosed
-        Try
-            Dim prestamosTable As prestamosDS.spPrestamosDataTable = Nothing
-            If carteraElegida(SegDeCarterasComboBox, prestamosTable) Is Nothing Then Exit Sub
-            procesarSeguimientos(prestamosTable, False)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        conAviso(Sub() seguimientosDeCartera(SegDeCarterasComboBox, False))
     End Sub
 
     Private Sub SeguimientosPorWhatsAppToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SeguimientosPorWhatsAppToolStripMenuItem.Click
-        Try
-            procesarSeguimientos(oLoans.spPrestamosInformesTA.spPrestamosConAtrasos(oLoans.currentDate, empleadoDelAlcance()), True)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        conAviso(Sub() procesarSeguimientos(oLoans.spPrestamosInformesTA.spPrestamosConAtrasos(oLoans.currentDate, empleadoDelAlcance()), True))
     End Sub
 
     Private Sub SegWhatsAppToolStripComboBox_Click(sender As Object, e As EventArgs) Handles SegWhatsAppToolStripComboBox.Click
-        Try
-            ' Sólo Click llega de este cuadro: manda los avisos de la cartera que está elegida en él.
-            Dim prestamosTable As prestamosDS.spPrestamosDataTable = Nothing
-            ManageLoan.updatingBoxes = False
-            If carteraElegida(SegWhatsAppToolStripComboBox, prestamosTable) Is Nothing Then Exit Sub
-            procesarSeguimientos(prestamosTable, True)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        ' Sólo Click llega de este cuadro: manda los avisos de la cartera que está elegida en él.
+        conAviso(Sub()
+                     ManageLoan.updatingBoxes = False
+                     seguimientosDeCartera(SegWhatsAppToolStripComboBox, True)
+                 End Sub)
     End Sub
 
     Private Sub InformeDeCuotasVencidasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InformeDeCuotasVencidasToolStripMenuItem.Click
-        Try
-            oLoans.InformeDeCuotasVencidas(oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        conAviso(Sub() oLoans.InformeDeCuotasVencidas(oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub ListaDeClientesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ListaDeClientesToolStripMenuItem.Click
-        Try
-            oLoans.ListaDeClientes(oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        conAviso(Sub() oLoans.ListaDeClientes(oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub TotalAtrasadosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TotalAtrasadosToolStripMenuItem.Click, MontoPorCobrarToolStripMenuItem.Click, SaldosCorrientesToolStripMenuItem.Click
-        Try
-            ' Los préstamos vivos a hoy: lo atrasado (vencido al corte) y lo que queda por cobrar (saldo al corte).
-            oLoans.reporteDesglosePrestamosAlCorte(oLoans.currentDate.Date, oLoans.currentDate.Date, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.cobrables, TipoDeCuenta.General)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        ' Los préstamos vivos a hoy: lo atrasado (vencido al corte) y lo que queda por cobrar (saldo al corte).
+        conAviso(Sub() oLoans.reporteDesglosePrestamosAlCorte(oLoans.currentDate.Date, oLoans.currentDate.Date, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.cobrables, TipoDeCuenta.General))
     End Sub
 
     Private Sub InformeDeCobrosPotencialesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InformeDeCobrosPotencialesToolStripMenuItem.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.InformeDeCobrosPotenciales(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodo(Sub(desde, hasta) oLoans.InformeDeCobrosPotenciales(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub InformeDeCobrosOpcionesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InformeDeCobrosOpcionesToolStripMenuItem.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            Dim empleadoID, cargo As Integer, nombre As String = Nothing, codigo As String = Nothing
-            If Not pedirEmpleado(loadingOption.cargarEmpleados, empleadoID, nombre, cargo) Then Exit Sub
-            If Not pedirSucursal(codigo, True) Then Exit Sub
-            paraGerente = True
-            oLoans.InformeDeCobrosPorOpciones(desde, hasta, codigo, nombre, cargo, empleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodo(Sub(desde, hasta)
+                              Dim empleadoID, cargo As Integer, nombre As String = Nothing, codigo As String = Nothing
+                              If Not pedirEmpleado(loadingOption.cargarEmpleados, empleadoID, nombre, cargo) Then Exit Sub
+                              If Not pedirSucursal(codigo, True) Then Exit Sub
+                              paraGerente = True
+                              oLoans.InformeDeCobrosPorOpciones(desde, hasta, codigo, nombre, cargo, empleadoID)
+                          End Sub)
     End Sub
 
 #End Region
@@ -345,149 +329,63 @@ Partial Public Class frmPresTent
 #Region "Reportes: cobros e ingresos"
 
     Private Sub IngresosCobradosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles IngresosCobradosToolStripMenuItem.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.reporteDesgloseIngresosAlCorte(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.cobrables, TipoDeCuenta.General)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodo(Sub(desde, hasta) oLoans.reporteDesgloseIngresosAlCorte(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.cobrables, TipoDeCuenta.General))
     End Sub
 
     Private Sub IngresosCobrablesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles IngresosCobrablesToolStripMenuItem.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.reporteIngresosCobrables(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodo(Sub(desde, hasta) oLoans.reporteIngresosCobrables(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub CobrosDeOficinaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CobrosDeOficinaToolStripMenuItem.Click
-        Try
-            ' La sucursal del empleado de la sesión.
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.DesgloseDeCobros(desde, hasta, CStr(oConfig.curEmpleadoOficinaID), oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        ' La sucursal del empleado de la sesión.
+        informeDelPeriodo(Sub(desde, hasta) oLoans.DesgloseDeCobros(desde, hasta, CStr(oConfig.curEmpleadoOficinaID), oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub CobradosPorEmpleadoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CobradosPorEmpleadoToolStripMenuItem.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.DesgloseDeCobrosPorEmpleados(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodo(Sub(desde, hasta) oLoans.DesgloseDeCobrosPorEmpleados(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub AnuladosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AnuladosToolStripMenuItem.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.DesgloseDeCobrosAnulados(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodo(Sub(desde, hasta) oLoans.DesgloseDeCobrosAnulados(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub ActivosToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ActivosToolStripMenuItem1.Click
-        Try
-            Dim clienteID As Integer
-            If Not pedirCliente(clienteID) Then Exit Sub
-            oLoans.DesgloseDeCobrosPorCliente(clienteID, True)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelCliente(Sub(clienteID) oLoans.DesgloseDeCobrosPorCliente(clienteID, True))
     End Sub
 
     Private Sub TotalToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TotalToolStripMenuItem.Click
-        Try
-            Dim clienteID As Integer
-            If Not pedirCliente(clienteID) Then Exit Sub
-            oLoans.DesgloseDeCobrosPorCliente(clienteID, False)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelCliente(Sub(clienteID) oLoans.DesgloseDeCobrosPorCliente(clienteID, False))
     End Sub
 
     Private Sub EnExcelToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EnExcelToolStripMenuItem.Click
-        Try
-            Dim clienteID As Integer
-            If Not pedirCliente(clienteID) Then Exit Sub
-            oLoans.DesgloseDeCobrosPorCliente(clienteID, False, True)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelCliente(Sub(clienteID) oLoans.DesgloseDeCobrosPorCliente(clienteID, False, True))
     End Sub
 
     Private Sub GeneralToolStripMenuItem3_Click(sender As Object, e As EventArgs) Handles GeneralToolStripMenuItem3.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.DesgloseDeCobrosPorMoneda(desde, hasta, reportesDeCobros.cobrables, Nothing, Nothing, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodo(Sub(desde, hasta) oLoans.DesgloseDeCobrosPorMoneda(desde, hasta, reportesDeCobros.cobrables, Nothing, Nothing, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub PorSucursalToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles PorSucursalToolStripMenuItem1.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            Dim codigo As String = Nothing
-            If Not pedirSucursal(codigo) Then Exit Sub
-            oLoans.DesgloseDeCobrosPorMoneda(desde, hasta, reportesDeCobros.sucursal, codigo, Nothing, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodo(Sub(desde, hasta)
+                              Dim codigo As String = Nothing
+                              If pedirSucursal(codigo) Then oLoans.DesgloseDeCobrosPorMoneda(desde, hasta, reportesDeCobros.sucursal, codigo, Nothing, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
+                          End Sub)
     End Sub
 
     Private Sub PorEmpleadoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PorEmpleadoToolStripMenuItem.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            Dim empleadoID, cargo As Integer, nombre As String = Nothing
-            If Not pedirEmpleado(loadingOption.EmpleadosActivos, empleadoID, nombre, cargo) Then Exit Sub
-            paraGerente = True
-            oLoans.DesgloseDeCobrosPorMoneda(desde, hasta, reportesDeCobros.individual, Nothing, nombre, oConfig.curEmpleadoCargo, empleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodoPorEmpleado(Sub(desde, hasta, empleadoID, nombre) oLoans.DesgloseDeCobrosPorMoneda(desde, hasta, reportesDeCobros.individual, Nothing, nombre, oConfig.curEmpleadoCargo, empleadoID))
     End Sub
 
     Private Sub DesgloseDeCostosYGastosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DesgloseDeCostosYGastosToolStripMenuItem.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.DesgloseDeCostosYGastos(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodo(Sub(desde, hasta) oLoans.DesgloseDeCostosYGastos(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub ReporteSARToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ReporteSARToolStripMenuItem.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.ReporteSAR(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodo(Sub(desde, hasta) oLoans.ReporteSAR(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub ReporteTrimestralSARToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ReporteTrimestralSARToolStripMenuItem.Click
-        Try
-            Dim fecha As Date
-            If Not pedirFecha("Trimestre de ", fecha) Then Exit Sub
-            oLoans.ReporteTrimestralSAR(fecha, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDeLaFecha("Trimestre de ", Sub(fecha) oLoans.ReporteTrimestralSAR(fecha, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
 #End Region
@@ -495,161 +393,72 @@ Partial Public Class frmPresTent
 #Region "Reportes: préstamos"
 
     Private Sub PrestamosPorMesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PrestamosPorMesToolStripMenuItem.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.reportePrestamosPorMes(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodo(Sub(desde, hasta) oLoans.reportePrestamosPorMes(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub PrestamosSaldadosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PrestamosSaldadosToolStripMenuItem.Click
-        Try
-            ' Todas las sucursales (0); Saldados > Generales da sólo la del empleado.
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.DesgloseDePrestamosSaldados(desde, hasta, 0, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        ' Todas las sucursales (0); Saldados > Generales da sólo la del empleado.
+        informeDelPeriodo(Sub(desde, hasta) oLoans.DesgloseDePrestamosSaldados(desde, hasta, 0, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub ActivosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ActivosToolStripMenuItem.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.DesgloseDePrestamosActivos(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodo(Sub(desde, hasta) oLoans.DesgloseDePrestamosActivos(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub PorSucursalesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PorSucursalesToolStripMenuItem.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.DesgloseDePrestamosPorSucursales(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodo(Sub(desde, hasta) oLoans.DesgloseDePrestamosPorSucursales(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub PorEncargadoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PorEncargadoToolStripMenuItem.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            Dim empleadoID, cargo As Integer, nombre As String = Nothing
-            If Not pedirEmpleado(loadingOption.EmpleadosActivos, empleadoID, nombre, cargo) Then Exit Sub
-            paraGerente = True
-            oLoans.DesgloseDePrestamosPorEncargado(desde, hasta, nombre, oConfig.curEmpleadoCargo, empleadoID, False)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodoPorEmpleado(Sub(desde, hasta, empleadoID, nombre) oLoans.DesgloseDePrestamosPorEncargado(desde, hasta, nombre, oConfig.curEmpleadoCargo, empleadoID, False))
     End Sub
 
     Private Sub EncargadoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EncargadoToolStripMenuItem.Click
-        Try
-            ' Los préstamos que gestiona el empleado de la sesión.
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.DesgloseDePrestamosPorEncargado(desde, hasta, Nothing, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, False)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        ' Los préstamos que gestiona el empleado de la sesión.
+        informeDelPeriodo(Sub(desde, hasta) oLoans.DesgloseDePrestamosPorEncargado(desde, hasta, Nothing, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, False))
     End Sub
 
     Private Sub EncargadoToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles EncargadoToolStripMenuItem1.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            Dim empleadoID, cargo As Integer, nombre As String = Nothing
-            If Not pedirEmpleado(loadingOption.EmpleadosActivos, empleadoID, nombre, cargo) Then Exit Sub
-            paraGerente = True
-            oLoans.DesgloseDePrestamosPorEncargado(desde, hasta, nombre, oConfig.curEmpleadoCargo, empleadoID, True)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodoPorEmpleado(Sub(desde, hasta, empleadoID, nombre) oLoans.DesgloseDePrestamosPorEncargado(desde, hasta, nombre, oConfig.curEmpleadoCargo, empleadoID, True))
     End Sub
 
     Private Sub GeneralesToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles GeneralesToolStripMenuItem2.Click
-        Try
-            ' Todos los préstamos vivos en el período, de la sucursal del empleado.
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.reporteDesglosePrestamosAlCorte(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.sucursal, TipoDeCuenta.General)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        ' Todos los préstamos vivos en el período, de la sucursal del empleado.
+        informeDelPeriodo(Sub(desde, hasta) oLoans.reporteDesglosePrestamosAlCorte(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.sucursal, TipoDeCuenta.General))
     End Sub
 
     Private Sub SucursalesToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles SucursalesToolStripMenuItem1.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            Dim codigo As String = Nothing
-            If Not pedirSucursal(codigo) Then Exit Sub
-            oLoans.reporteDesglosePrestamosAlCorte(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.sucursal, TipoDeCuenta.General, codigo)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodo(Sub(desde, hasta)
+                              Dim codigo As String = Nothing
+                              If pedirSucursal(codigo) Then oLoans.reporteDesglosePrestamosAlCorte(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.sucursal, TipoDeCuenta.General, codigo)
+                          End Sub)
     End Sub
 
     Private Sub EncargadoToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles EncargadoToolStripMenuItem2.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            Dim empleadoID, cargo As Integer, nombre As String = Nothing
-            If Not pedirEmpleado(loadingOption.EmpleadosActivos, empleadoID, nombre, cargo) Then Exit Sub
-            paraGerente = True
-            oLoans.reporteDesglosePrestamosAlCorte(desde, hasta, oConfig.curEmpleadoCargo, empleadoID, reportesDeCobros.individual, TipoDeCuenta.General, Nothing, nombre)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodoPorEmpleado(Sub(desde, hasta, empleadoID, nombre) oLoans.reporteDesglosePrestamosAlCorte(desde, hasta, oConfig.curEmpleadoCargo, empleadoID, reportesDeCobros.individual, TipoDeCuenta.General, Nothing, nombre))
     End Sub
 
     Private Sub HistorialDeCreditoCortoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles HistorialDeCréditoCortoToolStripMenuItem.Click
-        Try
-            Dim clienteID As Integer
-            If Not pedirCliente(clienteID) Then Exit Sub
-            oLoans.HistorialDeCreditoCorto(clienteID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelCliente(Sub(clienteID) oLoans.HistorialDeCreditoCorto(clienteID))
     End Sub
 
     Private Sub reportarDataCredito_Click(sender As Object, e As EventArgs) Handles reportarDataCredito.Click
-        Try
-            oLoans.reporteDataCredito(oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        conAviso(Sub() oLoans.reporteDataCredito(oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub ToolStripMenuItem5_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem5.Click
-        Try
-            oLoans.ReporteDeGarantias(Nothing, False)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        conAviso(Sub() oLoans.ReporteDeGarantias(Nothing, False))
     End Sub
 
     Private Sub PorSucursalToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PorSucursalToolStripMenuItem.Click
-        Try
-            Dim codigo As String = Nothing
-            If Not pedirSucursal(codigo) Then Exit Sub
-            oLoans.ReporteDeGarantias(codigo, False)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        conAviso(Sub()
+                     Dim codigo As String = Nothing
+                     If pedirSucursal(codigo) Then oLoans.ReporteDeGarantias(codigo, False)
+                 End Sub)
     End Sub
 
     Private Sub PerfilesYGarantiasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PerfilesYGarantíasToolStripMenuItem.Click
-        Try
-            oLoans.ReporteDeGarantias(Nothing, True)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        conAviso(Sub() oLoans.ReporteDeGarantias(Nothing, True))
     End Sub
 
 #End Region
@@ -657,103 +466,47 @@ Partial Public Class frmPresTent
 #Region "Reportes: desgloses en Excel (CSV)"
 
     Private Sub SaldosCorrientesToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles SaldosCorrientesToolStripMenuItem1.Click
-        Try
-            oLoans.SaldosCorrientesExcel(oLoans.currentDate.Date, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        conAviso(Sub() oLoans.SaldosCorrientesExcel(oLoans.currentDate.Date, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub SaldosCorrientesHastaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SaldosCorrientesHastaToolStripMenuItem.Click
-        Try
-            Dim fecha As Date
-            If Not pedirFecha("Hasta ", fecha) Then Exit Sub
-            oLoans.SaldosCorrientesExcel(fecha, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDeLaFecha("Hasta ", Sub(fecha) oLoans.SaldosCorrientesExcel(fecha, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub EstadosAlCorteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EstadosAlCorteToolStripMenuItem.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.EstadosAlCorteExcel(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodo(Sub(desde, hasta) oLoans.EstadosAlCorteExcel(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub MontosAlCorteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MontosAlCorteToolStripMenuItem.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.MontosAlCorteExcel(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodo(Sub(desde, hasta) oLoans.MontosAlCorteExcel(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub SaldosAcumuladosAlCorteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SaldosAcumuladosAlCorteToolStripMenuItem.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.SaldosAcumuladosAlCorteExcel(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodo(Sub(desde, hasta) oLoans.SaldosAcumuladosAlCorteExcel(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub RelacionDePerfilesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RelaciónDePerfilesToolStripMenuItem.Click
-        Try
-            oLoans.RelacionDePerfilesExcel(False, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        conAviso(Sub() oLoans.RelacionDePerfilesExcel(False, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub RelacionDePerfilesYCapitalToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RelaciónDePerfilesYCapitalToolStripMenuItem.Click
-        Try
-            oLoans.RelacionDePerfilesExcel(True, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        conAviso(Sub() oLoans.RelacionDePerfilesExcel(True, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub RelacionDeValoresDeCuotasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RelaciónDeValoresDeCuotasToolStripMenuItem.Click
-        Try
-            oLoans.RelacionDeValoresDeCuotasExcel(oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        conAviso(Sub() oLoans.RelacionDeValoresDeCuotasExcel(oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub SaldosProyectadosPorPagosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SaldosProyectadosPorPagosToolStripMenuItem.Click
-        Try
-            oLoans.SaldosProyectadosPorPagosExcel(oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        conAviso(Sub() oLoans.SaldosProyectadosPorPagosExcel(oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub InformeTrimestralPRToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InformeTrimestralPRToolStripMenuItem.Click
-        Try
-            Dim fecha As Date
-            If Not pedirFecha("Trimestre de ", fecha) Then Exit Sub
-            oLoans.InformeTrimestralPR(fecha, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDeLaFecha("Trimestre de ", Sub(fecha) oLoans.InformeTrimestralPR(fecha, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
     Private Sub RecapitulationOfContractsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RecapitulationOfContractsToolStripMenuItem.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.RecapitulacionDeContratosExcel(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodo(Sub(desde, hasta) oLoans.RecapitulacionDeContratosExcel(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID))
     End Sub
 
 #End Region
@@ -761,83 +514,41 @@ Partial Public Class frmPresTent
 #Region "Reportes: cuentas y contabilidad"
 
     Private Sub BalancesCorrietnesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BalancesCorrietnesToolStripMenuItem.Click
-        Try
-            oLoans.reporteBalancesDeCuentas(oLoans.currentDate.Date, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.cobrables, TipoDeCuenta.General)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        conAviso(Sub() oLoans.reporteBalancesDeCuentas(oLoans.currentDate.Date, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.cobrables, TipoDeCuenta.General))
     End Sub
 
     Private Sub BalancesEnToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BalancesEnToolStripMenuItem.Click
-        Try
-            Dim fecha As Date
-            If Not pedirFecha("Balances en ", fecha) Then Exit Sub
-            oLoans.reporteBalancesDeCuentas(fecha, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.cobrables, TipoDeCuenta.General)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDeLaFecha("Balances en ", Sub(fecha) oLoans.reporteBalancesDeCuentas(fecha, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.cobrables, TipoDeCuenta.General))
     End Sub
 
     Private Sub BalancesCorrientesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BalancesCorrientesToolStripMenuItem.Click
-        Try
-            Dim codigo As String = Nothing
-            If Not pedirSucursal(codigo) Then Exit Sub
-            oLoans.reporteBalancesDeCuentas(oLoans.currentDate.Date, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.sucursal, TipoDeCuenta.General, codigo)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        conAviso(Sub()
+                     Dim codigo As String = Nothing
+                     If pedirSucursal(codigo) Then oLoans.reporteBalancesDeCuentas(oLoans.currentDate.Date, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.sucursal, TipoDeCuenta.General, codigo)
+                 End Sub)
     End Sub
 
     Private Sub BalancesEnToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles BalancesEnToolStripMenuItem1.Click
-        Try
-            Dim fecha As Date
-            If Not pedirFecha("Balances en ", fecha) Then Exit Sub
-            Dim codigo As String = Nothing
-            If Not pedirSucursal(codigo) Then Exit Sub
-            oLoans.reporteBalancesDeCuentas(fecha, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.sucursal, TipoDeCuenta.General, codigo)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDeLaFecha("Balances en ", Sub(fecha)
+                                             Dim codigo As String = Nothing
+                                             If pedirSucursal(codigo) Then oLoans.reporteBalancesDeCuentas(fecha, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.sucursal, TipoDeCuenta.General, codigo)
+                                         End Sub)
     End Sub
 
     Private Sub TransaccionesDesglosadasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TransaccionesDesglosadasToolStripMenuItem.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.reporteTransacciones(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.cobrables, TipoDeCuenta.General)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodo(Sub(desde, hasta) oLoans.reporteTransacciones(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.cobrables, TipoDeCuenta.General))
     End Sub
 
     Private Sub TransaccionesResumidasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TransaccionesResumidasToolStripMenuItem.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.reporteDesglosadoDeTransacciones(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.cobrables, TipoDeCuenta.General)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodo(Sub(desde, hasta) oLoans.reporteDesglosadoDeTransacciones(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.cobrables, TipoDeCuenta.General))
     End Sub
 
     Private Sub EntradasDesglosadasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EntradasDesglosadasToolStripMenuItem.Click
-        Try
-            Dim desde, hasta As Date
-            If Not pedirFechas(desde, hasta) Then Exit Sub
-            oLoans.reporteEntradasDeDiario(desde, hasta)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDelPeriodo(Sub(desde, hasta) oLoans.reporteEntradasDeDiario(desde, hasta))
     End Sub
 
     Private Sub CatalogoDeCuentasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CatálogoDeCuentasToolStripMenuItem.Click
-        Try
-            Dim fecha As Date
-            If Not pedirFecha("Hasta ", fecha) Then Exit Sub
-            oLoans.reporteCatalogoDeCuentas(fecha)
-        Catch ex As Exception
-            debugg.debugLog(ex, True, Nothing)
-        End Try
+        informeDeLaFecha("Hasta ", Sub(fecha) oLoans.reporteCatalogoDeCuentas(fecha))
     End Sub
 
 #End Region

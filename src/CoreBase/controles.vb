@@ -285,10 +285,8 @@ Namespace Global.CoreBase
             txtPrestamoID.SetBounds(84, 12, 140, 22)
             btnBuscar.Text = "Buscar"
             btnBuscar.SetBounds(232, 11, 80, 24)
-            segurosList.SetBounds(12, 44, 840, 520)
+            prepararLista(segurosList, 12, 44, 840, 520)
             segurosList.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
-            segurosList.View = View.Details
-            segurosList.FullRowSelect = True
             For Each columna As DataColumn In New segurosDS.spSegurosPagosDataTable().Columns
                 segurosList.Columns.Add(columna.ColumnName, 100)
             Next
@@ -318,5 +316,37 @@ Namespace Global.CoreBase
         End Sub
 
     End Class
+
+    ''' <summary>Lo que repiten las ventanas de diálogo de CoreBase al armarse: el marco del diálogo y las listas de detalle.</summary>
+    Friend Module dialogos
+
+        ''' <summary>
+        ''' Pone el título y el marco de diálogo fijo, sin maximizar ni minimizar, centrado sobre la
+        ''' ventana que lo abre; sin enBarraDeTareas no se muestra en la barra de tareas.
+        ''' </summary>
+        Friend Sub prepararDialogo(oForm As Form, titulo As String, Optional enBarraDeTareas As Boolean = True)
+            oForm.Text = titulo
+            oForm.FormBorderStyle = FormBorderStyle.FixedDialog
+            oForm.MaximizeBox = False
+            oForm.MinimizeBox = False
+            If Not enBarraDeTareas Then oForm.ShowInTaskbar = False
+            oForm.StartPosition = FormStartPosition.CenterParent
+        End Sub
+
+        ''' <summary>
+        ''' Coloca la lista y la pone en detalle con la fila entera seleccionable; sin
+        ''' seleccionMultiple se elige una sola fila y sin ocultarSeleccion la elegida se sigue
+        ''' viendo cuando la lista pierde el foco. Las columnas las agrega cada ventana.
+        ''' </summary>
+        Friend Sub prepararLista(oLista As ListView, x As Integer, y As Integer, ancho As Integer, alto As Integer,
+                                 Optional seleccionMultiple As Boolean = True, Optional ocultarSeleccion As Boolean = True)
+            oLista.SetBounds(x, y, ancho, alto)
+            oLista.View = View.Details
+            oLista.FullRowSelect = True
+            If Not seleccionMultiple Then oLista.MultiSelect = False
+            If Not ocultarSeleccion Then oLista.HideSelection = False
+        End Sub
+
+    End Module
 
 End Namespace

@@ -32,19 +32,11 @@ Namespace Global.CoreBase
             If prestamoRow Is Nothing Then Throw New ArgumentNullException("prestamoRow", "Debe elegir un préstamo.")
             curPrestamoRow = prestamoRow
 
-            Text = "Agregar Moras al Préstamo " & prestamoRow.PrestamoID
-            FormBorderStyle = FormBorderStyle.FixedDialog
-            MaximizeBox = False
-            MinimizeBox = False
-            StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, "Agregar Moras al Préstamo " & prestamoRow.PrestamoID)
             ClientSize = New Drawing.Size(540, 400)
 
             lblPrestamo.SetBounds(12, 10, 516, 34)
-            ListCuotas.SetBounds(12, 48, 516, 220)
-            ListCuotas.View = View.Details
-            ListCuotas.FullRowSelect = True
-            ListCuotas.MultiSelect = False
-            ListCuotas.HideSelection = False
+            prepararLista(ListCuotas, 12, 48, 516, 220, seleccionMultiple:=False, ocultarSeleccion:=False)
             ListCuotas.Columns.Add("Cuota", 60)
             ListCuotas.Columns.Add("Vence", 90)
             ListCuotas.Columns.Add("Monto", 100, HorizontalAlignment.Right)

@@ -41,17 +41,11 @@ Namespace Global.CoreBase
             Me.curPrestamoRow = prestamoRow
             Me.esPrueba = esPrueba
 
-            Text = "Cobros del Préstamo " & prestamoRow.PrestamoID
-            FormBorderStyle = FormBorderStyle.FixedDialog
-            MaximizeBox = False
-            MinimizeBox = False
-            StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, "Cobros del Préstamo " & prestamoRow.PrestamoID)
             ClientSize = New Drawing.Size(560, 440)
 
             lblPrestamo.SetBounds(12, 10, 536, 34)
-            ListCargos.SetBounds(12, 48, 536, 220)
-            ListCargos.View = View.Details
-            ListCargos.FullRowSelect = True
+            prepararLista(ListCargos, 12, 48, 536, 220)
             ListCargos.Columns.Add("Cargo", 150)
             ListCargos.Columns.Add("Número", 60)
             ListCargos.Columns.Add("Vence", 90)

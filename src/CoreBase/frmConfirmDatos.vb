@@ -26,12 +26,7 @@ Namespace Global.CoreBase
         Public Sub New(oConfirmacion As confirmation)
             Me.oConfirmacion = oConfirmacion
             Me.oConfirmacion.isConfirmed = False
-            Me.Text = "Confirmar Datos"
-            Me.FormBorderStyle = FormBorderStyle.FixedDialog
-            Me.MaximizeBox = False
-            Me.MinimizeBox = False
-            Me.ShowInTaskbar = False
-            Me.StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, "Confirmar Datos", enBarraDeTareas:=False)
             lblExplicacion.Text = "Marque cada dato después de revisarlo."
             lblExplicacion.SetBounds(10, 8, 400, 20)
             itemListView.SetBounds(10, 30, 400, 240)

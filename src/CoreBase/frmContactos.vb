@@ -33,20 +33,11 @@ Namespace Global.CoreBase
             oLoans = CObj(PTent).oLoans
             curEntidadID = entidadID
             curEntidad = entidad
-            Text = "Direcciones de " & nombre
-            FormBorderStyle = FormBorderStyle.FixedDialog
-            MaximizeBox = False
-            MinimizeBox = False
-            ShowInTaskbar = False
-            StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, "Direcciones de " & nombre, enBarraDeTareas:=False)
             ClientSize = New Drawing.Size(560, 300)
             lblNombre.SetBounds(12, 10, 536, 20)
             lblNombre.Text = "Elija la dirección que desea utilizar para " & nombre & ":"
-            ListDirecciones.SetBounds(12, 34, 536, 214)
-            ListDirecciones.View = View.Details
-            ListDirecciones.FullRowSelect = True
-            ListDirecciones.MultiSelect = False
-            ListDirecciones.HideSelection = False
+            prepararLista(ListDirecciones, 12, 34, 536, 214, seleccionMultiple:=False, ocultarSeleccion:=False)
             ListDirecciones.Columns.Add("Clase", 90)
             ListDirecciones.Columns.Add("Dirección", 430)
             btnElegir.SetBounds(12, 260, 100, 28)
@@ -158,12 +149,7 @@ Namespace Global.CoreBase
             curEntidad = entidad
             curDireccionRow = direccionRow
             Me.editando = editando
-            Text = If(editando, "Corregir Dirección", "Agregar Dirección")
-            FormBorderStyle = FormBorderStyle.FixedDialog
-            MaximizeBox = False
-            MinimizeBox = False
-            ShowInTaskbar = False
-            StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, If(editando, "Corregir Dirección", "Agregar Dirección"), enBarraDeTareas:=False)
             ClientSize = New Drawing.Size(420, 322)
             cbxEstado.DropDownStyle = ComboBoxStyle.DropDownList
             cbxEstado.Items.AddRange(New Object() {"Residencia", "Laboral"})
@@ -264,12 +250,7 @@ Namespace Global.CoreBase
             curEntidadID = entidadID
             curEntidad = entidad
             curTelefonoRow = telefonoRow
-            Text = If(editando, "Corregir Teléfono", "Agregar Teléfono")
-            FormBorderStyle = FormBorderStyle.FixedDialog
-            MaximizeBox = False
-            MinimizeBox = False
-            ShowInTaskbar = False
-            StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, If(editando, "Corregir Teléfono", "Agregar Teléfono"), enBarraDeTareas:=False)
             ClientSize = New Drawing.Size(340, 150)
             lblTipo.SetBounds(12, 15, 80, 20)
             lblTipo.Text = "Clase:"
@@ -351,12 +332,7 @@ Namespace Global.CoreBase
             curEntidadID = entidadID
             curEntidad = entidad
             curEmailRow = emailRow
-            Text = If(editando, "Corregir Correo Electrónico", "Agregar Correo Electrónico")
-            FormBorderStyle = FormBorderStyle.FixedDialog
-            MaximizeBox = False
-            MinimizeBox = False
-            ShowInTaskbar = False
-            StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, If(editando, "Corregir Correo Electrónico", "Agregar Correo Electrónico"), enBarraDeTareas:=False)
             ClientSize = New Drawing.Size(380, 150)
             lblTipo.SetBounds(12, 15, 80, 20)
             lblTipo.Text = "Clase:"
@@ -457,12 +433,7 @@ Namespace Global.CoreBase
             Me.oLoans = oLoans
             curEntidadID = entidadID
             curEmpleoRow = empleoRow
-            Text = If(editando, "Corregir Forma de Ingreso", "Agregar Forma de Ingreso")
-            FormBorderStyle = FormBorderStyle.FixedDialog
-            MaximizeBox = False
-            MinimizeBox = False
-            ShowInTaskbar = False
-            StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, If(editando, "Corregir Forma de Ingreso", "Agregar Forma de Ingreso"), enBarraDeTareas:=False)
             ClientSize = New Drawing.Size(420, 300)
             numTipoDeRecurso.Minimum = 0
             numTipoDeRecurso.Maximum = Integer.MaxValue
@@ -582,17 +553,9 @@ Namespace Global.CoreBase
             curEntidadID = entidadID
             curEntidad = entidad
             curReferenciaRow = referenciaRow
-            Text = "Referencias"
-            FormBorderStyle = FormBorderStyle.FixedDialog
-            MaximizeBox = False
-            MinimizeBox = False
-            ShowInTaskbar = False
-            StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, "Referencias", enBarraDeTareas:=False)
             ClientSize = New Drawing.Size(480, 330)
-            ListReferencias.SetBounds(12, 12, 456, 160)
-            ListReferencias.View = View.Details
-            ListReferencias.FullRowSelect = True
-            ListReferencias.MultiSelect = False
+            prepararLista(ListReferencias, 12, 12, 456, 160, seleccionMultiple:=False)
             ListReferencias.Columns.Add("Nombre", 200)
             ListReferencias.Columns.Add("Relación", 120)
             ListReferencias.Columns.Add("Teléfono", 120)
@@ -687,18 +650,11 @@ Namespace Global.CoreBase
             Me.PTent = PTent
             curPrestamoID = prestamoID
             Me.enGestion = enGestion
-            Text = "Deudores del Préstamo " & prestamoID
-            FormBorderStyle = FormBorderStyle.FixedDialog
-            MaximizeBox = False
-            MinimizeBox = False
-            ShowInTaskbar = False
-            StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, "Deudores del Préstamo " & prestamoID, enBarraDeTareas:=False)
             ClientSize = New Drawing.Size(760, 220)
             lblPrestamo.SetBounds(12, 10, 736, 20)
             lblPrestamo.Text = "Préstamo " & prestamoID
-            ListDeudores.SetBounds(12, 34, 736, 136)
-            ListDeudores.View = View.Details
-            ListDeudores.FullRowSelect = True
+            prepararLista(ListDeudores, 12, 34, 736, 136)
             ListDeudores.Columns.Add("Deudor", 120)
             ListDeudores.Columns.Add("Nombre", 170)
             ListDeudores.Columns.Add("Identificación", 110)

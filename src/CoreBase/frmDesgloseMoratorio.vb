@@ -42,19 +42,11 @@ Namespace Global.CoreBase
             curEmpleadoID = empleadoID
             curCuotaNumero = cuotaNumero
 
-            Text = "Desglose Moratorio del Préstamo " & prestamoRow.PrestamoID & If(cuotaNumero > 0, " - Cuota " & cuotaNumero, "")
-            FormBorderStyle = FormBorderStyle.FixedDialog
-            MaximizeBox = False
-            MinimizeBox = False
-            StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, "Desglose Moratorio del Préstamo " & prestamoRow.PrestamoID & If(cuotaNumero > 0, " - Cuota " & cuotaNumero, ""))
             ClientSize = New Drawing.Size(680, 430)
 
             lblPrestamo.SetBounds(12, 10, 656, 34)
-            ListMoras.SetBounds(12, 48, 656, 230)
-            ListMoras.View = View.Details
-            ListMoras.FullRowSelect = True
-            ListMoras.MultiSelect = False
-            ListMoras.HideSelection = False
+            prepararLista(ListMoras, 12, 48, 656, 230, seleccionMultiple:=False, ocultarSeleccion:=False)
             ListMoras.Columns.Add("Mora", 70)
             ListMoras.Columns.Add("Cuota", 50)
             ListMoras.Columns.Add("Fecha", 80)

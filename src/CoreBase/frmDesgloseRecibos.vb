@@ -37,27 +37,17 @@ Namespace Global.CoreBase
             curPrestamoRow = prestamoRow
             Me.Autorizado = Autorizado
 
-            Text = "Desglose de Recibos del Préstamo " & prestamoRow.PrestamoID
-            FormBorderStyle = FormBorderStyle.FixedDialog
-            MaximizeBox = False
-            MinimizeBox = False
-            StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, "Desglose de Recibos del Préstamo " & prestamoRow.PrestamoID)
             ClientSize = New Drawing.Size(640, 500)
 
             lblPrestamo.SetBounds(12, 10, 616, 34)
-            ListRecibos.SetBounds(12, 48, 616, 180)
-            ListRecibos.View = View.Details
-            ListRecibos.FullRowSelect = True
-            ListRecibos.MultiSelect = False
-            ListRecibos.HideSelection = False
+            prepararLista(ListRecibos, 12, 48, 616, 180, seleccionMultiple:=False, ocultarSeleccion:=False)
             ListRecibos.Columns.Add("Recibo", 130)
             ListRecibos.Columns.Add("Fecha", 130)
             ListRecibos.Columns.Add("Monto", 100, HorizontalAlignment.Right)
             ListRecibos.Columns.Add("Cobrado por", 150)
             ListRecibos.Columns.Add("Estado", 80)
-            ListAbonos.SetBounds(12, 236, 616, 160)
-            ListAbonos.View = View.Details
-            ListAbonos.FullRowSelect = True
+            prepararLista(ListAbonos, 12, 236, 616, 160)
             ListAbonos.Columns.Add("Cargo", 150)
             ListAbonos.Columns.Add("Cuota", 60)
             ListAbonos.Columns.Add("Vence", 90)

@@ -38,18 +38,10 @@ Namespace Global.CoreBase
                 Case Else
                     clienteID = oPrestamoRow.ClienteID
             End Select
-            Me.Text = "Garantías"
-            Me.FormBorderStyle = FormBorderStyle.FixedDialog
-            Me.MaximizeBox = False
-            Me.MinimizeBox = False
-            Me.ShowInTaskbar = False
-            Me.StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, "Garantías", enBarraDeTareas:=False)
             lblPerfil.Text = "Garantías del " & If(perfil = tipoDePerfil.garante Or perfil = tipoDePerfil.segundoGarante, "garante", "cliente") & " " & clienteID & " (préstamo " & oPrestamoRow.PrestamoID & ")"
             lblPerfil.SetBounds(8, 8, 544, 20)
-            garantiasList.SetBounds(8, 30, 544, 200)
-            garantiasList.View = View.Details
-            garantiasList.FullRowSelect = True
-            garantiasList.HideSelection = False
+            prepararLista(garantiasList, 8, 30, 544, 200, ocultarSeleccion:=False)
             garantiasList.Columns.Add("ID", 50)
             garantiasList.Columns.Add("Artículo", 160)
             garantiasList.Columns.Add("Cantidad", 60)

@@ -23,19 +23,10 @@ Namespace Global.CoreBase
         Public Sub New(oPTent As GarveLin.frmPresTent, rol As RecursoRol)
             Me.oPTent = oPTent
             Me.rol = rol
-            Me.Text = "Elegir " & rol.ToString
-            Me.FormBorderStyle = FormBorderStyle.FixedDialog
-            Me.MaximizeBox = False
-            Me.MinimizeBox = False
-            Me.ShowInTaskbar = False
-            Me.StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, "Elegir " & rol.ToString, enBarraDeTareas:=False)
             lblRol.Text = "Empleados activos con el cargo " & rol.ToString & ":"
             lblRol.SetBounds(8, 8, 384, 20)
-            recursosList.SetBounds(8, 30, 384, 220)
-            recursosList.View = View.Details
-            recursosList.FullRowSelect = True
-            recursosList.MultiSelect = False
-            recursosList.HideSelection = False
+            prepararLista(recursosList, 8, 30, 384, 220, seleccionMultiple:=False, ocultarSeleccion:=False)
             recursosList.Columns.Add("ID", 60)
             recursosList.Columns.Add("Nombre", 230)
             recursosList.Columns.Add("Oficina", 70)

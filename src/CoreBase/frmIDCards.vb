@@ -31,16 +31,9 @@ Namespace Global.CoreBase
             curEntidadID = entidadID
             curEmpleadoID = empleadoID
             curEntidad = entidad
-            Text = "Identificaciones de " & nombre
-            FormBorderStyle = FormBorderStyle.FixedDialog
-            MaximizeBox = False
-            MinimizeBox = False
-            StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, "Identificaciones de " & nombre)
             ClientSize = New Drawing.Size(420, 300)
-            ListIDCards.SetBounds(12, 12, 396, 170)
-            ListIDCards.View = View.Details
-            ListIDCards.FullRowSelect = True
-            ListIDCards.MultiSelect = False
+            prepararLista(ListIDCards, 12, 12, 396, 170, seleccionMultiple:=False)
             ListIDCards.Columns.Add("Tipo", 60)
             ListIDCards.Columns.Add("Número", 220)
             ListIDCards.Columns.Add("Estado", 100)

@@ -51,17 +51,11 @@ Namespace Global.CoreBase
             curPrestamoID = prestamoID
             Me.permitirCambios = permitirCambios
 
-            Text = "Ciclos de Intereses del Préstamo " & prestamoID
-            FormBorderStyle = FormBorderStyle.FixedDialog
-            MaximizeBox = False
-            MinimizeBox = False
-            StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, "Ciclos de Intereses del Préstamo " & prestamoID)
             ClientSize = New Drawing.Size(720, 500)
 
             lblPrestamo.SetBounds(12, 10, 696, 34)
-            ListCuotas.SetBounds(12, 48, 470, 330)
-            ListCuotas.View = View.Details
-            ListCuotas.FullRowSelect = True
+            prepararLista(ListCuotas, 12, 48, 470, 330)
             ListCuotas.Columns.Add("Cuota", 45)
             ListCuotas.Columns.Add("Vence", 75)
             ListCuotas.Columns.Add("Base", 85, HorizontalAlignment.Right)
@@ -69,9 +63,7 @@ Namespace Global.CoreBase
             ListCuotas.Columns.Add("Interés", 70, HorizontalAlignment.Right)
             ListCuotas.Columns.Add("Tasa %", 55, HorizontalAlignment.Right)
             ListCuotas.Columns.Add("Estado", 60)
-            ListCiclos.SetBounds(490, 48, 218, 330)
-            ListCiclos.View = View.Details
-            ListCiclos.FullRowSelect = True
+            prepararLista(ListCiclos, 490, 48, 218, 330)
             ListCiclos.Columns.Add("Desde", 55)
             ListCiclos.Columns.Add("Hasta", 55)
             ListCiclos.Columns.Add("Tasa mensual", 95, HorizontalAlignment.Right)

@@ -13,12 +13,7 @@ Namespace Global.CoreBase
         Friend WithEvents cmdCancelar As New Button With {.Text = "Cancelar", .AutoSize = True, .DialogResult = DialogResult.Cancel}
 
         Public Sub New()
-            Text = Application.ProductName
-            FormBorderStyle = FormBorderStyle.FixedDialog
-            MaximizeBox = False
-            MinimizeBox = False
-            ShowInTaskbar = False
-            StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, Application.ProductName, enBarraDeTareas:=False)
             AutoSize = True
             AutoSizeMode = AutoSizeMode.GrowAndShrink
             oTabla.Controls.Add(lblMonto, 0, 0)

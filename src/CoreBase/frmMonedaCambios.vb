@@ -28,12 +28,7 @@ Namespace Global.CoreBase
             Me.oPTent = oPTent
             Me.empleadoID = empleadoID
             Me.puedeEditarTasa = editarTasa
-            Me.Text = "Cambio de Moneda"
-            Me.FormBorderStyle = FormBorderStyle.FixedDialog
-            Me.MaximizeBox = False
-            Me.MinimizeBox = False
-            Me.ShowInTaskbar = False
-            Me.StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, "Cambio de Moneda", enBarraDeTareas:=False)
             lblMoneda.Text = "Moneda nacional: " & curConf.curMoneda
             lblMoneda.SetBounds(12, 10, 300, 20)
             lblDolar.Text = "1 dólar (USD) =" : lblDolar.SetBounds(12, 42, 110, 20)

@@ -23,11 +23,7 @@ Namespace Global.CoreBase
             Me.PTent = PTent
             oLoans = CObj(PTent).oLoans
             Me.curPrestamoRow = prestamoRow
-            Text = "Registrar Desembolso/Cheque del Préstamo " & prestamoRow.PrestamoID
-            FormBorderStyle = FormBorderStyle.FixedDialog
-            MaximizeBox = False
-            MinimizeBox = False
-            StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, "Registrar Desembolso/Cheque del Préstamo " & prestamoRow.PrestamoID)
             ClientSize = New Drawing.Size(380, 130)
             lblTipo.SetBounds(12, 14, 130, 20)
             lblTipo.Text = "Forma de desembolso:"

@@ -44,9 +44,7 @@ Namespace Global.CoreBase
             chkIncluirCargos.Checked = True
             chkHoyEsVencido.SetBounds(12, 100, 436, 20)
             chkHoyEsVencido.Text = "Lo que vence en la fecha de corte ya está atrasado"
-            ListSaldos.SetBounds(12, 126, 436, 384)
-            ListSaldos.View = View.Details
-            ListSaldos.FullRowSelect = True
+            prepararLista(ListSaldos, 12, 126, 436, 384)
             ListSaldos.HeaderStyle = ColumnHeaderStyle.Nonclickable
             ListSaldos.Columns.Add("Concepto", 270)
             ListSaldos.Columns.Add("Monto", 140, HorizontalAlignment.Right)

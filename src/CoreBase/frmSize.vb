@@ -15,12 +15,7 @@ Namespace Global.CoreBase
         Friend WithEvents btnCerrar As New Button
 
         Public Sub New()
-            Me.Text = "Tamaño de la letra"
-            Me.FormBorderStyle = FormBorderStyle.FixedDialog
-            Me.MaximizeBox = False
-            Me.MinimizeBox = False
-            Me.ShowInTaskbar = False
-            Me.StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, "Tamaño de la letra", enBarraDeTareas:=False)
             lblTamano.Text = "Tamaño:"
             lblTamano.SetBounds(10, 14, 60, 20)
             nudTamano.Minimum = 6

@@ -27,16 +27,9 @@ Namespace Global.CoreBase
             oLoans = CObj(PTent).oLoans
             curEstado = estado
             curModo = modo
-            Text = "Solicitudes de Crédito"
-            FormBorderStyle = FormBorderStyle.FixedDialog
-            MaximizeBox = False
-            MinimizeBox = False
-            StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, "Solicitudes de Crédito")
             ClientSize = New Drawing.Size(560, 320)
-            ListSolicitudes.SetBounds(12, 12, 536, 256)
-            ListSolicitudes.View = View.Details
-            ListSolicitudes.FullRowSelect = True
-            ListSolicitudes.MultiSelect = False
+            prepararLista(ListSolicitudes, 12, 12, 536, 256, seleccionMultiple:=False)
             ListSolicitudes.Columns.Add("Solicitud", 80)
             ListSolicitudes.Columns.Add("Fecha", 90)
             ListSolicitudes.Columns.Add(Config.curConf.curConsumidor, 220)
@@ -64,28 +57,24 @@ Namespace Global.CoreBase
         End Sub
 
         Private Sub elegir()
-            If ListSolicitudes.SelectedItems.Count = 0 Then debugg.handleMessage("Debe elegir una solicitud.") : Exit Sub
-            Dim oSolicitud As prestamosDS.spSolicitudesRow = curSolicitudesTable.First(Function(s) CStr(s.SolicitudID) = ListSolicitudes.SelectedItems(0).Text)
-            PTent.aContract.SolicitudRow = oSolicitud
-            PTent.aContract.PrestamoRow.SolicitudID = oSolicitud.SolicitudID
-            succesfulSelection = True
-            Close()
+            Try
+                If ListSolicitudes.SelectedItems.Count = 0 Then debugg.handleMessage("Debe elegir una solicitud.") : Exit Sub
+                Dim oSolicitud As prestamosDS.spSolicitudesRow = curSolicitudesTable.First(Function(s) CStr(s.SolicitudID) = ListSolicitudes.SelectedItems(0).Text)
+                PTent.aContract.SolicitudRow = oSolicitud
+                PTent.aContract.PrestamoRow.SolicitudID = oSolicitud.SolicitudID
+                succesfulSelection = True
+                Close()
+            Catch ex As Exception
+                debugg.debugLog(ex, True, Nothing)
+            End Try
         End Sub
 
         Private Sub btnElegir_Click(sender As Object, e As EventArgs) Handles btnElegir.Click
-            Try
-                elegir()
-            Catch ex As Exception
-                debugg.debugLog(ex, True, Nothing)
-            End Try
+            elegir()
         End Sub
 
         Private Sub ListSolicitudes_DoubleClick(sender As Object, e As EventArgs) Handles ListSolicitudes.DoubleClick
-            Try
-                elegir()
-            Catch ex As Exception
-                debugg.debugLog(ex, True, Nothing)
-            End Try
+            elegir()
         End Sub
 
         Private Sub btnCancelar_Click(sender As Object, e As EventArgs) Handles btnCancelar.Click

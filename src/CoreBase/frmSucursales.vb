@@ -24,11 +24,7 @@ Namespace Global.CoreBase
             Me.MaximizeBox = False
             Me.MinimizeBox = False
             Me.ShowInTaskbar = False
-            sucursalesList.SetBounds(8, 8, 344, 220)
-            sucursalesList.View = View.Details
-            sucursalesList.FullRowSelect = True
-            sucursalesList.MultiSelect = False
-            sucursalesList.HideSelection = False
+            prepararLista(sucursalesList, 8, 8, 344, 220, seleccionMultiple:=False, ocultarSeleccion:=False)
             sucursalesList.Columns.Add("ID", 60)
             sucursalesList.Columns.Add("Sucursal", 160)
             sucursalesList.Columns.Add("Ciudad", 110)
@@ -99,12 +95,7 @@ Namespace Global.CoreBase
 
         Public Sub New(oPTent As GarveLin.frmPresTent)
             Me.oPTent = oPTent
-            Me.Text = "Encargados de Sucursales"
-            Me.FormBorderStyle = FormBorderStyle.FixedDialog
-            Me.MaximizeBox = False
-            Me.MinimizeBox = False
-            Me.ShowInTaskbar = False
-            Me.StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, "Encargados de Sucursales", enBarraDeTareas:=False)
             lblSucursal.Text = "Sucursal"
             lblSucursal.SetBounds(8, 11, 60, 20)
             cbxSucursal.DropDownStyle = ComboBoxStyle.DropDownList

@@ -32,17 +32,9 @@ Namespace Global.CoreBase
             Me.PTent = PTent
             Me.oLoans = oLoans
             Me.modoSeleccion = modoSeleccion
-            Text = "Formas de Cobro y Desembolso"
-            FormBorderStyle = FormBorderStyle.FixedDialog
-            MaximizeBox = False
-            MinimizeBox = False
-            StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, "Formas de Cobro y Desembolso")
             ClientSize = New Drawing.Size(440, 400)
-            ListTipos.SetBounds(12, 12, 416, 190)
-            ListTipos.View = View.Details
-            ListTipos.FullRowSelect = True
-            ListTipos.MultiSelect = False
-            ListTipos.HideSelection = False
+            prepararLista(ListTipos, 12, 12, 416, 190, seleccionMultiple:=False, ocultarSeleccion:=False)
             ListTipos.Columns.Add("ID", 50)
             ListTipos.Columns.Add("Forma", 230)
             ListTipos.Columns.Add("Anotar Transacción", 120)
@@ -167,27 +159,23 @@ Namespace Global.CoreBase
         End Sub
 
         Private Sub elegir()
-            Dim oTipo As cobrosDS.spTipoDeCobrosRow = tipoElegido()
-            If oTipo Is Nothing Then Exit Sub
-            oLoans.spTipoDeCobroRow = oTipo
-            tipoSeleccionado = True
-            Close()
+            Try
+                Dim oTipo As cobrosDS.spTipoDeCobrosRow = tipoElegido()
+                If oTipo Is Nothing Then Exit Sub
+                oLoans.spTipoDeCobroRow = oTipo
+                tipoSeleccionado = True
+                Close()
+            Catch ex As Exception
+                debugg.debugLog(ex, True, Nothing)
+            End Try
         End Sub
 
         Private Sub btnElegir_Click(sender As Object, e As EventArgs) Handles btnElegir.Click
-            Try
-                elegir()
-            Catch ex As Exception
-                debugg.debugLog(ex, True, Nothing)
-            End Try
+            elegir()
         End Sub
 
         Private Sub ListTipos_DoubleClick(sender As Object, e As EventArgs) Handles ListTipos.DoubleClick
-            Try
-                If modoSeleccion Then elegir()
-            Catch ex As Exception
-                debugg.debugLog(ex, True, Nothing)
-            End Try
+            If modoSeleccion Then elegir()
         End Sub
 
         Private Sub btnCerrar_Click(sender As Object, e As EventArgs) Handles btnCerrar.Click

@@ -29,16 +29,9 @@ Namespace Global.CoreBase
             Me.PTent = PTent
             Me.oLoans = CObj(PTent).oLoans
             Me.oLoansDelLlamador = oLoans
-            Text = "Tipos de Préstamos"
-            FormBorderStyle = FormBorderStyle.FixedDialog
-            MaximizeBox = False
-            MinimizeBox = False
-            StartPosition = FormStartPosition.CenterParent
+            prepararDialogo(Me, "Tipos de Préstamos")
             ClientSize = New Drawing.Size(440, 330)
-            ListTipos.SetBounds(12, 12, 416, 190)
-            ListTipos.View = View.Details
-            ListTipos.FullRowSelect = True
-            ListTipos.MultiSelect = False
+            prepararLista(ListTipos, 12, 12, 416, 190, seleccionMultiple:=False)
             ListTipos.Columns.Add("ID", 50)
             ListTipos.Columns.Add("Tipo", 160)
             ListTipos.Columns.Add("Descripción", 200)
@@ -92,29 +85,25 @@ Namespace Global.CoreBase
         End Sub
 
         Private Sub elegir()
-            If ListTipos.SelectedItems.Count = 0 Then debugg.handleMessage("Debe elegir un tipo de préstamo.") : Exit Sub
-            Dim oTipo As prestamosDS.spTiposDePrestamosRow = curTiposTable.FindByTipoDePrestamoID(CShort(ListTipos.SelectedItems(0).Text))
-            curTipoDePrestamoID = oTipo.TipoDePrestamoID
-            oLoans.spTiposDePrestamoRow = oTipo
-            If oLoansDelLlamador IsNot Nothing Then oLoansDelLlamador.spTiposDePrestamoRow = oTipo
-            TipoDePrestamoSeleccionado = True
-            Close()
+            Try
+                If ListTipos.SelectedItems.Count = 0 Then debugg.handleMessage("Debe elegir un tipo de préstamo.") : Exit Sub
+                Dim oTipo As prestamosDS.spTiposDePrestamosRow = curTiposTable.FindByTipoDePrestamoID(CShort(ListTipos.SelectedItems(0).Text))
+                curTipoDePrestamoID = oTipo.TipoDePrestamoID
+                oLoans.spTiposDePrestamoRow = oTipo
+                If oLoansDelLlamador IsNot Nothing Then oLoansDelLlamador.spTiposDePrestamoRow = oTipo
+                TipoDePrestamoSeleccionado = True
+                Close()
+            Catch ex As Exception
+                debugg.debugLog(ex, True, Nothing)
+            End Try
         End Sub
 
         Private Sub btnElegir_Click(sender As Object, e As EventArgs) Handles btnElegir.Click
-            Try
-                elegir()
-            Catch ex As Exception
-                debugg.debugLog(ex, True, Nothing)
-            End Try
+            elegir()
         End Sub
 
         Private Sub ListTipos_DoubleClick(sender As Object, e As EventArgs) Handles ListTipos.DoubleClick
-            Try
-                elegir()
-            Catch ex As Exception
-                debugg.debugLog(ex, True, Nothing)
-            End Try
+            elegir()
         End Sub
 
         Private Sub btnCerrar_Click(sender As Object, e As EventArgs) Handles btnCerrar.Click

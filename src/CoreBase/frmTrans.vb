@@ -39,13 +39,8 @@ Namespace Global.CoreBase
             curTrans = trans
             Me.tituladoID = tituladoID
 
-            Text = If(esRetiro, "Retiro de la cuenta ", "Depósito a la cuenta ") & cuentaRow.CuentaID
+            prepararDialogo(Me, If(esRetiro, "Retiro de la cuenta ", "Depósito a la cuenta ") & cuentaRow.CuentaID, enBarraDeTareas:=False)
             cmdAceptar.Text = If(esRetiro, "Retirar", "Depositar")
-            FormBorderStyle = FormBorderStyle.FixedDialog
-            MaximizeBox = False
-            MinimizeBox = False
-            ShowInTaskbar = False
-            StartPosition = FormStartPosition.CenterParent
             AutoSize = True
             AutoSizeMode = AutoSizeMode.GrowAndShrink
 

@@ -53,30 +53,56 @@ Namespace Global.ProBase
 
     End Module
 
-    ''' <summary>Los datos del embargo ejecutivo de un préstamo; los deja en PTent.oEmbargoSet.</summary>
-    Public Class frmEmbargo
+    ''' <summary>
+    ''' Lo común de los formularios de actos de un préstamo: la fecha del acto, Aceptar / Cancelar y los datos
+    ''' del acto, que se borran al abrir el formulario y al cancelar.
+    ''' </summary>
+    Public MustInherit Class frmActo
         Inherits Form
 
-        Private ReadOnly PTent As GarveLin.frmPresTent
-        Private ReadOnly prestamoID As String
+        Protected ReadOnly PTent As GarveLin.frmPresTent
+        Protected ReadOnly prestamoID As String
         Friend WithEvents dtpFecha As New DateTimePicker
-        Friend WithEvents txtLugar As New TextBox
-        Friend WithEvents txtBienes As New TextBox With {.Multiline = True, .ScrollBars = ScrollBars.Vertical}
-        Friend WithEvents nudCosto As NumericUpDown = campoDeMonto(Config.curConf.costoEmbargo)
         Friend WithEvents cmdAceptar As New Button
         Friend WithEvents cmdCancelar As New Button
 
-        Public Sub New(curPresTent As GarveLin.frmPresTent, curPrestamoID As String)
+        ''' <summary>Prepara el formulario con el título del acto y la fecha como primer campo.</summary>
+        Protected Sub New(curPresTent As GarveLin.frmPresTent, curPrestamoID As String, titulo As String, etiquetaFecha As String)
             PTent = curPresTent
             prestamoID = curPrestamoID
             ' Los datos de un acto anterior no deben servir para este: se llenan de nuevo.
-            PTent.oEmbargoSet = Nothing
-            prepararFormulario(Me, "Embargo Ejecutivo - Préstamo " & prestamoID)
-            agregarCampo(Me, "Fecha del embargo", dtpFecha)
+            borrarDatos()
+            prepararFormulario(Me, titulo & " - Préstamo " & prestamoID)
+            agregarCampo(Me, etiquetaFecha, dtpFecha)
+        End Sub
+
+        ''' <summary>Quita los datos de este acto (de PTent o del formulario).</summary>
+        Protected MustOverride Sub borrarDatos()
+
+        Private Sub cmdCancelar_Click(sender As Object, e As EventArgs) Handles cmdCancelar.Click
+            borrarDatos()
+        End Sub
+
+    End Class
+
+    ''' <summary>Los datos del embargo ejecutivo de un préstamo; los deja en PTent.oEmbargoSet.</summary>
+    Public Class frmEmbargo
+        Inherits frmActo
+
+        Friend WithEvents txtLugar As New TextBox
+        Friend WithEvents txtBienes As New TextBox With {.Multiline = True, .ScrollBars = ScrollBars.Vertical}
+        Friend WithEvents nudCosto As NumericUpDown = campoDeMonto(Config.curConf.costoEmbargo)
+
+        Public Sub New(curPresTent As GarveLin.frmPresTent, curPrestamoID As String)
+            MyBase.New(curPresTent, curPrestamoID, "Embargo Ejecutivo", "Fecha del embargo")
             agregarCampo(Me, "Lugar del embargo", txtLugar)
             agregarCampo(Me, "Bienes embargados", txtBienes, 70)
             agregarCampo(Me, "Costo del embargo", nudCosto)
             agregarBotones(Me, cmdAceptar, cmdCancelar)
+        End Sub
+
+        Protected Overrides Sub borrarDatos()
+            PTent.oEmbargoSet = Nothing
         End Sub
 
         Private Sub cmdAceptar_Click(sender As Object, e As EventArgs) Handles cmdAceptar.Click
@@ -86,36 +112,26 @@ Namespace Global.ProBase
             DialogResult = DialogResult.OK
         End Sub
 
-        Private Sub cmdCancelar_Click(sender As Object, e As EventArgs) Handles cmdCancelar.Click
-            PTent.oEmbargoSet = Nothing
-        End Sub
-
     End Class
 
     ''' <summary>Los datos de la solicitud de fuerza pública de un préstamo; los deja en PTent.oFuerzaPublicaSet.</summary>
     Public Class frmFuerzaPublica
-        Inherits Form
+        Inherits frmActo
 
-        Private ReadOnly PTent As GarveLin.frmPresTent
-        Private ReadOnly prestamoID As String
-        Friend WithEvents dtpFecha As New DateTimePicker
         Friend WithEvents txtAutoridad As New TextBox
         Friend WithEvents txtLugar As New TextBox
         Friend WithEvents txtMotivo As New TextBox With {.Multiline = True, .ScrollBars = ScrollBars.Vertical}
-        Friend WithEvents cmdAceptar As New Button
-        Friend WithEvents cmdCancelar As New Button
 
         Public Sub New(curPresTent As GarveLin.frmPresTent, curPrestamoID As String)
-            PTent = curPresTent
-            prestamoID = curPrestamoID
-            ' Los datos de un acto anterior no deben servir para este: se llenan de nuevo.
-            PTent.oFuerzaPublicaSet = Nothing
-            prepararFormulario(Me, "Solicitud de Fuerza Pública - Préstamo " & prestamoID)
-            agregarCampo(Me, "Fecha de la solicitud", dtpFecha)
+            MyBase.New(curPresTent, curPrestamoID, "Solicitud de Fuerza Pública", "Fecha de la solicitud")
             agregarCampo(Me, "Autoridad (fiscal)", txtAutoridad)
             agregarCampo(Me, "Lugar de ejecución", txtLugar)
             agregarCampo(Me, "Motivo", txtMotivo, 70)
             agregarBotones(Me, cmdAceptar, cmdCancelar)
+        End Sub
+
+        Protected Overrides Sub borrarDatos()
+            PTent.oFuerzaPublicaSet = Nothing
         End Sub
 
         Private Sub cmdAceptar_Click(sender As Object, e As EventArgs) Handles cmdAceptar.Click
@@ -125,34 +141,24 @@ Namespace Global.ProBase
             DialogResult = DialogResult.OK
         End Sub
 
-        Private Sub cmdCancelar_Click(sender As Object, e As EventArgs) Handles cmdCancelar.Click
-            PTent.oFuerzaPublicaSet = Nothing
-        End Sub
-
     End Class
 
     ''' <summary>Los datos de la fijación de un edicto; los deja en PTent.oEdictoSet.</summary>
     Public Class frmEdicto
-        Inherits Form
+        Inherits frmActo
 
-        Private ReadOnly PTent As GarveLin.frmPresTent
-        Private ReadOnly prestamoID As String
-        Friend WithEvents dtpFecha As New DateTimePicker
         Friend WithEvents txtTribunal As New TextBox
         Friend WithEvents txtLugar As New TextBox
-        Friend WithEvents cmdAceptar As New Button
-        Friend WithEvents cmdCancelar As New Button
 
         Public Sub New(curPresTent As GarveLin.frmPresTent, curPrestamoID As String)
-            PTent = curPresTent
-            prestamoID = curPrestamoID
-            ' Los datos de un acto anterior no deben servir para este: se llenan de nuevo.
-            PTent.oEdictoSet = Nothing
-            prepararFormulario(Me, "Fijación de Edicto - Préstamo " & prestamoID)
-            agregarCampo(Me, "Fecha de fijación", dtpFecha)
+            MyBase.New(curPresTent, curPrestamoID, "Fijación de Edicto", "Fecha de fijación")
             agregarCampo(Me, "Tribunal", txtTribunal)
             agregarCampo(Me, "Lugar de fijación", txtLugar)
             agregarBotones(Me, cmdAceptar, cmdCancelar)
+        End Sub
+
+        Protected Overrides Sub borrarDatos()
+            PTent.oEdictoSet = Nothing
         End Sub
 
         Private Sub cmdAceptar_Click(sender As Object, e As EventArgs) Handles cmdAceptar.Click
@@ -162,39 +168,29 @@ Namespace Global.ProBase
             DialogResult = DialogResult.OK
         End Sub
 
-        Private Sub cmdCancelar_Click(sender As Object, e As EventArgs) Handles cmdCancelar.Click
-            PTent.oEdictoSet = Nothing
-        End Sub
-
     End Class
 
     ''' <summary>Los datos de la venta por subasta de los bienes de un préstamo; los deja en PTent.oSubastaSet.</summary>
     Public Class frmSubasta
-        Inherits Form
+        Inherits frmActo
 
-        Private ReadOnly PTent As GarveLin.frmPresTent
-        Private ReadOnly prestamoID As String
-        Friend WithEvents dtpFecha As New DateTimePicker
         Friend WithEvents dtpHora As New DateTimePicker With {.Format = DateTimePickerFormat.Time, .ShowUpDown = True}
         Friend WithEvents txtLugar As New TextBox
         Friend WithEvents txtBienes As New TextBox With {.Multiline = True, .ScrollBars = ScrollBars.Vertical}
         Friend WithEvents nudPrecioBase As NumericUpDown = campoDeMonto(0D)
-        Friend WithEvents cmdAceptar As New Button
-        Friend WithEvents cmdCancelar As New Button
 
         Public Sub New(curPresTent As GarveLin.frmPresTent, curPrestamoID As String)
-            PTent = curPresTent
-            prestamoID = curPrestamoID
-            ' Los datos de un acto anterior no deben servir para este: se llenan de nuevo.
-            PTent.oSubastaSet = Nothing
-            prepararFormulario(Me, "Venta por Subasta - Préstamo " & prestamoID)
+            MyBase.New(curPresTent, curPrestamoID, "Venta por Subasta", "Fecha de la subasta")
             dtpHora.Value = Today.AddHours(10)
-            agregarCampo(Me, "Fecha de la subasta", dtpFecha)
             agregarCampo(Me, "Hora", dtpHora)
             agregarCampo(Me, "Lugar", txtLugar)
             agregarCampo(Me, "Bienes a subastar", txtBienes, 70)
             agregarCampo(Me, "Precio base", nudPrecioBase)
             agregarBotones(Me, cmdAceptar, cmdCancelar)
+        End Sub
+
+        Protected Overrides Sub borrarDatos()
+            PTent.oSubastaSet = Nothing
         End Sub
 
         Private Sub cmdAceptar_Click(sender As Object, e As EventArgs) Handles cmdAceptar.Click
@@ -204,35 +200,29 @@ Namespace Global.ProBase
             DialogResult = DialogResult.OK
         End Sub
 
-        Private Sub cmdCancelar_Click(sender As Object, e As EventArgs) Handles cmdCancelar.Click
-            PTent.oSubastaSet = Nothing
-        End Sub
-
     End Class
 
     ''' <summary>Los bienes que el deudor entrega en pago del préstamo; quedan en oDacionEnPago.</summary>
     Public Class frmDacion
-        Inherits Form
+        Inherits frmActo
 
         ''' <summary>Los datos de la dación; Nothing si se canceló.</summary>
         Public oDacionEnPago As dacionEnPagoSet
 
-        Private ReadOnly PTent As GarveLin.frmPresTent
         Private ReadOnly curPrestamoRow As CoreDB.prestamosDS.spPrestamosRow
-        Friend WithEvents dtpFecha As New DateTimePicker
         Friend WithEvents txtBienes As New TextBox With {.Multiline = True, .ScrollBars = ScrollBars.Vertical}
         Friend WithEvents nudValor As NumericUpDown = campoDeMonto(0D)
-        Friend WithEvents cmdAceptar As New Button
-        Friend WithEvents cmdCancelar As New Button
 
         Public Sub New(curPresTent As GarveLin.frmPresTent, prestamoRow As CoreDB.prestamosDS.spPrestamosRow)
-            PTent = curPresTent
+            MyBase.New(curPresTent, prestamoRow.PrestamoID, "Dación en Pago", "Fecha de la dación")
             curPrestamoRow = prestamoRow
-            prepararFormulario(Me, "Dación en Pago - Préstamo " & prestamoRow.PrestamoID)
-            agregarCampo(Me, "Fecha de la dación", dtpFecha)
             agregarCampo(Me, "Bienes entregados", txtBienes, 70)
             agregarCampo(Me, "Valor de los bienes", nudValor)
             agregarBotones(Me, cmdAceptar, cmdCancelar)
+        End Sub
+
+        Protected Overrides Sub borrarDatos()
+            oDacionEnPago = Nothing
         End Sub
 
         Private Sub cmdAceptar_Click(sender As Object, e As EventArgs) Handles cmdAceptar.Click
@@ -245,10 +235,6 @@ Namespace Global.ProBase
             oDacionEnPago = New dacionEnPagoSet With {.prestamoID = curPrestamoRow.PrestamoID, .fechaDeDacion = dtpFecha.Value.Date,
                                                      .bienesEntregados = txtBienes.Text.Trim, .valorDeLosBienes = nudValor.Value}
             DialogResult = DialogResult.OK
-        End Sub
-
-        Private Sub cmdCancelar_Click(sender As Object, e As EventArgs) Handles cmdCancelar.Click
-            oDacionEnPago = Nothing
         End Sub
 
     End Class

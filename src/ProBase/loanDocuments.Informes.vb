@@ -33,17 +33,7 @@ Namespace Global.ProBase
         ''' <summary>Los cargos sin saldar vencidos hasta hoy de los préstamos de una cartera (grupo o ruta).</summary>
         Public Function InformeDeCobros(prestamosTable As prestamosDS.spPrestamosDataTable, tipoDeInforme As tipoDeInformes, titulo As String) As String
             Try
-                Dim prestamos() As String = prestamosTable.Select(Function(fila) fila.PrestamoID).ToArray()
-                Dim filtros As New List(Of String)
-                If tipoDeInforme = tipoDeInformes.porGrupo Then
-                    filtros.Add("Cartera: " & titulo)
-                Else
-                    filtros.Add(titulo)
-                End If
-                filtros.Add("Préstamos en la cartera: " & prestamos.Length)
-                filtros.Add("Vencidos hasta: " & curConf.shortFecha(currentDate))
-                Return informeDePendientes("Informe_De_Cobros_Cartera", "Informe de cobros en cartera", filtros,
-                                           spCobrosInformesTA.spCargosPendientesPrestamos(currentDate.AddDays(1), prestamos))
+                Return informeDeCobrosEnCartera("Informe_De_Cobros_Cartera", "Informe de cobros en cartera", prestamosTable, tipoDeInforme, titulo, currentDate)
             Catch ex As Exception
                 debugg.debugLog(ex, curConf.displayMessages, "InformeDeCobros")
                 Return ""
@@ -67,6 +57,16 @@ Namespace Global.ProBase
             filtros.Add("Vencidos hasta: " & curConf.shortFecha(hasta))
             filtros.Add("Empleado: " & nombre & If(empleadoFiltro = 0, " (gerente: préstamos de todos los empleados)", " (sus préstamos)"))
             Return informeDePendientes(archivo, titulo, filtros, spCobrosInformesTA.spCargosPendientesEmpleado(hasta.Date.AddDays(1), empleadoFiltro))
+        End Function
+
+        ''' <summary>Los cargos sin saldar que vencen hasta la fecha de los préstamos de una cartera (con tipoDeInforme porGrupo, un grupo; si no, una ruta).</summary>
+        Private Function informeDeCobrosEnCartera(archivo As String, titulo As String, prestamosTable As prestamosDS.spPrestamosDataTable,
+                                                  tipoDeInforme As tipoDeInformes, cartera As String, fecha As Date) As String
+            Dim prestamos() As String = prestamosTable.Select(Function(fila) fila.PrestamoID).ToArray()
+            Dim filtros As New List(Of String) From {If(tipoDeInforme = tipoDeInformes.porGrupo, "Cartera: " & cartera, cartera),
+                                                     "Préstamos en la cartera: " & prestamos.Length,
+                                                     "Vencidos hasta: " & curConf.shortFecha(fecha)}
+            Return informeDePendientes(archivo, titulo, filtros, spCobrosInformesTA.spCargosPendientesPrestamos(fecha.Date.AddDays(1), prestamos))
         End Function
 
         ''' <summary>Una fila por cargo con algo pendiente (monto menos descuento menos lo abonado).</summary>
@@ -101,70 +101,38 @@ Namespace Global.ProBase
 
         ''' <summary>Desglose de cobros por recibos de todas las sucursales (un no gerente, sólo lo que cobró él).</summary>
         Public Function DesgloseDeCobros(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
-            Try
-                Return desgloseDeCobrosAgrupados("Desglose_De_Cobros", "Desglose de cobros por recibos", desde, hasta,
-                                                 empleadoEnAlcance(cargo, empleadoID), 0, Nothing, agrupacionDeCobros.porRecibo)
-            Catch ex As Exception
-                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCobros")
-                Return ""
-            End Try
+            Return desgloseDeCobrosDelAmbito("DesgloseDeCobros", "Desglose_De_Cobros", "Desglose de cobros por recibos", agrupacionDeCobros.porRecibo,
+                                             desde, hasta, reportesDeCobros.cobrables, Nothing, Nothing, cargo, empleadoID)
         End Function
 
         ''' <summary>Desglose de cobros por recibos de una sucursal (código numérico, como "007").</summary>
         Public Function DesgloseDeCobros(desde As Date, hasta As Date, sucursal As String, cargo As Integer, empleadoID As Integer) As String
-            Try
-                Return desgloseDeCobrosAgrupados("Desglose_De_Cobros_Sucursal", "Desglose de cobros por recibos de la sucursal", desde, hasta,
-                                                 empleadoEnAlcance(cargo, empleadoID), oficinaDeCodigo(sucursal), Nothing, agrupacionDeCobros.porRecibo)
-            Catch ex As Exception
-                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCobros")
-                Return ""
-            End Try
+            Return desgloseDeCobrosDeSucursal("DesgloseDeCobros", "Desglose_De_Cobros_Sucursal", "Desglose de cobros por recibos de la sucursal",
+                                              agrupacionDeCobros.porRecibo, desde, hasta, sucursal, cargo, empleadoID)
         End Function
 
         ''' <summary>Desglose de cobros por recibos de lo que cobró un empleado.</summary>
         Public Function DesgloseDeCobrosporEmpleado(desde As Date, hasta As Date, nombre As String, cargo As Integer, empleadoID As Integer) As String
-            Try
-                If Not puedeVerEmpleado(cargo, empleadoID) Then Return ""
-                Return desgloseDeCobrosAgrupados("Desglose_De_Cobros_Empleado", "Desglose de cobros por recibos del empleado", desde, hasta,
-                                                 empleadoID, 0, nombre, agrupacionDeCobros.porRecibo)
-            Catch ex As Exception
-                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCobrosporEmpleado")
-                Return ""
-            End Try
+            Return desgloseDeCobrosDelAmbito("DesgloseDeCobrosporEmpleado", "Desglose_De_Cobros_Empleado", "Desglose de cobros por recibos del empleado",
+                                             agrupacionDeCobros.porRecibo, desde, hasta, reportesDeCobros.individual, Nothing, nombre, cargo, empleadoID)
         End Function
 
         ''' <summary>Desglose de cobros por préstamos de todas las sucursales (un no gerente, sólo lo que cobró él).</summary>
         Public Function DesgloseDeCobrosenPrestamos(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
-            Try
-                Return desgloseDeCobrosAgrupados("Desglose_De_Cobros_En_Prestamos", "Desglose de cobros por préstamos", desde, hasta,
-                                                 empleadoEnAlcance(cargo, empleadoID), 0, Nothing, agrupacionDeCobros.porPrestamo)
-            Catch ex As Exception
-                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCobrosenPrestamos")
-                Return ""
-            End Try
+            Return desgloseDeCobrosDelAmbito("DesgloseDeCobrosenPrestamos", "Desglose_De_Cobros_En_Prestamos", "Desglose de cobros por préstamos",
+                                             agrupacionDeCobros.porPrestamo, desde, hasta, reportesDeCobros.cobrables, Nothing, Nothing, cargo, empleadoID)
         End Function
 
         ''' <summary>Desglose de cobros por préstamos de una sucursal.</summary>
         Public Function DesgloseDeCobrosPorPrestamos(desde As Date, hasta As Date, sucursal As String, cargo As Integer, empleadoID As Integer) As String
-            Try
-                Return desgloseDeCobrosAgrupados("Desglose_De_Cobros_Por_Prestamos_Sucursal", "Desglose de cobros por préstamos de la sucursal", desde, hasta,
-                                                 empleadoEnAlcance(cargo, empleadoID), oficinaDeCodigo(sucursal), Nothing, agrupacionDeCobros.porPrestamo)
-            Catch ex As Exception
-                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCobrosPorPrestamos")
-                Return ""
-            End Try
+            Return desgloseDeCobrosDeSucursal("DesgloseDeCobrosPorPrestamos", "Desglose_De_Cobros_Por_Prestamos_Sucursal", "Desglose de cobros por préstamos de la sucursal",
+                                              agrupacionDeCobros.porPrestamo, desde, hasta, sucursal, cargo, empleadoID)
         End Function
 
         ''' <summary>Desglose de cobros por préstamos de lo que cobró un empleado.</summary>
         Public Function DesgloseDeCobrosporEmpleadoPorPrestamos(desde As Date, hasta As Date, nombre As String, cargo As Integer, empleadoID As Integer) As String
-            Try
-                If Not puedeVerEmpleado(cargo, empleadoID) Then Return ""
-                Return desgloseDeCobrosAgrupados("Desglose_De_Cobros_Empleado_Por_Prestamos", "Desglose de cobros por préstamos del empleado", desde, hasta,
-                                                 empleadoID, 0, nombre, agrupacionDeCobros.porPrestamo)
-            Catch ex As Exception
-                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCobrosporEmpleadoPorPrestamos")
-                Return ""
-            End Try
+            Return desgloseDeCobrosDelAmbito("DesgloseDeCobrosporEmpleadoPorPrestamos", "Desglose_De_Cobros_Empleado_Por_Prestamos", "Desglose de cobros por préstamos del empleado",
+                                             agrupacionDeCobros.porPrestamo, desde, hasta, reportesDeCobros.individual, Nothing, nombre, cargo, empleadoID)
         End Function
 
         ''' <summary>
@@ -173,13 +141,38 @@ Namespace Global.ProBase
         ''' </summary>
         Public Function reporteDesgloseIngresosAlCorte(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer,
                                                        tipoDeReporte As reportesDeCobros, tipoDeCuenta As TipoDeCuenta) As String
+            Return desgloseDeCobrosDelAmbito("reporteDesgloseIngresosAlCorte", "Desglose_De_Ingresos_Al_Corte", "Desglose de ingresos al corte",
+                                             agrupacionDeCobros.porDia, desde, hasta, tipoDeReporte, Nothing, Nothing, cargo, empleadoID)
+        End Function
+
+        ''' <summary>
+        ''' Un desglose de cobros de la empresa, de una sucursal o de un empleado según el ámbito
+        ''' (véase ambitoDelInforme). Si falla, anota el error con el nombre del informe y devuelve "".
+        ''' </summary>
+        Private Function desgloseDeCobrosDelAmbito(informe As String, archivo As String, titulo As String, agrupacion As agrupacionDeCobros,
+                                                   desde As Date, hasta As Date, tipoDeReporte As reportesDeCobros, sucursal As String, nombre As String,
+                                                   cargo As Integer, empleadoID As Integer, Optional anulados As Boolean = False) As String
             Try
                 Dim oficinaID As Integer = 0, empleadoFiltro As Integer = 0
-                If Not ambitoDelInforme(tipoDeReporte, cargo, empleadoID, Nothing, oficinaID, empleadoFiltro) Then Return ""
-                Return desgloseDeCobrosAgrupados("Desglose_De_Ingresos_Al_Corte", "Desglose de ingresos al corte", desde, hasta,
-                                                 empleadoFiltro, oficinaID, Nothing, agrupacionDeCobros.porDia)
+                If Not ambitoDelInforme(tipoDeReporte, cargo, empleadoID, sucursal, oficinaID, empleadoFiltro) Then Return ""
+                Return desgloseDeCobrosAgrupados(archivo, titulo, desde, hasta, empleadoFiltro, oficinaID, nombre, agrupacion, anulados)
             Catch ex As Exception
-                debugg.debugLog(ex, curConf.displayMessages, "reporteDesgloseIngresosAlCorte")
+                debugg.debugLog(ex, curConf.displayMessages, informe)
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' Un desglose de cobros de la sucursal del código dado (un no gerente, sólo lo que cobró
+        ''' él). Si falla, anota el error con el nombre del informe y devuelve "".
+        ''' </summary>
+        Private Function desgloseDeCobrosDeSucursal(informe As String, archivo As String, titulo As String, agrupacion As agrupacionDeCobros,
+                                                    desde As Date, hasta As Date, sucursal As String, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return desgloseDeCobrosAgrupados(archivo, titulo, desde, hasta, empleadoEnAlcance(cargo, empleadoID), oficinaDeCodigo(sucursal),
+                                                 Nothing, agrupacion)
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, informe)
                 Return ""
             End Try
         End Function
@@ -224,8 +217,8 @@ Namespace Global.ProBase
                                                    oficinaID As Integer, nombreEmpleado As String, agrupacion As agrupacionDeCobros,
                                                    Optional anulados As Boolean = False) As String
             Dim datos As DataTable = spCobrosInformesTA.spCobrosDetalle(desde.Date, hasta.Date.AddDays(1), empleadoFiltro, oficinaID, anulados)
-            Dim filtros As New List(Of String) From {"Desde: " & curConf.shortFecha(desde) & "   Hasta: " & curConf.shortFecha(hasta),
-                                                     If(oficinaID = 0, "Todas las sucursales", "Sucursal: " & oficinaID),
+            Dim filtros As New List(Of String) From {lineaDePeriodo(desde, hasta),
+                                                     lineaDeSucursal(oficinaID),
                                                      lineaDeEmpleado(empleadoFiltro, nombreEmpleado)}
             If anulados Then filtros.Add("Sólo los abonos anulados (reversados)")
             Dim montos() As String = {"Capital", "Interés", "Moras", "Gastos", "Impuestos", "Seguros", "Otros", "Total"}
@@ -334,44 +327,52 @@ Namespace Global.ProBase
 
         ''' <summary>Los préstamos hechos en el período en la sucursal dada (un no gerente, sólo los suyos).</summary>
         Public Function DesgloseDePrestamosGestionados(desde As Date, hasta As Date, oficinaID As Integer, cargo As Integer, empleadoID As Integer) As String
-            Try
-                Return desgloseDePrestamos("Desglose_De_Prestamos_Gestionados", "Desglose de préstamos gestionados", False, desde, hasta,
-                                           oficinaID, empleadoEnAlcance(cargo, empleadoID))
-            Catch ex As Exception
-                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDePrestamosGestionados")
-                Return ""
-            End Try
+            Return desgloseDePrestamosEnAlcance("DesgloseDePrestamosGestionados", "Desglose_De_Prestamos_Gestionados", "Desglose de préstamos gestionados",
+                                                False, desde, hasta, oficinaID, cargo, empleadoID)
         End Function
 
         ''' <summary>Los préstamos saldados en el período en la sucursal dada (un no gerente, sólo los suyos).</summary>
         Public Function DesgloseDePrestamosSaldados(desde As Date, hasta As Date, oficinaID As Integer, cargo As Integer, empleadoID As Integer) As String
-            Try
-                Return desgloseDePrestamos("Desglose_De_Prestamos_Saldados", "Desglose de préstamos saldados", True, desde, hasta,
-                                           oficinaID, empleadoEnAlcance(cargo, empleadoID))
-            Catch ex As Exception
-                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDePrestamosSaldados")
-                Return ""
-            End Try
+            Return desgloseDePrestamosEnAlcance("DesgloseDePrestamosSaldados", "Desglose_De_Prestamos_Saldados", "Desglose de préstamos saldados",
+                                                True, desde, hasta, oficinaID, cargo, empleadoID)
         End Function
 
         ''' <summary>Los préstamos hechos en el período en la sucursal del código dado.</summary>
         Public Function DesgloseDePrestamosSucursal(desde As Date, hasta As Date, sucursal As String, cargo As Integer, empleadoID As Integer) As String
-            Try
-                Return desgloseDePrestamos("Desglose_De_Prestamos_Sucursal", "Desglose de préstamos gestionados de la sucursal", False, desde, hasta,
-                                           oficinaDeCodigo(sucursal), empleadoEnAlcance(cargo, empleadoID))
-            Catch ex As Exception
-                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDePrestamosSucursal")
-                Return ""
-            End Try
+            Return desgloseDePrestamosDeSucursal("DesgloseDePrestamosSucursal", "Desglose_De_Prestamos_Sucursal", "Desglose de préstamos gestionados de la sucursal",
+                                                 False, desde, hasta, sucursal, cargo, empleadoID)
         End Function
 
         ''' <summary>Los préstamos saldados en el período en la sucursal del código dado.</summary>
         Public Function DesgloseDePrestamosSaldadosSucursal(desde As Date, hasta As Date, sucursal As String, cargo As Integer, empleadoID As Integer) As String
+            Return desgloseDePrestamosDeSucursal("DesgloseDePrestamosSaldadosSucursal", "Desglose_De_Prestamos_Saldados_Sucursal", "Desglose de préstamos saldados de la sucursal",
+                                                 True, desde, hasta, sucursal, cargo, empleadoID)
+        End Function
+
+        ''' <summary>
+        ''' Un desglose de préstamos de la sucursal dada (0, todas; un no gerente, sólo los suyos).
+        ''' Si falla, anota el error con el nombre del informe y devuelve "".
+        ''' </summary>
+        Private Function desgloseDePrestamosEnAlcance(informe As String, archivo As String, titulo As String, saldados As Boolean, desde As Date, hasta As Date,
+                                                      oficinaID As Integer, cargo As Integer, empleadoID As Integer, Optional soloActivos As Boolean = False) As String
             Try
-                Return desgloseDePrestamos("Desglose_De_Prestamos_Saldados_Sucursal", "Desglose de préstamos saldados de la sucursal", True, desde, hasta,
-                                           oficinaDeCodigo(sucursal), empleadoEnAlcance(cargo, empleadoID))
+                Return desgloseDePrestamos(archivo, titulo, saldados, desde, hasta, oficinaID, empleadoEnAlcance(cargo, empleadoID), soloActivos)
             Catch ex As Exception
-                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDePrestamosSaldadosSucursal")
+                debugg.debugLog(ex, curConf.displayMessages, informe)
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' Un desglose de préstamos de la sucursal del código dado (un no gerente, sólo los suyos).
+        ''' Si falla, anota el error con el nombre del informe y devuelve "".
+        ''' </summary>
+        Private Function desgloseDePrestamosDeSucursal(informe As String, archivo As String, titulo As String, saldados As Boolean, desde As Date, hasta As Date,
+                                                       sucursal As String, cargo As Integer, empleadoID As Integer) As String
+            Try
+                Return desgloseDePrestamos(archivo, titulo, saldados, desde, hasta, oficinaDeCodigo(sucursal), empleadoEnAlcance(cargo, empleadoID))
+            Catch ex As Exception
+                debugg.debugLog(ex, curConf.displayMessages, informe)
                 Return ""
             End Try
         End Function
@@ -386,9 +387,8 @@ Namespace Global.ProBase
             Else
                 datos = spPrestamosInformesTA.spPrestamosGestionados(corte, desde.Date, hasta.Date.AddDays(1), oficinaID, empleadoFiltro)
             End If
-            Dim filtros As New List(Of String) From {If(saldados, "Saldados desde: ", "Hechos desde: ") & curConf.shortFecha(desde) &
-                                                     "   Hasta: " & curConf.shortFecha(hasta),
-                                                     If(oficinaID = 0, "Todas las sucursales", "Sucursal: " & oficinaID),
+            Dim filtros As New List(Of String) From {lineaDePeriodo(desde, hasta, If(saldados, "Saldados desde: ", "Hechos desde: ")),
+                                                     lineaDeSucursal(oficinaID),
                                                      lineaDeEmpleado(empleadoFiltro, nombreEmpleado, "Encargado: "),
                                                      "Balance y vencido a hoy, " & curConf.shortFecha(currentDate)}
             If soloActivos Then filtros.Add("Sólo los préstamos activos")
@@ -421,7 +421,7 @@ Namespace Global.ProBase
                 If Not ambitoDelInforme(tipoDeReporte, cargo, empleadoID, sucursal, oficinaID, empleadoFiltro) Then Return ""
                 Dim datos As DataTable = spPrestamosInformesTA.spPrestamosAlCorte(hasta.Date.AddDays(1), desde.Date, oficinaID, empleadoFiltro)
                 Dim filtros As New List(Of String) From {"Período: " & curConf.shortFecha(desde) & " al " & curConf.shortFecha(hasta) & " (corte)",
-                                                         If(oficinaID = 0, "Todas las sucursales", "Sucursal: " & oficinaID),
+                                                         lineaDeSucursal(oficinaID),
                                                          lineaDeEmpleado(empleadoFiltro, nombre, "Encargado: ")}
                 Dim filas As New List(Of Object())
                 Dim tMonto As Decimal = 0, tCargos As Decimal = 0, tPeriodo As Decimal = 0, tCobrado As Decimal = 0, tVencido As Decimal = 0
@@ -527,8 +527,7 @@ Namespace Global.ProBase
                 Dim tCantidad As Integer = 0, tDepositos As Decimal = 0, tRetiros As Decimal = 0
                 For Each grupo In datos.Rows.Cast(Of DataRow).GroupBy(Function(fila) New With {Key .Tipo = CInt(fila("TipoDeCuenta")), Key .Concepto = CStr(fila("Concepto")), Key .Forma = CStr(fila("Forma"))}) _
                                                               .OrderBy(Function(g) g.Key.Tipo).ThenBy(Function(g) g.Key.Concepto).ThenBy(Function(g) g.Key.Forma)
-                    Dim depositos As Decimal = grupo.Where(Function(fila) Not CBool(fila("EsRetiro"))).Sum(Function(fila) CDec(fila("Monto")))
-                    Dim retiros As Decimal = grupo.Where(Function(fila) CBool(fila("EsRetiro"))).Sum(Function(fila) CDec(fila("Monto")))
+                    Dim depositos As Decimal = sumaDeMontos(grupo, False), retiros As Decimal = sumaDeMontos(grupo, True)
                     filas.Add(New Object() {nombreDeTipoDeCuenta(grupo.Key.Tipo), grupo.Key.Concepto, grupo.Key.Forma, grupo.Count(), depositos, retiros, depositos - retiros})
                     tCantidad += grupo.Count() : tDepositos += depositos : tRetiros += retiros
                 Next
@@ -554,8 +553,7 @@ Namespace Global.ProBase
                 For Each grupo In datos.Rows.Cast(Of DataRow).GroupBy(Function(fila) CStr(fila("CuentaID"))).OrderBy(Function(g) g.Key)
                     Dim ultima As DataRow = grupo.OrderBy(Function(fila) CDate(fila("FechaIniciada"))).ThenBy(Function(fila) CInt(fila("Numero"))) _
                                                  .ThenBy(Function(fila) CLng(fila("TransaccionID"))).Last()
-                    Dim depositos As Decimal = grupo.Where(Function(fila) Not CBool(fila("EsRetiro"))).Sum(Function(fila) CDec(fila("Monto")))
-                    Dim retiros As Decimal = grupo.Where(Function(fila) CBool(fila("EsRetiro"))).Sum(Function(fila) CDec(fila("Monto")))
+                    Dim depositos As Decimal = sumaDeMontos(grupo, False), retiros As Decimal = sumaDeMontos(grupo, True)
                     Dim balance As Decimal = CDec(ultima("Balance"))
                     filas.Add(New Object() {grupo.Key, ultima("Cliente"), nombreDeTipoDeCuenta(CInt(ultima("TipoDeCuenta"))), ultima("SucursalID"),
                                             grupo.Count(), depositos, retiros, balance})
@@ -578,12 +576,17 @@ Namespace Global.ProBase
             Dim oficinaID As Integer = 0, empleadoFiltro As Integer = 0
             If Not ambitoDelInforme(tipoDeReporte, cargo, empleadoID, sucursal, oficinaID, empleadoFiltro) Then Return False
             datos = spCuentasInformesTA.spTransaccionesInforme(desde.Date, hasta.Date.AddDays(1), CShort(estado), CInt(tipoDeCuenta), oficinaID, empleadoFiltro)
-            filtros = New List(Of String) From {"Desde: " & curConf.shortFecha(desde) & "   Hasta: " & curConf.shortFecha(hasta),
+            filtros = New List(Of String) From {lineaDePeriodo(desde, hasta),
                                                 "Tipo de cuenta: " & nombreDeTipoDeCuenta(CInt(tipoDeCuenta)),
-                                                If(oficinaID = 0, "Todas las sucursales", "Sucursal: " & oficinaID),
+                                                lineaDeSucursal(oficinaID),
                                                 lineaDeEmpleado(empleadoFiltro, nombre),
                                                 "Transacciones " & If(estado = TransaccionesEstado.Vigente, "vigentes", "anuladas")}
             Return True
+        End Function
+
+        ''' <summary>La suma de los montos de los retiros (con retiros) o de los depósitos de las transacciones.</summary>
+        Private Function sumaDeMontos(transacciones As IEnumerable(Of DataRow), retiros As Boolean) As Decimal
+            Return transacciones.Where(Function(fila) CBool(fila("EsRetiro")) = retiros).Sum(Function(fila) CDec(fila("Monto")))
         End Function
 
 #End Region
@@ -605,12 +608,8 @@ Namespace Global.ProBase
         ''' <summary>Cobrable en cartera: los cargos sin saldar de los préstamos de una cartera que vencen hasta la fecha.</summary>
         Public Function InformeDeCobrosHasta(prestamosTable As prestamosDS.spPrestamosDataTable, tipoDeInforme As tipoDeInformes, titulo As String, fecha As Date) As String
             Try
-                Dim prestamos() As String = prestamosTable.Select(Function(fila) fila.PrestamoID).ToArray()
-                Dim filtros As New List(Of String) From {If(tipoDeInforme = tipoDeInformes.porGrupo, "Cartera: " & titulo, titulo),
-                                                         "Préstamos en la cartera: " & prestamos.Length,
-                                                         "Vencidos hasta: " & curConf.shortFecha(fecha)}
-                Return informeDePendientes("Informe_De_Cobros_Hasta_Cartera", "Cobrable en cartera hasta el " & curConf.shortFecha(fecha), filtros,
-                                           spCobrosInformesTA.spCargosPendientesPrestamos(fecha.Date.AddDays(1), prestamos))
+                Return informeDeCobrosEnCartera("Informe_De_Cobros_Hasta_Cartera", "Cobrable en cartera hasta el " & curConf.shortFecha(fecha),
+                                                prestamosTable, tipoDeInforme, titulo, fecha)
             Catch ex As Exception
                 debugg.debugLog(ex, curConf.displayMessages, "InformeDeCobrosHasta")
                 Return ""
@@ -642,8 +641,8 @@ Namespace Global.ProBase
                 Dim oficinaID As Integer = 0
                 If sucursal IsNot Nothing AndAlso sucursal.Trim <> "" AndAlso Val(sucursal) <> 0 Then oficinaID = oficinaDeCodigo(sucursal)
                 Dim empleadoFiltro As Integer = empleadoEnAlcance(cargo, empleadoID)
-                Dim filtros As New List(Of String) From {"Vencen desde: " & curConf.shortFecha(desde) & "   Hasta: " & curConf.shortFecha(hasta),
-                                                         If(oficinaID = 0, "Todas las sucursales", "Sucursal: " & oficinaID),
+                Dim filtros As New List(Of String) From {lineaDePeriodo(desde, hasta, "Vencen desde: "),
+                                                         lineaDeSucursal(oficinaID),
                                                          "Empleado: " & nombre & If(empleadoFiltro = 0, " (gerente: préstamos de todos los empleados)", " (sus préstamos)")}
                 Dim datos As DataTable = filasDe(spCobrosInformesTA.spCargosPendientesOficina(hasta.Date.AddDays(1), empleadoFiltro, oficinaID),
                                                  Function(fila) CDate(fila("Fecha")) >= desde.Date)
@@ -658,7 +657,7 @@ Namespace Global.ProBase
         Public Function InformeDeCobrosPotenciales(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
             Try
                 Dim empleadoFiltro As Integer = empleadoEnAlcance(cargo, empleadoID)
-                Dim filtros As New List(Of String) From {"Vencen desde: " & curConf.shortFecha(desde) & "   Hasta: " & curConf.shortFecha(hasta),
+                Dim filtros As New List(Of String) From {lineaDePeriodo(desde, hasta, "Vencen desde: "),
                                                          lineaDeEmpleado(empleadoFiltro, Nothing)}
                 Dim datos As DataTable = filasDe(spCobrosInformesTA.spCargosPendientesEmpleado(hasta.Date.AddDays(1), empleadoFiltro),
                                                  Function(fila) CDate(fila("Fecha")) >= desde.Date)
@@ -750,7 +749,7 @@ Namespace Global.ProBase
                     tPendiente += pendiente : tCapital += capital : tIngreso += pendiente - capital
                 Next
                 Return guardarInforme("Ingresos_Cobrables", "Ingresos cobrables",
-                                      {"Vencen desde: " & curConf.shortFecha(desde) & "   Hasta: " & curConf.shortFecha(hasta), lineaDeEmpleado(empleadoFiltro, Nothing)},
+                                      {lineaDePeriodo(desde, hasta, "Vencen desde: "), lineaDeEmpleado(empleadoFiltro, Nothing)},
                                       {"Cliente", "Préstamo", "Cuota", "Cargo", "Vence", "Pendiente", "Capital", "Ingreso"},
                                       filas, {"Totales", Nothing, Nothing, Nothing, Nothing, tPendiente, tCapital, tIngreso},
                                       {"Cargos: " & filas.Count, "Ingresos cobrables: " & FormatNumber(tIngreso, curConf.decimalPlaces)})
@@ -766,49 +765,27 @@ Namespace Global.ProBase
 
         ''' <summary>Lo cobrado en el período sumado por cobrador (un no gerente, sólo lo suyo).</summary>
         Public Function DesgloseDeCobrosPorEmpleados(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
-            Try
-                Return desgloseDeCobrosAgrupados("Cobrados_Por_Empleado", "Cobrados por empleado", desde, hasta,
-                                                 empleadoEnAlcance(cargo, empleadoID), 0, Nothing, agrupacionDeCobros.porEmpleado)
-            Catch ex As Exception
-                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCobrosPorEmpleados")
-                Return ""
-            End Try
+            Return desgloseDeCobrosDelAmbito("DesgloseDeCobrosPorEmpleados", "Cobrados_Por_Empleado", "Cobrados por empleado",
+                                             agrupacionDeCobros.porEmpleado, desde, hasta, reportesDeCobros.cobrables, Nothing, Nothing, cargo, empleadoID)
         End Function
 
         ''' <summary>Los abonos anulados (reversados) del período, por recibo (un no gerente, sólo los suyos).</summary>
         Public Function DesgloseDeCobrosAnulados(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
-            Try
-                Return desgloseDeCobrosAgrupados("Desglose_De_Cobros_Anulados", "Desglose de cobros anulados", desde, hasta,
-                                                 empleadoEnAlcance(cargo, empleadoID), 0, Nothing, agrupacionDeCobros.porRecibo, True)
-            Catch ex As Exception
-                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCobrosAnulados")
-                Return ""
-            End Try
+            Return desgloseDeCobrosDelAmbito("DesgloseDeCobrosAnulados", "Desglose_De_Cobros_Anulados", "Desglose de cobros anulados",
+                                             agrupacionDeCobros.porRecibo, desde, hasta, reportesDeCobros.cobrables, Nothing, Nothing, cargo, empleadoID, True)
         End Function
 
         ''' <summary>Lo cobrado en el período sumado por la moneda del préstamo: de la empresa, de una sucursal o de un empleado.</summary>
         Public Function DesgloseDeCobrosPorMoneda(desde As Date, hasta As Date, tipoDeReporte As reportesDeCobros, sucursal As String, nombre As String,
                                                   cargo As Integer, empleadoID As Integer) As String
-            Try
-                Dim oficinaID As Integer = 0, empleadoFiltro As Integer = 0
-                If Not ambitoDelInforme(tipoDeReporte, cargo, empleadoID, sucursal, oficinaID, empleadoFiltro) Then Return ""
-                Return desgloseDeCobrosAgrupados("Desglose_Cambio_De_Moneda", "Desglose de cobros por moneda", desde, hasta,
-                                                 empleadoFiltro, oficinaID, nombre, agrupacionDeCobros.porMoneda)
-            Catch ex As Exception
-                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDeCobrosPorMoneda")
-                Return ""
-            End Try
+            Return desgloseDeCobrosDelAmbito("DesgloseDeCobrosPorMoneda", "Desglose_Cambio_De_Moneda", "Desglose de cobros por moneda",
+                                             agrupacionDeCobros.porMoneda, desde, hasta, tipoDeReporte, sucursal, nombre, cargo, empleadoID)
         End Function
 
         ''' <summary>Reporte SAR: lo cobrado en el período por recibo, con los intereses, moras e impuestos cobrados.</summary>
         Public Function ReporteSAR(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
-            Try
-                Return desgloseDeCobrosAgrupados("Reporte_SAR", "Reporte SAR: ingresos e impuestos cobrados", desde, hasta,
-                                                 empleadoEnAlcance(cargo, empleadoID), 0, Nothing, agrupacionDeCobros.porRecibo)
-            Catch ex As Exception
-                debugg.debugLog(ex, curConf.displayMessages, "ReporteSAR")
-                Return ""
-            End Try
+            Return desgloseDeCobrosDelAmbito("ReporteSAR", "Reporte_SAR", "Reporte SAR: ingresos e impuestos cobrados",
+                                             agrupacionDeCobros.porRecibo, desde, hasta, reportesDeCobros.cobrables, Nothing, Nothing, cargo, empleadoID)
         End Function
 
         ''' <summary>
@@ -899,7 +876,7 @@ Namespace Global.ProBase
                     tMonto += monto : tAbonado += abonado : tPendiente += pendiente
                 Next
                 Return guardarInforme("Desglose_De_Costos_Y_Gastos", "Desglose de costos y gastos",
-                                      {"Desde: " & curConf.shortFecha(desde) & "   Hasta: " & curConf.shortFecha(hasta), lineaDeEmpleado(empleadoFiltro, Nothing, "Encargado: ")},
+                                      {lineaDePeriodo(desde, hasta), lineaDeEmpleado(empleadoFiltro, Nothing, "Encargado: ")},
                                       {"Fecha", "Préstamo", "Cliente", "Cargo", "Tipo de costo", "Monto", "Abonado", "Pendiente"},
                                       filas, {"Totales", Nothing, Nothing, Nothing, Nothing, tMonto, tAbonado, tPendiente},
                                       {"Cargos: " & filas.Count, "Total cargado: " & FormatNumber(tMonto, curConf.decimalPlaces)})
@@ -928,7 +905,7 @@ Namespace Global.ProBase
                     tCantidad += mes.Count() : tMonto += monto : tCargos += cargos : tCobrado += cobrado
                 Next
                 Return guardarInforme("Prestamos_Por_Mes", "Préstamos por mes",
-                                      {"Hechos desde: " & curConf.shortFecha(desde) & "   Hasta: " & curConf.shortFecha(hasta), lineaDeEmpleado(empleadoFiltro, Nothing, "Encargado: ")},
+                                      {lineaDePeriodo(desde, hasta, "Hechos desde: "), lineaDeEmpleado(empleadoFiltro, Nothing, "Encargado: ")},
                                       {"Mes", "Préstamos", "Prestado", "Cargos", "Cobrado", "Balance"},
                                       filas, {"Totales", tCantidad, tMonto, tCargos, tCobrado, tCargos - tCobrado},
                                       {"Préstamos: " & tCantidad, "Total prestado: " & FormatNumber(tMonto, curConf.decimalPlaces)})
@@ -940,24 +917,14 @@ Namespace Global.ProBase
 
         ''' <summary>Los préstamos hechos en el período que siguen activos, de todas las sucursales (un no gerente, los suyos).</summary>
         Public Function DesgloseDePrestamosActivos(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
-            Try
-                Return desgloseDePrestamos("Desglose_De_Prestamos_Activos", "Desglose de préstamos gestionados activos", False, desde, hasta,
-                                           0, empleadoEnAlcance(cargo, empleadoID), True)
-            Catch ex As Exception
-                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDePrestamosActivos")
-                Return ""
-            End Try
+            Return desgloseDePrestamosEnAlcance("DesgloseDePrestamosActivos", "Desglose_De_Prestamos_Activos", "Desglose de préstamos gestionados activos",
+                                                False, desde, hasta, 0, cargo, empleadoID, True)
         End Function
 
         ''' <summary>Los préstamos hechos en el período en todas las sucursales, cada uno con la suya (un no gerente, los suyos).</summary>
         Public Function DesgloseDePrestamosPorSucursales(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
-            Try
-                Return desgloseDePrestamos("Desglose_De_Prestamos_Por_Sucursales", "Desglose de préstamos gestionados por sucursales", False, desde, hasta,
-                                           0, empleadoEnAlcance(cargo, empleadoID))
-            Catch ex As Exception
-                debugg.debugLog(ex, curConf.displayMessages, "DesgloseDePrestamosPorSucursales")
-                Return ""
-            End Try
+            Return desgloseDePrestamosEnAlcance("DesgloseDePrestamosPorSucursales", "Desglose_De_Prestamos_Por_Sucursales", "Desglose de préstamos gestionados por sucursales",
+                                                False, desde, hasta, 0, cargo, empleadoID)
         End Function
 
         ''' <summary>Los préstamos hechos (o saldados) en el período que gestiona el encargado dado; sólo un gerente ve los de otro.</summary>
@@ -1005,48 +972,42 @@ Namespace Global.ProBase
             Return spPrestamosInformesTA.spPrestamosAlCorte(hasta.Date.AddDays(1), desde.Date, 0, empleadoEnAlcance(cargo, empleadoID))
         End Function
 
-        ''' <summary>Saldos corrientes (CSV): los préstamos vivos a la fecha con su saldo y lo vencido.</summary>
-        Public Function SaldosCorrientesExcel(hasta As Date, cargo As Integer, empleadoID As Integer) As String
+        ''' <summary>
+        ''' Los préstamos al corte (prestamosAlCorte) con las columnas dadas en un archivo CSV. Si
+        ''' falla, anota el error con el nombre del informe y devuelve "".
+        ''' </summary>
+        Private Function prestamosAlCorteEnCSV(informe As String, archivo As String, titulo As String, desde As Date, hasta As Date,
+                                               cargo As Integer, empleadoID As Integer, columnas() As String) As String
             Try
-                Return tablaEnCSV("Saldos_Corrientes", "Saldos corrientes", Nothing, prestamosAlCorte(hasta, hasta, cargo, empleadoID),
-                                  {"PrestamoID", "Cliente", "Cedula", "EtapaNombre", "MontoPrestamo", "Cargos", "Cobrado", "Saldo", "Vencido"})
+                Return tablaEnCSV(archivo, titulo, Nothing, prestamosAlCorte(desde, hasta, cargo, empleadoID), columnas)
             Catch ex As Exception
-                debugg.debugLog(ex, curConf.displayMessages, "SaldosCorrientesExcel")
+                debugg.debugLog(ex, curConf.displayMessages, informe)
                 Return ""
             End Try
+        End Function
+
+        ''' <summary>Saldos corrientes (CSV): los préstamos vivos a la fecha con su saldo y lo vencido.</summary>
+        Public Function SaldosCorrientesExcel(hasta As Date, cargo As Integer, empleadoID As Integer) As String
+            Return prestamosAlCorteEnCSV("SaldosCorrientesExcel", "Saldos_Corrientes", "Saldos corrientes", hasta, hasta, cargo, empleadoID,
+                                         {"PrestamoID", "Cliente", "Cedula", "EtapaNombre", "MontoPrestamo", "Cargos", "Cobrado", "Saldo", "Vencido"})
         End Function
 
         ''' <summary>Estados al corte (CSV): la etapa, las cuotas vencidas y lo vencido de cada préstamo al corte.</summary>
         Public Function EstadosAlCorteExcel(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
-            Try
-                Return tablaEnCSV("Estados_Al_Corte", "Estados al corte", Nothing, prestamosAlCorte(desde, hasta, cargo, empleadoID),
-                                  {"PrestamoID", "Fecha", "Cliente", "EtapaNombre", "FechaSaldado", "CuotasVencidas", "Vencido", "Saldo"})
-            Catch ex As Exception
-                debugg.debugLog(ex, curConf.displayMessages, "EstadosAlCorteExcel")
-                Return ""
-            End Try
+            Return prestamosAlCorteEnCSV("EstadosAlCorteExcel", "Estados_Al_Corte", "Estados al corte", desde, hasta, cargo, empleadoID,
+                                         {"PrestamoID", "Fecha", "Cliente", "EtapaNombre", "FechaSaldado", "CuotasVencidas", "Vencido", "Saldo"})
         End Function
 
         ''' <summary>Montos al corte (CSV): prestado, cargos, cobrado en el período y hasta el corte, saldo y vencido.</summary>
         Public Function MontosAlCorteExcel(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
-            Try
-                Return tablaEnCSV("Montos_Al_Corte", "Montos al corte", Nothing, prestamosAlCorte(desde, hasta, cargo, empleadoID),
-                                  {"PrestamoID", "Fecha", "Cliente", "MontoPrestamo", "Cargos", "CobradoPeriodo", "Cobrado", "Saldo", "Vencido"})
-            Catch ex As Exception
-                debugg.debugLog(ex, curConf.displayMessages, "MontosAlCorteExcel")
-                Return ""
-            End Try
+            Return prestamosAlCorteEnCSV("MontosAlCorteExcel", "Montos_Al_Corte", "Montos al corte", desde, hasta, cargo, empleadoID,
+                                         {"PrestamoID", "Fecha", "Cliente", "MontoPrestamo", "Cargos", "CobradoPeriodo", "Cobrado", "Saldo", "Vencido"})
         End Function
 
         ''' <summary>Saldos acumulados al corte (CSV): el saldo de cada préstamo y la suma de los saldos hasta él.</summary>
         Public Function SaldosAcumuladosAlCorteExcel(desde As Date, hasta As Date, cargo As Integer, empleadoID As Integer) As String
-            Try
-                Return tablaEnCSV("Saldos_Acumulados_Al_Corte", "Saldos acumulados al corte", Nothing, prestamosAlCorte(desde, hasta, cargo, empleadoID),
-                                  {"PrestamoID", "Fecha", "Cliente", "MontoPrestamo", "Saldo", "SaldoAcumulado"})
-            Catch ex As Exception
-                debugg.debugLog(ex, curConf.displayMessages, "SaldosAcumuladosAlCorteExcel")
-                Return ""
-            End Try
+            Return prestamosAlCorteEnCSV("SaldosAcumuladosAlCorteExcel", "Saldos_Acumulados_Al_Corte", "Saldos acumulados al corte", desde, hasta, cargo, empleadoID,
+                                         {"PrestamoID", "Fecha", "Cliente", "MontoPrestamo", "Saldo", "SaldoAcumulado"})
         End Function
 
         ''' <summary>Recapitulación de contratos (CSV): los préstamos hechos en el período con sus condiciones.</summary>
@@ -1184,7 +1145,7 @@ Namespace Global.ProBase
                 Dim oficinaID As Integer = 0
                 If sucursal IsNot Nothing AndAlso sucursal.Trim <> "" Then oficinaID = oficinaDeCodigo(sucursal)
                 Dim garantias As DataTable = spPrestamosInformesTA.spGarantiasInforme(oficinaID)
-                Dim filtros As New List(Of String) From {If(oficinaID = 0, "Todas las sucursales", "Sucursal: " & oficinaID)}
+                Dim filtros As New List(Of String) From {lineaDeSucursal(oficinaID)}
                 Dim filas As New List(Of Object())
                 Dim tValor As Decimal = 0
                 If Not conPerfiles Then
@@ -1240,7 +1201,7 @@ Namespace Global.ProBase
                     tTransacciones += CInt(fila("Transacciones")) : tBalance += CDec(fila("Balance"))
                 Next
                 Return guardarInforme("Balances_De_Cuentas", "Balances de cuentas al " & curConf.shortFecha(fecha),
-                                      {"Tipo de cuenta: " & nombreDeTipoDeCuenta(CInt(tipoDeCuenta)), If(oficinaID = 0, "Todas las sucursales", "Sucursal: " & oficinaID),
+                                      {"Tipo de cuenta: " & nombreDeTipoDeCuenta(CInt(tipoDeCuenta)), lineaDeSucursal(oficinaID),
                                        lineaDeEmpleado(empleadoFiltro, Nothing, "Gestionadas por: ")},
                                       {"Cuenta", "Titular", "Tipo de cuenta", "Sucursal", "Transacciones", "Última", "Balance"},
                                       filas, {"Totales", Nothing, Nothing, Nothing, tTransacciones, Nothing, tBalance},
@@ -1263,7 +1224,7 @@ Namespace Global.ProBase
                     tDebito += CDec(fila("Debito")) : tCredito += CDec(fila("Credito"))
                 Next
                 Return guardarInforme("Entradas_Desglosadas", "Entradas de diario desglosadas",
-                                      {"Desde: " & curConf.shortFecha(desde) & "   Hasta: " & curConf.shortFecha(hasta)},
+                                      {lineaDePeriodo(desde, hasta)},
                                       {"Fecha", "Cuenta contable", "Débito", "Crédito", "Concepto", "Referencia", ""},
                                       filas, {"Totales", Nothing, tDebito, tCredito, Nothing, Nothing, Nothing},
                                       {"Líneas: " & filas.Count, If(tDebito = tCredito, "Los débitos y los créditos cuadran.", "Diferencia: " & FormatNumber(tDebito - tCredito, curConf.decimalPlaces))})
@@ -1339,6 +1300,16 @@ Namespace Global.ProBase
                 Throw New Exception("Favor de revisar el código de la Sucursal.")
             End If
             Return oficinaID
+        End Function
+
+        ''' <summary>La línea de filtros de la sucursal (0, todas).</summary>
+        Private Function lineaDeSucursal(oficinaID As Integer) As String
+            Return If(oficinaID = 0, "Todas las sucursales", "Sucursal: " & oficinaID)
+        End Function
+
+        ''' <summary>La línea de filtros del período, como "Desde: 01/02/2024   Hasta: 28/02/2024".</summary>
+        Private Function lineaDePeriodo(desde As Date, hasta As Date, Optional rotulo As String = "Desde: ") As String
+            Return rotulo & curConf.shortFecha(desde) & "   Hasta: " & curConf.shortFecha(hasta)
         End Function
 
         Private Function lineaDeEmpleado(empleadoFiltro As Integer, nombre As String, Optional rotulo As String = "Empleado: ") As String

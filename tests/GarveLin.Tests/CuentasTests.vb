@@ -6,346 +6,301 @@ Public Class CuentasTests
 
     <Fact>
     Public Sub LaCuentaSeCreaYSeLeeDeNuevo()
-        Dim PTent As GarveLin.frmPresTent = abrirCuentas()
-        Try
-            Dim oCuentas As GarveLin.DepositsControl = PTent.oCuentasControl
-            Dim titular As Integer = nuevoCliente(PTent, "Rosa", "Almonte")
-            Dim cotitular As Integer = nuevoCliente(PTent, "Juan", "Almonte")
-            Assert.Contains("Fecha De Nacimiento", oCuentas.busquedaComboBox.ComboBox.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+        conCuentas(Sub(PTent, oCuentas)
+                       Dim titular As Integer = nuevoCliente(PTent, "Rosa", "Almonte")
+                       Dim cotitular As Integer = nuevoCliente(PTent, "Juan", "Almonte")
+                       Assert.Contains("Fecha De Nacimiento", oCuentas.busquedaComboBox.ComboBox.Items.Cast(Of Object).Select(Function(o) o.ToString()))
 
-            ' Sin titular la cuenta no se guarda.
-            Prueba.mensajes.Clear()
-            crearCuenta(PTent, Nothing, Nothing, "5.5")
-            Assert.Contains("Falta agregar el titulado principal.", Prueba.mensajes)
-            Assert.Equal(0, PTent.oLoans.spCuentasTA.spCuentas().Count)
+                       ' Sin titular la cuenta no se guarda.
+                       Prueba.mensajes.Clear()
+                       crearCuenta(PTent, Nothing, Nothing, "5.5")
+                       Assert.Contains("Falta agregar el titulado principal.", Prueba.mensajes)
+                       Assert.Equal(0, PTent.oLoans.spCuentasTA.spCuentas().Count)
 
-            Dim cuentaID As String = crearCuenta(PTent, titular, cotitular, "5.5")
-            Dim oFila As CuentasDS.spCuentasRow = PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0)
-            Assert.Equal(titular, oFila.TituladoID)
-            Assert.Equal(cotitular, oFila.CoTituladoID)
-            Assert.Equal(0.055D, oFila.Tasa)
-            Assert.Equal(CInt(TipoDeCuenta.Ahorros), oFila.TipoDeCuenta)
-            Assert.Equal(CShort(estadoDeCuenta.pendiente), CShort(oFila.Estado))
-            Assert.True(oFila.IsTipoDePlazoNull)
-            Assert.Equal(0, PTent.oLoans.spCuentasCertificadoDepositosTA.spCertificadoDeDepositosCuentaID(cuentaID).Count)
-            Assert.Equal(cuentaID, oCuentas.ListCuentas.Items(0).Text)
+                       Dim cuentaID As String = crearCuenta(PTent, titular, cotitular, "5.5")
+                       Dim oFila As CuentasDS.spCuentasRow = PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0)
+                       Assert.Equal(titular, oFila.TituladoID)
+                       Assert.Equal(cotitular, oFila.CoTituladoID)
+                       Assert.Equal(0.055D, oFila.Tasa)
+                       Assert.Equal(CInt(TipoDeCuenta.Ahorros), oFila.TipoDeCuenta)
+                       Assert.Equal(CShort(estadoDeCuenta.pendiente), CShort(oFila.Estado))
+                       Assert.True(oFila.IsTipoDePlazoNull)
+                       Assert.Equal(0, PTent.oLoans.spCuentasCertificadoDepositosTA.spCertificadoDeDepositosCuentaID(cuentaID).Count)
+                       Assert.Equal(cuentaID, oCuentas.ListCuentas.Items(0).Text)
 
-            ' Editar la cuenta congelada la muestra como se guardó y no la reactiva.
-            oFila.Estado = estadoDeCuenta.estado_Congelado
-            PTent.oLoans.spCuentasTA.Update(oFila)
-            oCuentas.loadCuentas(cuentaID, apartaciones.CuentaID)
-            elegir(oCuentas.ListCuentas, 0)
-            Dim tasa As String = Nothing
-            Using Prueba.contestar(Function(f)
-                                       Dim oForm = TryCast(f, GarveLin.frmCuenta)
-                                       If oForm Is Nothing Then Return False
-                                       oForm.BeginInvoke(Sub()
-                                                             tasa = oForm.txtTasa.Text
-                                                             oForm.cmdCrearCuenta.PerformClick()
-                                                             If Not oForm.IsDisposed Then oForm.Close()
-                                                         End Sub)
-                                       Return True
-                                   End Function)
-                oCuentas.EditarToolStripMenuItem.PerformClick()
-            End Using
-            Assert.Equal("5.5", tasa)
-            Assert.Equal(CShort(estadoDeCuenta.estado_Congelado), CShort(PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0).Estado))
-        Finally
-            cerrar(PTent)
-        End Try
+                       ' Editar la cuenta congelada la muestra como se guardó y no la reactiva.
+                       oFila.Estado = estadoDeCuenta.estado_Congelado
+                       PTent.oLoans.spCuentasTA.Update(oFila)
+                       oCuentas.loadCuentas(cuentaID, apartaciones.CuentaID)
+                       elegir(oCuentas.ListCuentas, 0)
+                       Dim tasa As String = Nothing
+                       Using Prueba.contestar(alMostrarse(Of GarveLin.frmCuenta)(Sub(oForm)
+                                                                                     tasa = oForm.txtTasa.Text
+                                                                                     oForm.cmdCrearCuenta.PerformClick()
+                                                                                     If Not oForm.IsDisposed Then oForm.Close()
+                                                                                 End Sub))
+                           oCuentas.EditarToolStripMenuItem.PerformClick()
+                       End Using
+                       Assert.Equal("5.5", tasa)
+                       Assert.Equal(CShort(estadoDeCuenta.estado_Congelado), CShort(PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0).Estado))
+                   End Sub)
     End Sub
 
     <Fact>
     Public Sub DepositoYRetiroMuevenElBalance()
-        Dim PTent As GarveLin.frmPresTent = abrirCuentas()
-        Try
-            Dim oCuentas As GarveLin.DepositsControl = PTent.oCuentasControl
-            Dim cuentaID As String = crearCuenta(PTent, nuevoCliente(PTent, "Rosa", "Almonte"), Nothing, "3")
+        conCuentas(Sub(PTent, oCuentas)
+                       Dim cuentaID As String = crearCuenta(PTent, nuevoCliente(PTent, "Rosa", "Almonte"), Nothing, "3")
 
-            transaccion(oCuentas, oCuentas.lnkDepositos, "500")
-            Assert.Equal(500D, PTent.oLoans.spTransaccionesTA.spCuentaIDBalance(cuentaID, estadoDeItem.Current))
-            Assert.Equal(CShort(estadoDeCuenta.vigente), CShort(PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0).Estado))
+                       transaccion(oCuentas, oCuentas.lnkDepositos, "500")
+                       Assert.Equal(500D, PTent.oLoans.spTransaccionesTA.spCuentaIDBalance(cuentaID, estadoDeItem.Current))
+                       Assert.Equal(CShort(estadoDeCuenta.vigente), CShort(PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0).Estado))
 
-            ' El enlace de retiros abre un retiro.
-            transaccion(oCuentas, oCuentas.lnkRetiros, "200")
-            Assert.Equal(300D, PTent.oLoans.spTransaccionesTA.spCuentaIDBalance(cuentaID, estadoDeItem.Current))
-            Dim oFilas = PTent.oLoans.spTransaccionesTA.spTopXTransaccionesCuentaID(5, cuentaID, estadoDeItem.Current)
-            Assert.True(oFilas(0).EsRetiro)
-            Assert.Equal(300D, oFilas(0).Balance)
-            Assert.Equal(2, oCuentas.ListTransacciones.Items.Count)
-            Assert.StartsWith("Balance ", oCuentas.transaccionesBox.Text)
+                       ' El enlace de retiros abre un retiro.
+                       transaccion(oCuentas, oCuentas.lnkRetiros, "200")
+                       Assert.Equal(300D, PTent.oLoans.spTransaccionesTA.spCuentaIDBalance(cuentaID, estadoDeItem.Current))
+                       Dim oFilas = PTent.oLoans.spTransaccionesTA.spTopXTransaccionesCuentaID(5, cuentaID, estadoDeItem.Current)
+                       Assert.True(oFilas(0).EsRetiro)
+                       Assert.Equal(300D, oFilas(0).Balance)
+                       Assert.Equal(2, oCuentas.ListTransacciones.Items.Count)
+                       Assert.StartsWith("Balance ", oCuentas.transaccionesBox.Text)
 
-            ' Un retiro mayor que el balance no se registra.
-            Prueba.mensajes.Clear()
-            transaccion(oCuentas, oCuentas.lnkRetiros, "400")
-            Assert.Contains(Prueba.mensajes, Function(m) m.Contains("excede el balance"))
-            Assert.Equal(300D, PTent.oLoans.spTransaccionesTA.spCuentaIDBalance(cuentaID, estadoDeItem.Current))
-        Finally
-            cerrar(PTent)
-        End Try
+                       ' Un retiro mayor que el balance no se registra.
+                       Prueba.mensajes.Clear()
+                       transaccion(oCuentas, oCuentas.lnkRetiros, "400")
+                       Assert.Contains(Prueba.mensajes, Function(m) m.Contains("excede el balance"))
+                       Assert.Equal(300D, PTent.oLoans.spTransaccionesTA.spCuentaIDBalance(cuentaID, estadoDeItem.Current))
+                   End Sub)
     End Sub
 
     <Fact>
     Public Sub AnularLaTransaccionMasRecienteLaRevierte()
-        Dim PTent As GarveLin.frmPresTent = abrirCuentas()
-        Try
-            Dim oCuentas As GarveLin.DepositsControl = PTent.oCuentasControl
-            Dim cuentaID As String = crearCuenta(PTent, nuevoCliente(PTent, "Rosa", "Almonte"), Nothing, "3")
-            transaccion(oCuentas, oCuentas.lnkDepositos, "500")
-            transaccion(oCuentas, oCuentas.lnkDepositos, "120")
-            Dim transID As Long = PTent.oLoans.spTransaccionesTA.spTopXTransaccionesCuentaID(1, cuentaID, estadoDeItem.Current)(0).TransaccionID
+        conCuentas(Sub(PTent, oCuentas)
+                       Dim cuentaID As String = crearCuenta(PTent, nuevoCliente(PTent, "Rosa", "Almonte"), Nothing, "3")
+                       transaccion(oCuentas, oCuentas.lnkDepositos, "500")
+                       transaccion(oCuentas, oCuentas.lnkDepositos, "120")
+                       Dim transID As Long = PTent.oLoans.spTransaccionesTA.spTopXTransaccionesCuentaID(1, cuentaID, estadoDeItem.Current)(0).TransaccionID
 
-            elegir(oCuentas.ListTransacciones, 0)
-            Using confirmar()
-                oCuentas.AnularTransacciónToolStripMenuItem.PerformClick()
-            End Using
+                       elegir(oCuentas.ListTransacciones, 0)
+                       Using confirmar()
+                           oCuentas.AnularTransacciónToolStripMenuItem.PerformClick()
+                       End Using
 
-            Assert.Equal(CShort(TransaccionesEstado.Anulado), CShort(PTent.oLoans.spTransaccionesTA.spTransaccionID(transID)(0).Estado))
-            Assert.Equal(500D, PTent.oLoans.spTransaccionesTA.spCuentaIDBalance(cuentaID, estadoDeItem.Current))
-            Assert.Equal(1, oCuentas.ListTransacciones.Items.Count)
-            ' La entrada de diario contraria: la cuenta del cliente al débito.
-            Assert.Equal(120D, CDec(escalar(PTent, "SELECT Debito FROM spEntradasDeDiario WHERE Referencia = @p0 AND Anulacion AND CuentaContable = @p1",
-                                            CStr(transID), "Cuenta " & cuentaID)))
+                       Assert.Equal(CShort(TransaccionesEstado.Anulado), CShort(PTent.oLoans.spTransaccionesTA.spTransaccionID(transID)(0).Estado))
+                       Assert.Equal(500D, PTent.oLoans.spTransaccionesTA.spCuentaIDBalance(cuentaID, estadoDeItem.Current))
+                       Assert.Equal(1, oCuentas.ListTransacciones.Items.Count)
+                       ' La entrada de diario contraria: la cuenta del cliente al débito.
+                       Assert.Equal(120D, CDec(escalar(PTent, "SELECT Debito FROM spEntradasDeDiario WHERE Referencia = @p0 AND Anulacion AND CuentaContable = @p1",
+                                                       CStr(transID), "Cuenta " & cuentaID)))
 
-            ' Sólo la más reciente se puede anular.
-            Prueba.mensajes.Clear()
-            transaccion(oCuentas, oCuentas.lnkDepositos, "10")
-            elegir(oCuentas.ListTransacciones, 1)
-            Using confirmar()
-                oCuentas.AnularTransacciónToolStripMenuItem.PerformClick()
-            End Using
-            Assert.Contains(Prueba.mensajes, Function(m) m.Contains("orden cronológico reverso"))
-            Assert.Equal(510D, PTent.oLoans.spTransaccionesTA.spCuentaIDBalance(cuentaID, estadoDeItem.Current))
-        Finally
-            cerrar(PTent)
-        End Try
+                       ' Sólo la más reciente se puede anular.
+                       Prueba.mensajes.Clear()
+                       transaccion(oCuentas, oCuentas.lnkDepositos, "10")
+                       elegir(oCuentas.ListTransacciones, 1)
+                       Using confirmar()
+                           oCuentas.AnularTransacciónToolStripMenuItem.PerformClick()
+                       End Using
+                       Assert.Contains(Prueba.mensajes, Function(m) m.Contains("orden cronológico reverso"))
+                       Assert.Equal(510D, PTent.oLoans.spTransaccionesTA.spCuentaIDBalance(cuentaID, estadoDeItem.Current))
+                   End Sub)
     End Sub
 
     <Fact>
     Public Sub CongelarLaCuentaLaCambiaDeFiltroYNoSeReactivaEnElDemo()
-        Dim PTent As GarveLin.frmPresTent = abrirCuentas()
-        Try
-            Dim oCuentas As GarveLin.DepositsControl = PTent.oCuentasControl
-            Dim cuentaID As String = crearCuenta(PTent, nuevoCliente(PTent, "Rosa", "Almonte"), Nothing, "3")
-            crearCuenta(PTent, nuevoCliente(PTent, "Luis", "Peña"), Nothing, "4")
+        conCuentas(Sub(PTent, oCuentas)
+                       Dim cuentaID As String = crearCuenta(PTent, nuevoCliente(PTent, "Rosa", "Almonte"), Nothing, "3")
+                       crearCuenta(PTent, nuevoCliente(PTent, "Luis", "Peña"), Nothing, "4")
 
-            oCuentas.loadCuentas(cuentaID, apartaciones.CuentaID)
-            elegir(oCuentas.ListCuentas, 0)
-            Using confirmar()
-                oCuentas.CongelarCuentaToolStripMenuItem.PerformClick()
-            End Using
-            Assert.Equal(CShort(estadoDeCuenta.estado_Congelado), CShort(PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0).Estado))
+                       oCuentas.loadCuentas(cuentaID, apartaciones.CuentaID)
+                       elegir(oCuentas.ListCuentas, 0)
+                       Using confirmar()
+                           oCuentas.CongelarCuentaToolStripMenuItem.PerformClick()
+                       End Using
+                       Assert.Equal(CShort(estadoDeCuenta.estado_Congelado), CShort(PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0).Estado))
 
-            ' Cada filtro lista sólo las cuentas de su estado.
-            Using Prueba.contestar(Function(f) False)
-                oCuentas.CongeladasToolStrip.PerformClick()
-                Assert.Equal({cuentaID}, oCuentas.ListCuentas.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
-                oCuentas.EnAperturaToolStripButton1.PerformClick()
-                Assert.Equal(1, oCuentas.ListCuentas.Items.Count)
-                Assert.NotEqual(cuentaID, oCuentas.ListCuentas.Items(0).Text)
-                oCuentas.TodoConToolStripB.PerformClick()
-                Assert.Equal(2, oCuentas.ListCuentas.Items.Count)
-            End Using
+                       ' Cada filtro lista sólo las cuentas de su estado.
+                       Using Prueba.contestar(Function(f) False)
+                           oCuentas.CongeladasToolStrip.PerformClick()
+                           Assert.Equal({cuentaID}, oCuentas.ListCuentas.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+                           oCuentas.EnAperturaToolStripButton1.PerformClick()
+                           Assert.Equal(1, oCuentas.ListCuentas.Items.Count)
+                           Assert.NotEqual(cuentaID, oCuentas.ListCuentas.Items(0).Text)
+                           oCuentas.TodoConToolStripB.PerformClick()
+                           Assert.Equal(2, oCuentas.ListCuentas.Items.Count)
+                       End Using
 
-            ' Reactivar pide una licencia; una cuenta congelada no recibe transacciones.
-            Prueba.mensajes.Clear()
-            oCuentas.loadCuentas(cuentaID, apartaciones.CuentaID)
-            elegir(oCuentas.ListCuentas, 0)
-            Using confirmar()
-                oCuentas.ReactivarToolStripMenuItem.PerformClick()
-                pulsar(oCuentas.lnkDepositos)
-            End Using
-            Assert.Contains(Prueba.mensajes, Function(m) m.Contains("DEMO"))
-            Assert.Equal(CShort(estadoDeCuenta.estado_Congelado), CShort(PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0).Estado))
-            Assert.Contains("no se le puede agregar transacciones", PTent.statusText.Text)
-        Finally
-            cerrar(PTent)
-        End Try
+                       ' Reactivar pide una licencia; una cuenta congelada no recibe transacciones.
+                       Prueba.mensajes.Clear()
+                       oCuentas.loadCuentas(cuentaID, apartaciones.CuentaID)
+                       elegir(oCuentas.ListCuentas, 0)
+                       Using confirmar()
+                           oCuentas.ReactivarToolStripMenuItem.PerformClick()
+                           pulsar(oCuentas.lnkDepositos)
+                       End Using
+                       Assert.Contains(Prueba.mensajes, Function(m) m.Contains("DEMO"))
+                       Assert.Equal(CShort(estadoDeCuenta.estado_Congelado), CShort(PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0).Estado))
+                       Assert.Contains("no se le puede agregar transacciones", PTent.statusText.Text)
+                   End Sub)
     End Sub
 
     <Fact>
     Public Sub LasPaginasVanDeVeinteEnVeinte()
-        Dim PTent As GarveLin.frmPresTent = abrirCuentas()
-        Try
-            Dim oCuentas As GarveLin.DepositsControl = PTent.oCuentasControl
-            Dim cuentaID As String = crearCuenta(PTent, nuevoCliente(PTent, "Rosa", "Almonte"), Nothing, "3")
-            For i As Integer = 1 To 45
-                PTent.oLoans.spTransaccionesTA.spInsertarTransaccion(cuentaID, i, False, 0, 0, Now, 1, TransaccionesEstado.Vigente)
-            Next
-            oCuentas.loadCuentas(cuentaID, apartaciones.CuentaID)
-            Assert.Equal("45 26", pagina(oCuentas))
-            pulsar(oCuentas.lnkPrevias)
-            Assert.Equal("25 6", pagina(oCuentas))
-            pulsar(oCuentas.lnkPrevias)
-            Assert.Equal("5 1", pagina(oCuentas))
-            pulsar(oCuentas.lnkRecientes)
-            Assert.Equal("25 6", pagina(oCuentas))
-            pulsar(oCuentas.lnkLast)
-            Assert.Equal("45 26", pagina(oCuentas))
-            pulsar(oCuentas.lnkFirst)
-            Assert.Equal("20 1", pagina(oCuentas))
-        Finally
-            cerrar(PTent)
-        End Try
+        conCuentas(Sub(PTent, oCuentas)
+                       Dim cuentaID As String = crearCuenta(PTent, nuevoCliente(PTent, "Rosa", "Almonte"), Nothing, "3")
+                       For i As Integer = 1 To 45
+                           PTent.oLoans.spTransaccionesTA.spInsertarTransaccion(cuentaID, i, False, 0, 0, Now, 1, TransaccionesEstado.Vigente)
+                       Next
+                       oCuentas.loadCuentas(cuentaID, apartaciones.CuentaID)
+                       Assert.Equal("45 26", pagina(oCuentas))
+                       pulsar(oCuentas.lnkPrevias)
+                       Assert.Equal("25 6", pagina(oCuentas))
+                       pulsar(oCuentas.lnkPrevias)
+                       Assert.Equal("5 1", pagina(oCuentas))
+                       pulsar(oCuentas.lnkRecientes)
+                       Assert.Equal("25 6", pagina(oCuentas))
+                       pulsar(oCuentas.lnkLast)
+                       Assert.Equal("45 26", pagina(oCuentas))
+                       pulsar(oCuentas.lnkFirst)
+                       Assert.Equal("20 1", pagina(oCuentas))
+                   End Sub)
     End Sub
 
     <Fact>
     Public Sub LosContratosSeEscribenConLosDatosDeLaCuenta()
-        Dim PTent As GarveLin.frmPresTent = abrirCuentas()
-        Try
-            Dim oCuentas As GarveLin.DepositsControl = PTent.oCuentasControl
-            Dim titular As Integer = nuevoCliente(PTent, "Rosa", "Almonte")
-            crearCuenta(PTent, titular, Nothing, "5.5")
-            escalar(PTent, "INSERT INTO spDirecciones (EntidadID, Entidad, Estado, Direccion, Ciudad, Provincia) VALUES (@p0, 1, 0, 'Calle Uno 5', 'Santiago', 'Santiago')", CLng(titular))
-            escalar(PTent, "INSERT INTO spDirecciones (EntidadID, Entidad, Estado, Direccion, Ciudad, Provincia) VALUES (@p0, 3, 1, 'Av. Central 10', 'La Vega', 'La Vega')", CLng(Config.curConf.curEmpleadoOficinaID))
-            transaccion(oCuentas, oCuentas.lnkDepositos, "500")
+        conCuentas(Sub(PTent, oCuentas)
+                       Dim titular As Integer = nuevoCliente(PTent, "Rosa", "Almonte")
+                       crearCuenta(PTent, titular, Nothing, "5.5")
+                       escalar(PTent, "INSERT INTO spDirecciones (EntidadID, Entidad, Estado, Direccion, Ciudad, Provincia) VALUES (@p0, 1, 0, 'Calle Uno 5', 'Santiago', 'Santiago')", CLng(titular))
+                       escalar(PTent, "INSERT INTO spDirecciones (EntidadID, Entidad, Estado, Direccion, Ciudad, Provincia) VALUES (@p0, 3, 1, 'Av. Central 10', 'La Vega', 'La Vega')", CLng(Config.curConf.curEmpleadoOficinaID))
+                       transaccion(oCuentas, oCuentas.lnkDepositos, "500")
 
-            Dim oHilo = GetType(GarveLin.DepositsControl).GetField("createContratoTitularThread", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            Using Prueba.contestar(Function(f) False)
-                For Each oItem As ToolStripMenuItem In {oCuentas.CrearContratoDeTitularToolStripMenuItem, oCuentas.ContratoCertificadoFinancieroToolStripMenuItem}
-                    Prueba.mensajes.Clear()
-                    elegir(oCuentas.ListCuentas, 0)
-                    oItem.PerformClick()
-                    Dim t As Threading.Thread = CType(oHilo.GetValue(oCuentas), Threading.Thread)
-                    While t.IsAlive
-                        Application.DoEvents()
-                    End While
-                    Assert.Contains(Prueba.mensajes, Function(m) m.Contains("procesado satisfactoriamente"))
-                Next
-            End Using
-            ' Uno por contrato en la carpeta de contratos (la fecha del nombre no abre carpetas), con la tasa en por ciento.
-            Dim oArchivos = IO.Directory.GetFiles(IO.Path.Combine(Config.curConf.dataDir, "Contratos"))
-            Assert.Equal(2, oArchivos.Length)
-            For Each oArchivo As String In oArchivos
-                Dim texto As String = IO.File.ReadAllText(oArchivo)
-                Assert.Contains("(5.5%)", texto)
-                Assert.Contains("Rosa Almonte", texto)
-                Assert.Contains("Calle Uno 5", texto)
-                Assert.Contains("RD$500.00", texto)
-                Assert.DoesNotContain("RDRD", texto)
-                ' Ningún marcador queda sin llenar; sin cotitular su cláusula se va sin dejar "y ;".
-                Assert.DoesNotMatch("titular| ;", texto)
-            Next
-        Finally
-            cerrar(PTent)
-        End Try
+                       Dim oHilo = GetType(GarveLin.DepositsControl).GetField("createContratoTitularThread", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                       Using Prueba.contestar(Function(f) False)
+                           For Each oItem As ToolStripMenuItem In {oCuentas.CrearContratoDeTitularToolStripMenuItem, oCuentas.ContratoCertificadoFinancieroToolStripMenuItem}
+                               Prueba.mensajes.Clear()
+                               elegir(oCuentas.ListCuentas, 0)
+                               oItem.PerformClick()
+                               Dim t As Threading.Thread = CType(oHilo.GetValue(oCuentas), Threading.Thread)
+                               While t.IsAlive
+                                   Application.DoEvents()
+                               End While
+                               Assert.Contains(Prueba.mensajes, Function(m) m.Contains("procesado satisfactoriamente"))
+                           Next
+                       End Using
+                       ' Uno por contrato en la carpeta de contratos (la fecha del nombre no abre carpetas), con la tasa en por ciento.
+                       Dim oArchivos = IO.Directory.GetFiles(IO.Path.Combine(Config.curConf.dataDir, "Contratos"))
+                       Assert.Equal(2, oArchivos.Length)
+                       For Each oArchivo As String In oArchivos
+                           Dim texto As String = IO.File.ReadAllText(oArchivo)
+                           Assert.Contains("(5.5%)", texto)
+                           Assert.Contains("Rosa Almonte", texto)
+                           Assert.Contains("Calle Uno 5", texto)
+                           Assert.Contains("RD$500.00", texto)
+                           Assert.DoesNotContain("RDRD", texto)
+                           ' Ningún marcador queda sin llenar; sin cotitular su cláusula se va sin dejar "y ;".
+                           Assert.DoesNotMatch("titular| ;", texto)
+                       Next
+                   End Sub)
     End Sub
 
     <Fact>
     Public Sub ElMontoCongeladoNoSePuedeRetirar()
-        Dim PTent As GarveLin.frmPresTent = abrirCuentas()
-        Try
-            Dim oCuentas As GarveLin.DepositsControl = PTent.oCuentasControl
-            Dim cuentaID As String = crearCuenta(PTent, nuevoCliente(PTent, "Rosa", "Almonte"), Nothing, "3")
-            transaccion(oCuentas, oCuentas.lnkDepositos, "500")
+        conCuentas(Sub(PTent, oCuentas)
+                       Dim cuentaID As String = crearCuenta(PTent, nuevoCliente(PTent, "Rosa", "Almonte"), Nothing, "3")
+                       transaccion(oCuentas, oCuentas.lnkDepositos, "500")
 
-            elegir(oCuentas.ListCuentas, 0)
-            Using Prueba.contestar(Function(f)
-                                       Dim oForm = TryCast(f, CoreBase.frmFrizarCuenta)
-                                       If oForm Is Nothing Then Return False
-                                       oForm.BeginInvoke(Sub()
-                                                             oForm.txtMonto.Text = "300"
-                                                             oForm.cmdCongelar.PerformClick()
-                                                             oForm.Close()
-                                                         End Sub)
-                                       Return True
-                                   End Function)
-                oCuentas.CongelarCuentaToolStripMenuItem1.PerformClick()
-            End Using
-            Assert.Equal(300D, PTent.oLoans.spCuentasTA.spCuentaIDMontoCongelado(cuentaID))
+                       elegir(oCuentas.ListCuentas, 0)
+                       Using Prueba.contestar(alMostrarse(Of CoreBase.frmFrizarCuenta)(Sub(oForm)
+                                                                                           oForm.txtMonto.Text = "300"
+                                                                                           oForm.cmdCongelar.PerformClick()
+                                                                                           oForm.Close()
+                                                                                       End Sub))
+                           oCuentas.CongelarCuentaToolStripMenuItem1.PerformClick()
+                       End Using
+                       Assert.Equal(300D, PTent.oLoans.spCuentasTA.spCuentaIDMontoCongelado(cuentaID))
 
-            Prueba.mensajes.Clear()
-            transaccion(oCuentas, oCuentas.lnkRetiros, "250")
-            Assert.Contains(Prueba.mensajes, Function(m) m.Contains("excede el balance disponible"))
-            transaccion(oCuentas, oCuentas.lnkRetiros, "200")
-            Assert.Equal(300D, PTent.oLoans.spTransaccionesTA.spCuentaIDBalance(cuentaID, estadoDeItem.Current))
-        Finally
-            cerrar(PTent)
-        End Try
+                       Prueba.mensajes.Clear()
+                       transaccion(oCuentas, oCuentas.lnkRetiros, "250")
+                       Assert.Contains(Prueba.mensajes, Function(m) m.Contains("excede el balance disponible"))
+                       transaccion(oCuentas, oCuentas.lnkRetiros, "200")
+                       Assert.Equal(300D, PTent.oLoans.spTransaccionesTA.spCuentaIDBalance(cuentaID, estadoDeItem.Current))
+                   End Sub)
     End Sub
 
     <Fact>
     Public Sub LaCuentaNuevaPideTasaYConfirmacionYGuardaElNumeroMostrado()
         Prueba.mensajes.Clear()
-        Dim PTent As GarveLin.frmPresTent = abrirCuentas()
-        Try
-            ' Una empresa sin cuentas entra a la pestaña sin mensajes.
-            Assert.DoesNotContain("La cuenta o el parámetro elegido no se pudo encontrar.", Prueba.mensajes)
-            Dim titular As Integer = nuevoCliente(PTent, "Rosa", "Almonte")
+        conCuentas(Sub(PTent, oCuentas)
+                       ' Una empresa sin cuentas entra a la pestaña sin mensajes.
+                       Assert.DoesNotContain("La cuenta o el parámetro elegido no se pudo encontrar.", Prueba.mensajes)
+                       Dim titular As Integer = nuevoCliente(PTent, "Rosa", "Almonte")
 
-            ' Sin tasa no se guarda.
-            crearCuenta(PTent, titular, Nothing, "")
-            Assert.Equal("Debe revisar los datos antes de proceder.", PTent.statusText.Text)
-            Assert.Equal(0, PTent.oLoans.spCuentasTA.spCuentas().Count)
+                       ' Sin tasa no se guarda.
+                       crearCuenta(PTent, titular, Nothing, "")
+                       Assert.Equal("Debe revisar los datos antes de proceder.", PTent.statusText.Text)
+                       Assert.Equal(0, PTent.oLoans.spCuentasTA.spCuentas().Count)
 
-            ' Con "Confirmar siempre", se guarda sólo tras confirmar cada dato, con el número que mostró.
-            PTent.oLoans.changeParametro(ParametrosID.confirmacionDeCuentaNueva, "True")
-            Dim mostrado As String = Nothing, confirmados As Integer = 0
-            Using Prueba.contestar(Function(f)
-                                       If TypeOf f Is GarveLin.frmCuenta Then
-                                           Dim oForm = CType(f, GarveLin.frmCuenta)
-                                           oForm.BeginInvoke(Sub()
-                                                                 mostrado = oForm.lnkCuenta.Text
-                                                                 oForm.cbxFrecuencia.SelectedIndex = 5
-                                                                 oForm.txtTasa.Text = "3"
-                                                                 pulsar(oForm.lnkTitualdo)
-                                                                 oForm.cmdCrearCuenta.PerformClick()
-                                                                 If Not oForm.IsDisposed Then oForm.Close()
-                                                             End Sub)
-                                       ElseIf TypeOf f Is CoreBase.frmItemList Then
-                                           CType(f, CoreBase.frmItemList).txtBuscar.Text = CStr(titular)
-                                           CType(f, CoreBase.frmItemList).btnAceptar.PerformClick()
-                                       ElseIf TypeOf f Is CoreBase.frmConfirmDatos Then
-                                           Dim oConfirmar = CType(f, CoreBase.frmConfirmDatos)
-                                           confirmados = oConfirmar.itemListView.Items.Count
-                                           For Each oItem As ListViewItem In oConfirmar.itemListView.Items
-                                               oItem.Checked = True
-                                           Next
-                                           oConfirmar.btnConfirmar.PerformClick()
-                                       Else
-                                           Return False
-                                       End If
-                                       Return True
-                                   End Function)
-                PTent.oCuentasControl.CrearCuentaToolButton.PerformClick()
-            End Using
-            Assert.Equal(8, confirmados)
-            Assert.Equal(mostrado, PTent.oLoans.spCuentasTA.spCuentasTituladoID(titular)(0).CuentaID)
-        Finally
-            cerrar(PTent)
-        End Try
+                       ' Con "Confirmar siempre", se guarda sólo tras confirmar cada dato, con el número que mostró.
+                       PTent.oLoans.changeParametro(ParametrosID.confirmacionDeCuentaNueva, "True")
+                       Dim mostrado As String = Nothing, confirmados As Integer = 0
+                       Using Prueba.contestar(Function(f)
+                                                  If TypeOf f Is GarveLin.frmCuenta Then
+                                                      Dim oForm = CType(f, GarveLin.frmCuenta)
+                                                      oForm.BeginInvoke(Sub()
+                                                                            mostrado = oForm.lnkCuenta.Text
+                                                                            oForm.cbxFrecuencia.SelectedIndex = 5
+                                                                            oForm.txtTasa.Text = "3"
+                                                                            pulsar(oForm.lnkTitualdo)
+                                                                            oForm.cmdCrearCuenta.PerformClick()
+                                                                            If Not oForm.IsDisposed Then oForm.Close()
+                                                                        End Sub)
+                                                  ElseIf TypeOf f Is CoreBase.frmItemList Then
+                                                      CType(f, CoreBase.frmItemList).txtBuscar.Text = CStr(titular)
+                                                      CType(f, CoreBase.frmItemList).btnAceptar.PerformClick()
+                                                  ElseIf TypeOf f Is CoreBase.frmConfirmDatos Then
+                                                      Dim oConfirmar = CType(f, CoreBase.frmConfirmDatos)
+                                                      confirmados = oConfirmar.itemListView.Items.Count
+                                                      For Each oItem As ListViewItem In oConfirmar.itemListView.Items
+                                                          oItem.Checked = True
+                                                      Next
+                                                      oConfirmar.btnConfirmar.PerformClick()
+                                                  Else
+                                                      Return False
+                                                  End If
+                                                  Return True
+                                              End Function)
+                           PTent.oCuentasControl.CrearCuentaToolButton.PerformClick()
+                       End Using
+                       Assert.Equal(8, confirmados)
+                       Assert.Equal(mostrado, PTent.oLoans.spCuentasTA.spCuentasTituladoID(titular)(0).CuentaID)
+                   End Sub)
     End Sub
 
     <Fact>
     Public Sub ElEstadoDeCuentaPorEmailLlegaAlTitularConElEstadoAdjunto()
-        Dim PTent As GarveLin.frmPresTent = abrirCuentas()
-        Try
-            Dim oCuentas As GarveLin.DepositsControl = PTent.oCuentasControl
-            Dim titular As Integer = nuevoCliente(PTent, "Rosa", "Almonte")
-            Dim cuentaID As String = crearCuenta(PTent, titular, Nothing, "3")
-            transaccion(oCuentas, oCuentas.lnkDepositos, "500")
-            escalar(PTent, "INSERT INTO spEmail (EntidadID, Entidad, Email) VALUES (@p0, 1, 'rosa@example.com')", CLng(titular))
+        conCuentas(Sub(PTent, oCuentas)
+                       Dim titular As Integer = nuevoCliente(PTent, "Rosa", "Almonte")
+                       Dim cuentaID As String = crearCuenta(PTent, titular, Nothing, "3")
+                       transaccion(oCuentas, oCuentas.lnkDepositos, "500")
+                       escalar(PTent, "INSERT INTO spEmail (EntidadID, Entidad, Email) VALUES (@p0, 1, 'rosa@example.com')", CLng(titular))
 
-            Dim oSmtp As Threading.Tasks.Task(Of String) = Prueba.servidorSmtp()
-            Prueba.mensajes.Clear()
-            ' Desde y Hasta: hoy en los dos calendarios.
-            Using Prueba.contestar(Function(f)
-                                       If Not TypeOf f Is CoreBase.frmCalendar Then Return False
-                                       CType(f, CoreBase.frmCalendar).btnAceptar.PerformClick()
-                                       Return True
-                                   End Function)
-                elegir(oCuentas.ListCuentas, 0)
-                oCuentas.PorEmailToolStripMenuItem.PerformClick()
-            End Using
-            Assert.True(oSmtp.Wait(5000))
-            Assert.Contains("RCPT TO:<rosa@example.com>", oSmtp.Result)
-            Dim archivo As String = IO.Directory.GetFiles(Config.curConf.dataDir, "Estado de Cuenta " & cuentaID & "*", IO.SearchOption.AllDirectories).Single()
-            Assert.Contains("Balance final: RD$500.00", IO.File.ReadAllText(archivo))
-            Assert.Contains(Convert.ToBase64String(IO.File.ReadAllBytes(archivo)), oSmtp.Result)
-            Assert.Contains("El estado de cuenta se envió a rosa@example.com.", Prueba.mensajes)
-        Finally
-            cerrar(PTent)
-        End Try
+                       Dim oSmtp As Threading.Tasks.Task(Of String) = Prueba.servidorSmtp()
+                       Prueba.mensajes.Clear()
+                       ' Desde y Hasta: hoy en los dos calendarios.
+                       Using Prueba.contestar(Function(f)
+                                                  If Not TypeOf f Is CoreBase.frmCalendar Then Return False
+                                                  CType(f, CoreBase.frmCalendar).btnAceptar.PerformClick()
+                                                  Return True
+                                              End Function)
+                           elegir(oCuentas.ListCuentas, 0)
+                           oCuentas.PorEmailToolStripMenuItem.PerformClick()
+                       End Using
+                       Assert.True(oSmtp.Wait(5000))
+                       Assert.Contains("RCPT TO:<rosa@example.com>", oSmtp.Result)
+                       Dim archivo As String = IO.Directory.GetFiles(Config.curConf.dataDir, "Estado de Cuenta " & cuentaID & "*", IO.SearchOption.AllDirectories).Single()
+                       Assert.Contains("Balance final: RD$500.00", IO.File.ReadAllText(archivo))
+                       Assert.Contains(Convert.ToBase64String(IO.File.ReadAllBytes(archivo)), oSmtp.Result)
+                       Assert.Contains("El estado de cuenta se envió a rosa@example.com.", Prueba.mensajes)
+                   End Sub)
     End Sub
 
     ''' <summary>El Numero de la primera y de la última fila que la lista muestra.</summary>
@@ -353,6 +308,16 @@ Public Class CuentasTests
         Dim oItems = oCuentas.ListTransacciones.Items
         Return oItems(0).SubItems(7).Text & " " & oItems(oItems.Count - 1).SubItems(7).Text
     End Function
+
+    ''' <summary>Entra a la pestaña de cuentas, hace la prueba con ella y cierra la sesión.</summary>
+    Private Sub conCuentas(probar As Action(Of GarveLin.frmPresTent, GarveLin.DepositsControl))
+        Dim PTent As GarveLin.frmPresTent = abrirCuentas()
+        Try
+            probar(PTent, PTent.oCuentasControl)
+        Finally
+            cerrar(PTent)
+        End Try
+    End Sub
 
     ''' <summary>Entra al programa y a la pestaña de cuentas.</summary>
     Private Function abrirCuentas() As GarveLin.frmPresTent
@@ -423,19 +388,24 @@ Public Class CuentasTests
     ''' <summary>Un depósito o un retiro por su enlace junto a la cuenta de la lista.</summary>
     Private Sub transaccion(oCuentas As GarveLin.DepositsControl, oEnlace As LinkLabel, monto As String)
         elegir(oCuentas.ListCuentas, 0)
-        Using Prueba.contestar(Function(f)
-                                   Dim oForm = TryCast(f, CoreBase.frmTrans)
-                                   If oForm Is Nothing Then Return False
-                                   oForm.BeginInvoke(Sub()
-                                                         oForm.txtMonto.Text = monto
-                                                         oForm.cmdAceptar.PerformClick()
-                                                         If Not oForm.IsDisposed Then oForm.Close()
-                                                     End Sub)
-                                   Return True
-                               End Function)
+        Using Prueba.contestar(alMostrarse(Of CoreBase.frmTrans)(Sub(oForm)
+                                                                    oForm.txtMonto.Text = monto
+                                                                    oForm.cmdAceptar.PerformClick()
+                                                                    If Not oForm.IsDisposed Then oForm.Close()
+                                                                End Sub))
             pulsar(oEnlace)
         End Using
     End Sub
+
+    ''' <summary>Un responder que atiende las ventanas de tipo T con la acción, cuando ya se muestran (BeginInvoke).</summary>
+    Private Function alMostrarse(Of T As Form)(accion As Action(Of T)) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Dim oForm = TryCast(f, T)
+                   If oForm Is Nothing Then Return False
+                   oForm.BeginInvoke(Sub() accion(oForm))
+                   Return True
+               End Function
+    End Function
 
     Private Sub elegir(oLista As ListView, indice As Integer)
         oLista.SelectedItems.Clear()
