@@ -32,6 +32,9 @@ Partial Public Class DepositsControl
             ' The last label is built from curConf.curConsumidor. Any exception here, including
             ' one from InitializeComponent, is swallowed and the control is still created.
             otrosParametros = New String() {"Nombres", "Apellidos", "Nombre Completo", "Cuenta", "Fecha De Nacimiento", "Apodo", "Número de " & curConf.curConsumidor}
+            prepararListasDeUnClic(ListCuentas, ListTransacciones)
+            ' Llena su pestaña: en Mono la letra agranda lo de adentro y los enlaces de páginas quedaban fuera.
+            Dock = DockStyle.Fill
         Catch ex As Exception
         End Try
     End Sub

@@ -16,6 +16,7 @@ Partial Public Class LoanControl
         Try
             InitializeComponent()
             ' Add any initialization after the InitializeComponent() call.
+            prepararListasDeUnClic(ListPrestamos, ListCuotas, garantiaList, garantiaListGarante, listCuotasNuevas)
         Catch ex As Exception
             debugg.debugLog(ex, True, Nothing)
         End Try

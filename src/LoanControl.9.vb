@@ -251,12 +251,10 @@ Partial Public Class LoanControl
     ''' </summary>
     Private Sub cambiarCondicion(condicion As coreTypes.GarantiaCondicion, garantiaID As Long, ByRef curGarantiasTable As spGarantiasDataTable)
         Try
-            ' Here the cached row is edited and accepted first, and the row is then handed to the
-            ' table adapter's Update.
             PTent.oLoans.spGarantiasRow = curGarantiasTable.FindByGarantiaID(garantiaID)
             PTent.oLoans.spGarantiasRow.Condicion = condicion
-            curGarantiasTable.AcceptChanges()
             PTent.oLoans.spGarantiasTA.Update(PTent.oLoans.spGarantiasRow)
+            curGarantiasTable.AcceptChanges()
         Catch ex As Exception
             debugg.debugLog(ex, curConf.displayMessages)
         End Try

@@ -32,6 +32,7 @@ Public Class frmCuenta
         ' Llamada necesaria para diseñador.
         Try
             InitializeComponent()
+            prepararListasDeUnClic(tituladoList)
 
             PTent = oPresTent
             oConfig = PTent.oConfig

@@ -181,7 +181,7 @@ Partial Public Class frmLogin
             End If
             Try
                 Dim oDireccion As New MailAddress(correo)
-            Catch ex As FormatException
+            Catch ex As Exception
                 debugg.handleMessage("Favor ingresar el correo al que se enviarán las credenciales del usuario nuevo.")
                 Exit Sub
             End Try

@@ -334,7 +334,7 @@ Partial Public Class frmPresTent
             oClave.txtMonto.UseSystemPasswordChar = True
             oClave.ShowDialog()
             If oClave.operacioCancelada OrElse oClave.txtMonto.Text = "" Then Exit Sub
-            oDataBase.spUsuariosTA.Insert(oUsuario.txtMonto.Text.Trim, oClave.txtMonto.Text, CInt(oLista.individualID), If(oLista.curEmpleadoRow Is Nothing, "", CStr(oLista.curEmpleadoRow("Email"))))
+            oDataBase.spUsuariosTA.Insert(oUsuario.txtMonto.Text.Trim, oClave.txtMonto.Text, CInt(oLista.individualID), If(oLista.curEmpleadoRow Is Nothing, "", CStr(oLista.curEmpleadoRow("Correo"))))
             statusText.Text = "El usuario " & oUsuario.txtMonto.Text.Trim & " de " & oLista.individualName & " ha sido creado."
         Catch ex As Exception
             debugg.debugLog(ex, True)

@@ -347,6 +347,19 @@ Namespace Global.CoreBase
             If Not ocultarSeleccion Then oLista.HideSelection = False
         End Sub
 
+        ''' <summary>
+        ''' En Mono una lista con HotTracking guarda el índice de la fila bajo el puntero cuando se
+        ''' vuelve a llenar y, al mover el puntero fuera de las filas, lo busca entre las nuevas
+        ''' (ArgumentOutOfRangeException). Ahí estas listas quedan sin HotTracking (la activación de
+        ''' un clic sigue); en Windows no cambian.
+        ''' </summary>
+        Friend Sub prepararListasDeUnClic(ParamArray oListas() As ListView)
+            If Type.GetType("Mono.Runtime") Is Nothing Then Exit Sub
+            For Each oLista As ListView In oListas
+                oLista.HotTracking = False
+            Next
+        End Sub
+
     End Module
 
 End Namespace

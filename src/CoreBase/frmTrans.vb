@@ -191,7 +191,7 @@ Namespace Global.CoreBase
 
         ''' <summary>
         ''' Pone la transacción como la más reciente de la libreta activa de la cuenta (la que
-        ''' imprime "Actualizar Libreta") y cuenta una línea más. Sin libreta activa no hace nada.
+        ''' imprime "Actualizar Libreta", que cuenta su línea). Sin libreta activa no hace nada.
         ''' </summary>
         Private Sub registrarEnLibreta(transRow As CuentasDS.spTransaccionesRow)
             Try
@@ -199,7 +199,6 @@ Namespace Global.CoreBase
                 If oLoans.spLibretasTable.Count = 0 Then Exit Sub
                 oLoans.spLibretaRow = oLoans.spLibretasTable(0)
                 With oLoans.spLibretaRow
-                    .LineaReciente += 1
                     .TransReciente = transRow.TransaccionID
                     .MontoReciente = transRow.Monto
                     .FechaTransReciente = transRow.FechaIniciada

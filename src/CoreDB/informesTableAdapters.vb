@@ -207,14 +207,14 @@ Namespace Global.CoreDB.informesTableAdapters
 
         ''' <summary>
         ''' Los préstamos del cliente (como deudor) con sus cuotas pagadas a tiempo, pagadas tarde
-        ''' y vencidas sin pagar, y el mayor atraso en días de una cuota al corte.
+        ''' y vencidas sin pagar, y el mayor atraso en días de una cuota hasta el día antes del corte.
         ''' </summary>
         Public Function spHistorialCliente(corte As Date, clienteID As Integer) As DataTable
             Return llenar(New DataTable,
                           selectPrestamos &
                           ", (SELECT count(*) FROM spCuotas q WHERE q.PrestamoID = p.PrestamoID AND q.Estado = 4 AND q.FechaSaldada::date <= q.Fecha::date) AS ATiempo " &
                           ", (SELECT count(*) FROM spCuotas q WHERE q.PrestamoID = p.PrestamoID AND q.Estado = 4 AND q.FechaSaldada::date > q.Fecha::date) AS Tarde " &
-                          ", coalesce((SELECT max(coalesce(q.FechaSaldada, @p0)::date - q.Fecha::date) FROM spCuotas q " &
+                          ", coalesce((SELECT max(coalesce(q.FechaSaldada::date, @p0::date - 1) - q.Fecha::date) FROM spCuotas q " &
                           "            WHERE q.PrestamoID = p.PrestamoID AND q.Fecha < @p0 AND q.Estado NOT IN (5, 8)), 0) AS MaxAtraso " &
                           fromPrestamos &
                           " WHERE p.ClienteID = @p1 ORDER BY p.Fecha, p.PrestamoID",

@@ -78,6 +78,7 @@ Namespace Global.DocPortes
                 texto.AppendLine()
                 texto.AppendLine("Firma: ____________________________")
                 Dim ruta As String = imprimir("Comprobantes", "Comprobante " & oTrans.TransaccionID, texto.ToString)
+                oLoans.guardarDigitalCopia(CStr(oTrans.TransaccionID), "Comprobantes", DigitalFilesTypes.Recibos_Retiros, texto.ToString)
                 debugg.handleMessage("El comprobante " & transaccionID & " se envió a la impresora (copia en " & ruta & ").")
             Catch ex As Exception
                 debugg.debugLog(ex, True, Nothing)

@@ -856,7 +856,8 @@ Namespace Global.ProBase
             oCopia.FrecuenciaDePagos = frecuencia
             oCopia.FechaInicioDeIncurrimiento = fechaInicio
             Dim ultimo As Integer = If(oCuotas.Count > 0, oCuotas.Max(Function(c) c.Numero), 0)
-            For Each oNueva In calcularCuotas(oCopia)
+            Dim oNuevas As prestamosDS.spCuotasDataTable = calcularCuotas(oCopia)
+            For Each oNueva In oNuevas
                 Dim oCuota As prestamosDS.spCuotasRow = oCuotas.NewspCuotasRow
                 oCuota.ItemArray = oNueva.ItemArray
                 oCuota.CuotaID = -oNueva.Numero
@@ -867,7 +868,8 @@ Namespace Global.ProBase
 
             prestamoRow.MontoAprobado += montoAdicional
             prestamoRow.Interes = interes
-            prestamoRow.CantidadDeCuotas = ultimo + cantidadDeCuotas
+            prestamoRow.CantidadDeCuotas = cuotasVigentes(oCuotas).Count
+            If oNuevas.Count > 0 Then prestamoRow.MontoPorPagos = oNuevas(0).Monto
             prestamoRow.FrecuenciaDePagos = frecuencia
             prestamoRow.Estado = If(tipo = tipoDeRestructuracion.Renegociar, estadoDePrestamo.Renegociado, estadoDePrestamo.Refinanciado)
             prestamoRow.EstadoModificado = currentTime

@@ -990,11 +990,16 @@ Namespace Global.ProBase
                 Next
                 texto.AppendLine("Total: " & moneda(oRecibo.Monto, cultura))
                 texto.AppendLine("Cobrado por: " & nombreDeEmpleado(oRecibo.EmpleadoID))
-                filePath = IO.Path.Combine(carpetaDeCopias(carpeta, tipo), IOBase.nombreDeArchivo(recibo) & " " & Format(currentTime, "yyyyMMddHHmmss") & ".txt")
-                IO.File.WriteAllText(filePath, texto.ToString, New Text.UTF8Encoding(False))
+                guardarDigitalCopia(recibo, carpeta, tipo, texto.ToString)
             Catch ex As Exception
                 debugg.debugLog(ex, True, Nothing)
             End Try
+        End Sub
+
+        ''' <summary>Guarda ese texto como copia digital del documento id (la que descargarDigitalCopia abre); filePath queda en ella.</summary>
+        Public Sub guardarDigitalCopia(id As String, carpeta As String, tipo As DigitalFilesTypes, texto As String)
+            filePath = IO.Path.Combine(carpetaDeCopias(carpeta, tipo), IOBase.nombreDeArchivo(id) & " " & Format(currentTime, "yyyyMMddHHmmss") & ".txt")
+            IO.File.WriteAllText(filePath, texto, New Text.UTF8Encoding(False))
         End Sub
 #End Region
 

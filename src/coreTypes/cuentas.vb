@@ -74,9 +74,9 @@ Namespace Global.coreTypes
         End Enum
 
         ''' <summary>Tipo de la transacción más reciente de una libreta (TipoDeTransReciente).</summary>
-        ''' <remarks>0 y 1 son depósito y retiro, como en transaccion.</remarks>
+        ''' <remarks>0 y 1 son depósito y retiro, como en transaccion: la libreta imprime el 1 como retiro.</remarks>
         Public Enum tipoDeTransaccion
-            remesaParaDebitoProgramado = 2
+            remesaParaDebitoProgramado = 1
         End Enum
 
         ''' <summary>Página de transacciones que carga distributeTransacciones.</summary>

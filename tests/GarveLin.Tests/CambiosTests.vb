@@ -213,7 +213,11 @@ Public Class CambiosTests
             ' 6,000 de capital, 100 de interés de la cuota que vence hoy y 500 adicionales: 3 cuotas nuevas.
             Assert.Equal({7S, 8S, 9S}, cuotas(PTent).Select(Function(c) CShort(c.Numero)).ToArray())
             Assert.Equal(6600D, cuotas(PTent).Sum(Function(c) c.Principal))
-            Assert.Equal(CShort(estadoDePrestamo.Refinanciado), PTent.oLoans.spPrestamosTA.spPrestamoID(prestamoID)(0).Estado)
+            Dim oPrestamo As prestamosDS.spPrestamosRow = PTent.oLoans.spPrestamosTA.spPrestamoID(prestamoID)(0)
+            Assert.Equal(CShort(estadoDePrestamo.Refinanciado), oPrestamo.Estado)
+            ' El préstamo describe sus cuotas vivas: cuántas son y cuánto es cada una.
+            Assert.Equal(3, oPrestamo.CantidadDeCuotas)
+            Assert.Equal(cuotas(PTent)(0).Monto, oPrestamo.MontoPorPagos)
             Assert.Equal(3, lc.ListCuotas.Items.Count)
             Assert.Contains("reacreditado", ultimaNota())
         Finally

@@ -73,6 +73,38 @@ Public Class CuentasTests
     End Sub
 
     <Fact>
+    Public Sub LaLibretaImprimeCadaTransaccionEnSuLineaYElComprobanteImpresoSeVe()
+        conCuentas(Sub(PTent, oCuentas)
+                       Dim cuentaID As String = crearCuenta(PTent, nuevoCliente(PTent, "Rosa", "Almonte"), Nothing, "3")
+                       elegir(oCuentas.ListCuentas, 0)
+                       Using Prueba.contestar(Function(f) False)
+                           oCuentas.CrearNuevaToolStripMenuItem.PerformClick()
+                       End Using
+                       For Each oEnlace As LinkLabel In {oCuentas.lnkDepositos, oCuentas.lnkRetiros}
+                           transaccion(oCuentas, oEnlace, If(oEnlace Is oCuentas.lnkDepositos, "500", "200"))
+                           Using Prueba.contestar(Function(f) False)
+                               oCuentas.ActualizarToolStripMenuItem.PerformClick()
+                           End Using
+                       Next
+                       Assert.Equal(2, PTent.oLoans.spLibretasTA.spLibretasCuentaIDEstado(cuentaID, 1)(0).LineaReciente)
+                       Dim linea = Function(n As Integer) IO.File.ReadAllText(IO.Directory.GetFiles(CoreDB.IOBase.carpetaDeDatos("Libretas"), "Libreta " & cuentaID & " * linea " & n & ".txt").Single())
+                       ' El depósito en la primera columna de montos, el retiro en la segunda.
+                       Assert.Contains("RD$500.00".PadLeft(16) & Space(16), linea(1))
+                       Assert.Contains(Space(16) & "RD$200.00".PadLeft(16), linea(2))
+
+                       ' El comprobante impreso queda donde Ver Comprobante lo busca.
+                       Prueba.mensajes.Clear()
+                       Using Prueba.contestar(Function(f) False)
+                           elegir(oCuentas.ListTransacciones, 0)
+                           oCuentas.ImprimirComprobanteToolStripMenuItem.PerformClick()
+                           oCuentas.VerComprobanteToolStripMenuItem.PerformClick()
+                       End Using
+                       Assert.DoesNotContain(Prueba.mensajes, Function(m) m.StartsWith("No hay copias"))
+                       Assert.Contains("Comprobante de Retiro", IO.File.ReadAllText(PTent.oLoans.filePath))
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AnularLaTransaccionMasRecienteLaRevierte()
         conCuentas(Sub(PTent, oCuentas)
                        Dim cuentaID As String = crearCuenta(PTent, nuevoCliente(PTent, "Rosa", "Almonte"), Nothing, "3")
@@ -150,6 +182,10 @@ Public Class CuentasTests
                            PTent.oLoans.spTransaccionesTA.spInsertarTransaccion(cuentaID, i, False, 0, 0, Now, 1, TransaccionesEstado.Vigente)
                        Next
                        oCuentas.loadCuentas(cuentaID, apartaciones.CuentaID)
+                       ' Los cuatro enlaces se ven dentro de la pestaña, también con la letra más grande de Mono.
+                       For Each oEnlace As LinkLabel In {oCuentas.lnkFirst, oCuentas.lnkPrevias, oCuentas.lnkRecientes, oCuentas.lnkLast}
+                           Assert.True(oCuentas.TabDeposits.ClientRectangle.Contains(oEnlace.Bounds), oEnlace.Name)
+                       Next
                        Assert.Equal("45 26", pagina(oCuentas))
                        pulsar(oCuentas.lnkPrevias)
                        Assert.Equal("25 6", pagina(oCuentas))

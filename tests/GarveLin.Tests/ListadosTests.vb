@@ -165,6 +165,30 @@ Public Class ListadosTests
                    End Sub)
     End Sub
 
+    ''' <summary>Pone el puntero en el centro de la zona de la lista y le pasa ese movimiento a sus filas (ItemControl de Mono).</summary>
+    Private Shared Sub moverPuntero(oLista As ListView, zona As Drawing.Rectangle)
+        Cursor.Position = oLista.PointToScreen(New Drawing.Point(zona.X + zona.Width \ 2, zona.Y + zona.Height \ 2))
+        Dim oFilas As Object = GetType(ListView).GetField("item_control", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(oLista)
+        GetType(Control).GetMethod("OnMouseMove", BindingFlags.NonPublic Or BindingFlags.Instance).
+            Invoke(oFilas, {New MouseEventArgs(MouseButtons.None, 0, 0, 0, 0)})
+    End Sub
+
+    <Fact>
+    Public Sub LaListaLlenadaConMenosPrestamosBajoElPunteroSigueAlMoverlo()
+        conPestana(Sub(oPTent, oLoan)
+                       Dim rosa As Integer = cliente(oPTent, "Rosa", "Mena")
+                       For i As Integer = 1 To 9
+                           prestamo(oPTent, "H" & i, rosa, Sub(f) If i = 1 Then f.Estado = estadoDePrestamo.Renegociado)
+                       Next
+                       listar(oLoan, AddressOf oLoan.allContractsToolStripB.PerformClick)
+                       moverPuntero(oLoan.ListPrestamos, oLoan.ListPrestamos.Items(8).Bounds)
+                       Assert.Equal("H1", listar(oLoan, AddressOf oLoan.ToolStripRenegociado.PerformClick))
+                       ' El puntero sale de la única fila: Mono buscaba la fila 9 que ya no está.
+                       moverPuntero(oLoan.ListPrestamos, New Drawing.Rectangle(oLoan.ListPrestamos.ClientSize.Width - 20, oLoan.ListPrestamos.ClientSize.Height - 20, 1, 1))
+                       Assert.Equal("H1", oLoan.ListPrestamos.Items(0).Text)
+                   End Sub)
+    End Sub
+
     <Fact>
     Public Sub ReapartaPorEstadoYApartaSaldadosColectando()
         conPestana(Sub(oPTent, oLoan)

@@ -223,6 +223,10 @@ Public Class LoginTests
                 oLogin.cmdAddUser.PerformClick()
                 Assert.Contains(Prueba.mensajes, Function(m) m.Contains("nombre del usuario nuevo"))
                 oLogin.txtNombre.Text = "pedro"
+                oLogin.txtTarget.Text = ""
+                oLogin.cmdAddUser.PerformClick()
+                Assert.Contains(Prueba.mensajes, Function(m) m.Contains("correo al que se enviarán las credenciales"))
+                oLogin.txtTarget.Text = "caja@example.com"
                 oLogin.txtPassWord.Text = "mala"
                 oLogin.cmdAddUser.PerformClick()
                 Assert.Contains(Prueba.mensajes, Function(m) m.Contains("clave de un administrador"))

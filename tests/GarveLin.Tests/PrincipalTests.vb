@@ -204,8 +204,18 @@ Public Class PrincipalTests
     End Sub
 
     <Fact>
-    Public Sub LosUsuariosSeBorranYSuClaveSeEnviaPorCorreo()
+    Public Sub LosUsuariosSeAgreganSeBorranYSuClaveSeEnviaPorCorreo()
         conVentana(Sub(oPTent)
+                       ' Agregar Usuario: el empleado elegido en la lista, el usuario y la clave; el correo es el del empleado.
+                       Using New ContestarSi("pedro", "clave1") With {.elegir = Sub(f)
+                                                                                 CType(f, CoreBase.frmItemList).txtBuscar.Text = "1"
+                                                                                 CType(f, CoreBase.frmItemList).btnAceptar.PerformClick()
+                                                                             End Sub}
+                           oPTent.AgregarUsuarioToolStripMenuItem.PerformClick()
+                       End Using
+                       Dim oPedro = oPTent.oLogin.oDataBase.spUsuariosTA.spUsuario("pedro")(0)
+                       Assert.Equal("clave1", oPedro.Clave)
+                       Assert.Equal("ana@example.com", oPedro.Correo)
                        oPTent.oLogin.oDataBase.spUsuariosTA.Insert("luis", "secreta", 1, "luis@example.com")
                        ' Un servidor SMTP mínimo que guarda lo que recibe.
                        Dim oServidor As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)

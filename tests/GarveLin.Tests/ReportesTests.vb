@@ -162,6 +162,33 @@ Public Class ReportesTests
     End Sub
 
     <Fact>
+    Public Sub ElHistorialDeCreditoCuentaElAtrasoHastaHoyComoLasCuotasVencidas()
+        Dim oPT As GarveLin.frmPresTent = Prueba.iniciarSesion()
+        Try
+            ' Un préstamo con una sola cuota, sin pagar, vencida hace 5 días.
+            Dim oLoans As ProBase.loanDocuments = oPT.oLoans
+            Dim oPrestamos As New prestamosDS.spPrestamosDataTable
+            Dim oPrestamo As prestamosDS.spPrestamosRow = oPrestamos.NewspPrestamosRow()
+            oPrestamo.PrestamoID = "P-2" : oPrestamo.ClienteID = Prueba.nuevoCliente(oLoans, "Rosa", "Díaz") : oPrestamo.EmpleadoID = curConf.curEmpleadoID
+            oPrestamos.AddspPrestamosRow(oPrestamo)
+            oLoans.spPrestamosTA.Update(oPrestamos)
+            Dim oCuotas As New prestamosDS.spCuotasDataTable
+            Dim oCuota As prestamosDS.spCuotasRow = oCuotas.NewspCuotasRow()
+            oCuota.PrestamoID = "P-2" : oCuota.Numero = 1 : oCuota.Fecha = oLoans.currentDate.AddDays(-5) : oCuota.Monto = 600D
+            oCuotas.AddspCuotasRow(oCuota)
+            oLoans.spCuotasTA.Update(oCuotas)
+            Using aceptarTodo()
+                oPT.InformeDeCuotasVencidasToolStripMenuItem.PerformClick()
+                oPT.HistorialDeCréditoCortoToolStripMenuItem.PerformClick()
+            End Using
+            Assert.Equal("5", linea(informe("Informe_De_Cuotas_Vencidas"), "Rosa Díaz")(5))
+            Assert.Contains("Mayor atraso: 5 días", informe("Historial_De_Credito_" & oPrestamo.ClienteID))
+        Finally
+            cerrar(oPT)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LosBalancesDeCuentasCuentanSoloLasTransaccionesVigentesHastaLaFecha()
         Dim oPT As GarveLin.frmPresTent = Prueba.iniciarSesion()
         Try
