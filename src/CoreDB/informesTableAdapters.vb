@@ -87,7 +87,7 @@ Namespace Global.CoreDB.informesTableAdapters
 
         ''' <summary>
         ''' @p0 es el corte (exclusivo): Cargos son las cuotas y los demás cargos fechados antes del
-        ''' corte; Cobrado, los abonos vigentes antes del corte; Vencido, lo que falta de los
+        ''' corte, sin los desactivados ni los eliminados (Estado 5 y 8), como en lo que sigue; Cobrado, los abonos vigentes antes del corte; Vencido, lo que falta de los
         ''' cargos vencidos antes del corte que no estaban saldados al corte; CuotasVencidas, las
         ''' cuotas con algo vencido.
         ''' </summary>
@@ -100,14 +100,14 @@ Namespace Global.CoreDB.informesTableAdapters
             "       coalesce((SELECT i.Numero FROM spIDCards i WHERE i.EntidadID = p.ClienteID AND i.Entidad = 1 " &
             "                  ORDER BY i.Estado DESC, i.IDCardID LIMIT 1), '') AS Cedula, " &
             "       coalesce((SELECT sum(v.Monto - coalesce(v.Descuento, 0)) FROM spPagosView v " &
-            "                  WHERE v.PrestamoID = p.PrestamoID AND (v.Orden = 0 OR v.Fecha < @p0)), 0) AS Cargos, " &
+            "                  WHERE v.PrestamoID = p.PrestamoID AND v.Estado NOT IN (5, 8) AND (v.Orden = 0 OR v.Fecha < @p0)), 0) AS Cargos, " &
             "       coalesce((SELECT sum(a.Abono) FROM spAbonos a " &
             "                  WHERE a.PrestamoID = p.PrestamoID AND a.Estado <> 0 AND a.FechaTransaccion < @p0), 0) AS Cobrado, " &
             "       coalesce((SELECT sum(greatest(v.Monto - coalesce(v.Descuento, 0) - " &
             "                        coalesce((SELECT sum(a.Abono) FROM spAbonos a WHERE a.CuotaID = v.PagoID AND a.Estado <> 0 AND a.FechaTransaccion < @p0), 0), 0)) " &
-            "                   FROM spPagosView v WHERE v.PrestamoID = p.PrestamoID AND v.Fecha < @p0 " &
+            "                   FROM spPagosView v WHERE v.PrestamoID = p.PrestamoID AND v.Estado NOT IN (5, 8) AND v.Fecha < @p0 " &
             "                    AND NOT (v.Estado = 4 AND (v.FechaSaldada IS NULL OR v.FechaSaldada < @p0))), 0) AS Vencido, " &
-            "       (SELECT count(*) FROM spPagosView v WHERE v.PrestamoID = p.PrestamoID AND v.Orden = 0 AND v.Fecha < @p0 " &
+            "       (SELECT count(*) FROM spPagosView v WHERE v.PrestamoID = p.PrestamoID AND v.Orden = 0 AND v.Estado NOT IN (5, 8) AND v.Fecha < @p0 " &
             "           AND NOT (v.Estado = 4 AND (v.FechaSaldada IS NULL OR v.FechaSaldada < @p0)) " &
             "           AND v.Monto - coalesce(v.Descuento, 0) > coalesce((SELECT sum(a.Abono) FROM spAbonos a WHERE a.CuotaID = v.PagoID AND a.Estado <> 0 AND a.FechaTransaccion < @p0), 0)) AS CuotasVencidas "
 

@@ -137,6 +137,29 @@ Public Class GestionTests
     End Sub
 
     <Fact>
+    Public Sub LaCondicionDeUnaGarantiaDelClienteSeGuarda()
+        Dim oPres As GarveLin.frmPresTent = Prueba.iniciarSesion()
+        Try
+            Dim oLC As GarveLin.LoanControl = comenzarPrestamo(oPres, "Marta")
+            consultar("INSERT INTO spGarantias (ClienteID, Articulo) SELECT ClienteID, 'Nevera' FROM spClientes WHERE Nombres = @p0", "Marta")
+            ' Gestionar Préstamos, Ver Garantías; Manejar Garantía (cerrada sin cambios) vuelve a llenar la lista con la garantía nueva.
+            oLC.btnGestionarPrestamos.PerformClick()
+            GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                Invoke(oLC.lnkSwitchCuotas, {New LinkLabelLinkClickedEventArgs(oLC.lnkSwitchCuotas.Links(0))})
+            oLC.garantiaList.Focus()
+            Using Prueba.contestar(Function(oForm) False)
+                oLC.ManejarGarantíaToolStripMenuItem.PerformClick()
+            End Using
+            oLC.garantiaList.Focus()
+            oLC.garantiaList.Items(0).Focused = True
+            oLC.BuenaToolStripMenuItem.PerformClick()
+            Assert.Equal(CShort(GarantiaCondicion.Buena), CShort(consultar("SELECT Condicion FROM spGarantias")))
+        Finally
+            cerrar(oPres)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UnPrestamoGuardadoSeRevisaCambiaYDeclina()
         Dim oPres As GarveLin.frmPresTent = Prueba.iniciarSesion()
         Try

@@ -165,7 +165,7 @@ Public Class ReportesTests
     Public Sub ElHistorialDeCreditoCuentaElAtrasoHastaHoyComoLasCuotasVencidas()
         Dim oPT As GarveLin.frmPresTent = Prueba.iniciarSesion()
         Try
-            ' Un préstamo con una sola cuota, sin pagar, vencida hace 5 días.
+            ' Un préstamo con una cuota sin pagar vencida hace 5 días y otra desactivada (reacreditada) de hace 10.
             Dim oLoans As ProBase.loanDocuments = oPT.oLoans
             Dim oPrestamos As New prestamosDS.spPrestamosDataTable
             Dim oPrestamo As prestamosDS.spPrestamosRow = oPrestamos.NewspPrestamosRow()
@@ -173,16 +173,21 @@ Public Class ReportesTests
             oPrestamos.AddspPrestamosRow(oPrestamo)
             oLoans.spPrestamosTA.Update(oPrestamos)
             Dim oCuotas As New prestamosDS.spCuotasDataTable
-            Dim oCuota As prestamosDS.spCuotasRow = oCuotas.NewspCuotasRow()
-            oCuota.PrestamoID = "P-2" : oCuota.Numero = 1 : oCuota.Fecha = oLoans.currentDate.AddDays(-5) : oCuota.Monto = 600D
-            oCuotas.AddspCuotasRow(oCuota)
+            For Each dias As Integer In {5, 10}
+                Dim oCuota As prestamosDS.spCuotasRow = oCuotas.NewspCuotasRow()
+                oCuota.PrestamoID = "P-2" : oCuota.Numero = dias \ 5 : oCuota.Fecha = oLoans.currentDate.AddDays(-dias) : oCuota.Monto = 600D
+                If dias = 10 Then oCuota.Estado = ProBase.loanDocuments.cargoDesactivado
+                oCuotas.AddspCuotasRow(oCuota)
+            Next
             oLoans.spCuotasTA.Update(oCuotas)
             Using aceptarTodo()
                 oPT.InformeDeCuotasVencidasToolStripMenuItem.PerformClick()
                 oPT.HistorialDeCréditoCortoToolStripMenuItem.PerformClick()
             End Using
             Assert.Equal("5", linea(informe("Informe_De_Cuotas_Vencidas"), "Rosa Díaz")(5))
-            Assert.Contains("Mayor atraso: 5 días", informe("Historial_De_Credito_" & oPrestamo.ClienteID))
+            Dim historial As String = informe("Historial_De_Credito_" & oPrestamo.ClienteID)
+            Assert.Contains("Mayor atraso: 5 días", historial)
+            Assert.Contains("Cuotas vencidas sin pagar: 1", historial)
         Finally
             cerrar(oPT)
         End Try
