@@ -87,9 +87,9 @@ Namespace Global.CoreDB.informesTableAdapters
 
         ''' <summary>
         ''' @p0 es el corte (exclusivo): Cargos son las cuotas y los demás cargos fechados antes del
-        ''' corte, sin los desactivados ni los eliminados (Estado 5 y 8), como en lo que sigue; Cobrado, los abonos vigentes antes del corte; Vencido, lo que falta de los
+        ''' corte; Cobrado, los abonos vigentes antes del corte; Vencido, lo que falta de los
         ''' cargos vencidos antes del corte que no estaban saldados al corte; CuotasVencidas, las
-        ''' cuotas con algo vencido.
+        ''' cuotas con algo vencido. Los cargos desactivados o eliminados (Estado 5 y 8) no cuentan.
         ''' </summary>
         Private Const selectPrestamos As String =
             "SELECT p.PrestamoID, p.Fecha, p.FechaSaldado, p.ClienteID, " &
