@@ -60,10 +60,10 @@ Partial Public Class frmPresTent
                 End If
 
                 ' The view at index 0 is taken here whatever listViewIndex is, and its
-                ' seguroCuotaNumero below decides which branch runs. An index at or past the end
-                ' of oCuotaViews leaves curCuotaView empty, and then no abonos or moras are
-                ' gathered at all.
-                If listViewIndex < ManageLoan.oCuotaViews.Length Then
+                ' seguroCuotaNumero below decides which branch runs. The row's own view is at
+                ' listViewIndex + 1 (slot 0 is the placeholder); past the end of oCuotaViews
+                ' curCuotaView is left empty, and then no abonos or moras are gathered at all.
+                If listViewIndex + 1 < ManageLoan.oCuotaViews.Length Then
                     ManageLoan.curCuotaView = ManageLoan.oCuotaViews.GetValue(0)
                 Else
                     ManageLoan.curCuotaView = Nothing
@@ -72,7 +72,7 @@ Partial Public Class frmPresTent
                 'buscar los abonos a la siguiente cuota, aparte de abonos de dias -- ojooo a la cuota, se supone de seguro.
                 If Not IsNothing(ManageLoan.curCuotaView) Then
                     If ManageLoan.curCuotaView.seguroCuotaNumero = 0 Then
-                        ManageLoan.curCuotaView = ManageLoan.oCuotaViews.GetValue(listViewIndex)
+                        ManageLoan.curCuotaView = ManageLoan.oCuotaViews.GetValue(listViewIndex + 1)
                         ' The loop variable is the shared oLoans.spAbonosRow, so after the loop
                         ' that member holds the last row of curAbonosTable, not a matching one.
                         For Each oLoans.spAbonosRow In ManageLoan.curAbonosTable

@@ -258,7 +258,7 @@ Namespace Global.CoreDB.prestamosDSTableAdapters
 
         ''' <summary>El vencimiento de la cuota número numero del préstamo (Date.MinValue si no existe).</summary>
         Public Function spCuotaFecha(prestamoID As String, numero As Integer) As Date
-            Return CDate(escalar("SELECT Fecha FROM spCuotas WHERE PrestamoID = @p0 AND Numero = @p1 ORDER BY CuotaID LIMIT 1", prestamoID, numero))
+            Return CDate(escalar("SELECT Fecha FROM spCuotas WHERE PrestamoID = @p0 AND Numero = @p1 ORDER BY Estado IN (5, 8), CuotaID LIMIT 1", prestamoID, numero))
         End Function
 
         Public Function Update(row As prestamosDS.spCuotasRow) As Integer

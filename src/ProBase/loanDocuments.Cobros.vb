@@ -652,7 +652,7 @@ Namespace Global.ProBase
             Dim acumulado As Decimal = 0
             For k As Integer = 0 To n - 1
                 Dim numero As Integer = Math.Max(1, desdeCuota) + k
-                Dim oCuota As prestamosDS.spCuotasRow = oCuotas.FirstOrDefault(Function(c) c.Numero = numero)
+                Dim oCuota As prestamosDS.spCuotasRow = cuotasVigentes(oCuotas).FirstOrDefault(Function(c) c.Numero = numero)
                 Dim vence As Date = If(oCuota IsNot Nothing, oCuota.Fecha, fechaDeVencimientoCuota(fechaInicio, oPrestamo.FrecuenciaDePagos, numero))
                 If excluirFestivos Then vence = proximoDiaHabil(vence)
                 Dim oPago As segurosDS.spSegurosPagosRow = oPagos.NewspSegurosPagosRow
@@ -821,9 +821,10 @@ Namespace Global.ProBase
 
         ''' <summary>
         ''' Reestructura un préstamo (renegociar o reacreditar): el capital pendiente de sus cuotas
-        ''' no saldadas (con los intereses de las ya vencidas) más el monto adicional se reparte en
-        ''' cuotas nuevas con la tasa, la cantidad, la frecuencia y la fecha dadas, numeradas tras las
-        ''' existentes; las cuotas viejas pendientes quedan desactivadas. Devuelve el capital nuevo.
+        ''' no saldadas (con los intereses, las moras y los impuestos de las ya vencidas) más el monto
+        ''' adicional se reparte en cuotas nuevas con la tasa, la cantidad, la frecuencia y la fecha
+        ''' dadas, numeradas tras las vigentes; las cuotas viejas pendientes quedan desactivadas con
+        ''' sus moras e impuestos pendientes. Devuelve el capital nuevo.
         ''' </summary>
         Public Function reestructurarPrestamo(prestamoRow As prestamosDS.spPrestamosRow, tipo As tipoDeRestructuracion, montoAdicional As Decimal,
                                               interes As Decimal, cantidadDeCuotas As Integer, frecuencia As Integer, fechaInicio As Date,
@@ -835,6 +836,7 @@ Namespace Global.ProBase
                 oAbonado(oAbono.CuotaID) = If(oAbonado.ContainsKey(oAbono.CuotaID), oAbonado(oAbono.CuotaID), 0D) + oAbono.Abono
             Next
             Dim capital As Decimal = montoAdicional
+            Dim oVencidas As New Dictionary(Of Long, Boolean)
             For Each oCuota In oCuotas.Where(Function(c) c.Estado = cargoPendiente)
                 ' Lo abonado a una cuota cubre primero sus intereses y después su capital.
                 Dim abonado As Decimal = If(oAbonado.ContainsKey(oCuota.CuotaID), oAbonado(oCuota.CuotaID), 0D)
@@ -842,7 +844,20 @@ Namespace Global.ProBase
                 Dim capitalPendiente As Decimal = oCuota.Principal - Math.Max(0D, abonado - oCuota.Interes)
                 capital += Math.Max(0D, capitalPendiente)
                 If oCuota.Fecha.Date <= currentDate Then capital += interesPendiente
+                oVencidas(oCuota.CuotaID) = oCuota.Fecha.Date <= currentDate
                 oCuota.Estado = cargoDesactivado
+            Next
+            ' Lo pendiente de las moras y los impuestos de las cuotas vencidas pasa al capital nuevo.
+            Dim oMoras As cobrosDS.spMorasDataTable = cobrosMorasTA.spMorasPrestamoID(prestamoRow.PrestamoID)
+            Dim oImpuestos As cobrosDS.spImpuestosDataTable = cobrosImpuestosTA.spImpuestosPrestamoID(prestamoRow.PrestamoID)
+            Dim pendienteDe = Function(cargoID As Long, monto As Decimal, descuento As Decimal) monto - descuento - If(oAbonado.ContainsKey(cargoID), oAbonado(cargoID), 0D)
+            For Each oMora In oMoras.Where(Function(c) c.Estado = cargoPendiente AndAlso oVencidas.ContainsKey(c.CuotaID))
+                capital += pendienteDe(oMora.MoraID, oMora.Monto, oMora.Descuento)
+                oMora.Estado = cargoDesactivado
+            Next
+            For Each oImpuesto In oImpuestos.Where(Function(c) c.Estado = cargoPendiente AndAlso oVencidas.ContainsKey(c.CuotaID))
+                If oVencidas(oImpuesto.CuotaID) Then capital += pendienteDe(oImpuesto.ImpuestoID, oImpuesto.Monto, oImpuesto.Descuento)
+                oImpuesto.Estado = cargoDesactivado
             Next
             If capital <= 0 Then Throw New InvalidOperationException("El préstamo " & prestamoRow.PrestamoID & " no tiene capital que reestructurar.")
 
@@ -855,7 +870,7 @@ Namespace Global.ProBase
             oCopia.CantidadDeCuotas = cantidadDeCuotas
             oCopia.FrecuenciaDePagos = frecuencia
             oCopia.FechaInicioDeIncurrimiento = fechaInicio
-            Dim ultimo As Integer = If(oCuotas.Count > 0, oCuotas.Max(Function(c) c.Numero), 0)
+            Dim ultimo As Integer = cuotasVigentes(oCuotas).Select(Function(c) c.Numero).DefaultIfEmpty(0).Max()
             Dim oNuevas As prestamosDS.spCuotasDataTable = calcularCuotas(oCopia)
             For Each oNueva In oNuevas
                 Dim oCuota As prestamosDS.spCuotasRow = oCuotas.NewspCuotasRow
@@ -865,6 +880,8 @@ Namespace Global.ProBase
                 oCuotas.AddspCuotasRow(oCuota)
             Next
             spCuotasTA.Update(oCuotas)
+            cobrosMorasTA.Update(oMoras)
+            cobrosImpuestosTA.Update(oImpuestos)
 
             prestamoRow.MontoAprobado += montoAdicional
             prestamoRow.Interes = interes
@@ -904,7 +921,7 @@ Namespace Global.ProBase
             Dim oVigentes = cuotasVigentes(oCuotas)
             If oVigentes.Count = 0 Then Throw New InvalidOperationException("El préstamo " & prestamoRow.PrestamoID & " no tiene cuotas a las que agregar.")
             Dim oUltima As prestamosDS.spCuotasRow = oVigentes.Last()
-            Dim ultimo As Integer = oCuotas.Max(Function(c) c.Numero)
+            Dim ultimo As Integer = oUltima.Numero
             Dim anterior As Date = oUltima.Fecha
             For k As Integer = 1 To cantidad
                 Dim oCuota As prestamosDS.spCuotasRow = oCuotas.NewspCuotasRow

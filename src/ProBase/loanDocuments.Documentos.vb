@@ -123,13 +123,13 @@ Namespace Global.ProBase
             Public montoProximaCuota As Decimal
         End Class
 
-        ''' <summary>El saldo del préstamo: cargos no saldados menos descuentos y abonos vigentes.</summary>
+        ''' <summary>El saldo del préstamo: cargos no saldados (ni desactivados ni eliminados) menos descuentos y abonos vigentes.</summary>
         Public Function calcularSaldoDelDocumento(prestamoID As String) As saldoDePrestamo
             Dim oSaldo As New saldoDePrestamo
-            Dim oCargos As prestamosDS.spPagosViewDataTable = spPagosViewTA.spPagosViewPrestamoIDNotEstados(prestamoID, estadoSaldado, estadoSaldado)
+            Dim oCargos As prestamosDS.spPagosViewDataTable = spPagosViewTA.spPagosViewPrestamoIDNotEstados(prestamoID, cargoDesactivado, cargoEliminado)
             Dim oAbonos As cobrosDS.spAbonosDataTable = spAbonosTA.spAbonosPrestamoIDEstadoRows(estados.vigente, prestamoID)
 
-            For Each oCargo As prestamosDS.spPagosViewRow In oCargos
+            For Each oCargo As prestamosDS.spPagosViewRow In oCargos.Where(Function(c) c.Estado <> estadoSaldado)
                 Dim pagoID As Long = oCargo.PagoID
                 Dim abonado As Decimal = oAbonos.Where(Function(a) a.CuotaID = pagoID).Sum(Function(a) a.Abono)
                 Dim pendiente As Decimal = oCargo.Monto - oCargo.Descuento - abonado
@@ -249,14 +249,14 @@ Namespace Global.ProBase
             m("[FrecuenciaDePagos]") = [Enum].GetName(GetType(FrecuenciaDePagos), oRow.FrecuenciaDePagos)
             m("[Interes]") = Config.curConf.smoothDecimals(oRow.Interes) & "%"
             m("[Termino]") = Config.curConf.smoothDecimals(oRow.Termino)
-            m("[PorcentajeMoratorio]") = Config.curConf.smoothDecimals(oRow.PorcentajeMoratorio) & "%"
+            m("[PorcentajeMoratorio]") = Config.curConf.smoothDecimals(porcentajeDeMora(oRow)) & "%"
             m("[FechaDelPrestamo]") = Config.curConf.shortFecha(oRow.Fecha)
             m("[Placa]") = If(oRow.Placa, "")
             m("[Chasis]") = If(oRow.Chasis, "")
             m("[PlacaNombre]") = Config.curConf.PrestamoPlacaNombre
             m("[SerieNombre]") = Config.curConf.PrestamoSerieNombre
 
-            Dim oCuotas As prestamosDS.spCuotasDataTable = spCuotasTA.spCuotasPrestamoID(oRow.PrestamoID)
+            Dim oCuotas As List(Of prestamosDS.spCuotasRow) = cuotasVigentes(spCuotasTA.spCuotasPrestamoID(oRow.PrestamoID))
             m("[FechaPrimeraCuota]") = If(oCuotas.Count > 0, Config.curConf.shortFecha(oCuotas(0).Fecha), "")
             m("[FechaUltimaCuota]") = If(oCuotas.Count > 0, Config.curConf.shortFecha(oCuotas(oCuotas.Count - 1).Fecha), "")
 
@@ -355,6 +355,9 @@ Namespace Global.ProBase
                 End If
             Catch ex As Exception
                 debugg.debugLog(ex, True, Nothing)
+            Finally
+                ' Terminado el documento, la lista de cuotas vuelve a mostrar el detalle de los abonos.
+                If ventanaPrincipal() IsNot Nothing Then ventanaPrincipal().creatingInforme = False
             End Try
         End Sub
 
@@ -502,14 +505,14 @@ Namespace Global.ProBase
 
                 lineas.AppendLine(If(detallado, "No.  Vence        Capital          Interés          Seguro           Impuesto         Total            Estado",
                                                 "No.  Vence        Capital          Interés          Cuota            Estado"))
-                For Each oCuota As prestamosDS.spCuotasRow In oCuotas
+                For Each oCuota As prestamosDS.spCuotasRow In cuotasVigentes(oCuotas)
                     Dim numero As Integer = oCuota.Numero
                     Dim cuota As Decimal = oCuota.Monto - oCuota.Descuento
                     Dim linea As String = numero.ToString.PadRight(5) & Config.curConf.shortFecha(oCuota.Fecha).PadRight(13) &
                                           moneda(oCuota.Principal, oRow.Moneda).PadRight(17) & moneda(oCuota.Interes, oRow.Moneda).PadRight(17)
                     If detallado Then
-                        Dim seguro As Decimal = oSeguros.Where(Function(s) s.Numero = numero).Sum(Function(s) s.Monto)
-                        Dim impuesto As Decimal = oImpuestos.Where(Function(i) i.Numero = numero).Sum(Function(i) i.Monto)
+                        Dim seguro As Decimal = oSeguros.Where(Function(s) s.Numero = numero AndAlso s.Estado <> cargoDesactivado AndAlso s.Estado <> cargoEliminado).Sum(Function(s) s.Monto)
+                        Dim impuesto As Decimal = oImpuestos.Where(Function(i) i.Numero = numero AndAlso i.Estado <> cargoDesactivado AndAlso i.Estado <> cargoEliminado).Sum(Function(i) i.Monto)
                         cuota += seguro + impuesto
                         linea &= moneda(seguro, oRow.Moneda).PadRight(17) & moneda(impuesto, oRow.Moneda).PadRight(17)
                     End If

@@ -202,6 +202,19 @@ Public Class CambiosTests
         Dim PTent As GarveLin.frmPresTent = prepararPrestamo()
         Try
             Dim lc As GarveLin.LoanControl = PTent.ManageLoan
+            ' La cuota 1 venció hace 20 días: Recalcular Moras le pone su mora; tiene además un impuesto de 7.00.
+            Dim oCuotas As prestamosDS.spCuotasDataTable = PTent.oLoans.spCuotasTA.spCuotasPrestamoID(prestamoID)
+            oCuotas(0).Fecha = PTent.oLoans.currentDate.AddDays(-20)
+            PTent.oLoans.spCuotasTA.Update(oCuotas)
+            Dim oImpuesto As cobrosDS.spImpuestosRow = New cobrosDS.spImpuestosDataTable().NewspImpuestosRow()
+            oImpuesto.PrestamoID = prestamoID : oImpuesto.CuotaID = oCuotas(0).CuotaID : oImpuesto.Numero = 1 : oImpuesto.Monto = 7 : oImpuesto.Fecha = oCuotas(0).Fecha
+            oImpuesto.Table.Rows.Add(oImpuesto)
+            Call New cobrosDSTableAdapters.spImpuestosTableAdapter().Update(oImpuesto)
+            clic(lc.RecalcularMorasToolStripMenuItem)
+            Dim moras As Func(Of cobrosDS.spMorasDataTable) = Function() New cobrosDSTableAdapters.spMorasTableAdapter().spMorasPrestamoID(prestamoID)
+            Dim mora As Decimal = moras()(0).Monto
+            Assert.True(mora > 0)
+
             clic(lc.RevolverToolStripMenuItem, responder:=Function(oForm)
                 Dim oRefinanciar As ProBase.frmRefinanciar = TryCast(oForm, ProBase.frmRefinanciar)
                 If oRefinanciar Is Nothing Then Return False
@@ -210,9 +223,11 @@ Public Class CambiosTests
                 oRefinanciar.BeginInvoke(Sub() oRefinanciar.btnAceptar.PerformClick())
                 Return True
             End Function)
-            ' 6,000 de capital, 100 de interés de la cuota que vence hoy y 500 adicionales: 3 cuotas nuevas.
-            Assert.Equal({7S, 8S, 9S}, cuotas(PTent).Select(Function(c) CShort(c.Numero)).ToArray())
-            Assert.Equal(6600D, cuotas(PTent).Sum(Function(c) c.Principal))
+            ' 6,000 de capital, 100 de interés, la mora y el impuesto de la cuota vencida y 500 adicionales: 3 cuotas nuevas, numeradas desde 1.
+            Assert.Equal({1S, 2S, 3S}, cuotas(PTent).Select(Function(c) CShort(c.Numero)).ToArray())
+            Assert.Equal(6607D + mora, cuotas(PTent).Sum(Function(c) c.Principal))
+            Assert.Equal(ProBase.loanDocuments.cargoDesactivado, moras()(0).Estado)
+            Assert.Equal(ProBase.loanDocuments.cargoDesactivado, New cobrosDSTableAdapters.spImpuestosTableAdapter().spImpuestosPrestamoID(prestamoID)(0).Estado)
             Dim oPrestamo As prestamosDS.spPrestamosRow = PTent.oLoans.spPrestamosTA.spPrestamoID(prestamoID)(0)
             Assert.Equal(CShort(estadoDePrestamo.Refinanciado), oPrestamo.Estado)
             ' El préstamo describe sus cuotas vivas: cuántas son y cuánto es cada una.
@@ -220,6 +235,29 @@ Public Class CambiosTests
             Assert.Equal(cuotas(PTent)(0).Monto, oPrestamo.MontoPorPagos)
             Assert.Equal(3, lc.ListCuotas.Items.Count)
             Assert.Contains("reacreditado", ultimaNota())
+
+            ' La alerta y el cronograma cuentan sólo las cuotas vivas.
+            clic(lc.AlertaDeAtrasoToolStripMenuItem)
+            clic(lc.ItinerarioDePagosSimpleToolStripMenuItem)
+            Dim carpeta As String = IO.Path.Combine(Config.curConf.dataDir, "Documentos", "Prestamos", prestamoID)
+            Dim total As String = FormatCurrency(cuotas(PTent).Sum(Function(c) c.Monto))
+            Dim alerta As String = IO.File.ReadAllText(IO.Directory.GetFiles(carpeta, "Alerta de Atraso*").Single())
+            Assert.Contains("presenta 0 cuota(s) vencida(s)", alerta)
+            Assert.Contains("balance total de su préstamo es de " & FormatCurrency(cuotas(PTent).Sum(Function(c) c.Monto) + 50), alerta)
+            Dim cronograma As String = IO.File.ReadAllText(IO.Directory.GetFiles(carpeta, "Cronograma de Pagos*").Single())
+            Assert.Equal(3, Text.RegularExpressions.Regex.Matches(cronograma, "Pendiente").Count)
+            Assert.Contains(total, cronograma)
+
+            ' La mora que luego cae en la cuota nueva 2 se ve en su fila.
+            oCuotas = PTent.oLoans.spCuotasTA.spCuotasPrestamoID(prestamoID)
+            Dim oSegunda As prestamosDS.spCuotasRow = oCuotas.Single(Function(c) c.Estado = 0 And c.Numero = 2)
+            oSegunda.Fecha = PTent.oLoans.currentDate.AddDays(-20)
+            PTent.oLoans.spCuotasTA.Update(oCuotas)
+            clic(lc.RecalcularMorasToolStripMenuItem)
+            Dim nueva As cobrosDS.spMorasRow = moras().Single(Function(m) m.Estado = 0)
+            Assert.Equal(oSegunda.CuotaID, nueva.CuotaID)
+            Assert.Equal(FormatCurrency(nueva.Monto), lc.ListCuotas.Items(1).SubItems(lc.listCuotaMoras.Index).Text)
+            Assert.Equal({"", ""}, {0, 2}.Select(Function(i) lc.ListCuotas.Items(i).SubItems(lc.listCuotaMoras.Index).Text.Replace(FormatCurrency(0), "")).ToArray())
         Finally
             PTent.Dispose()
         End Try

@@ -115,6 +115,8 @@ Public Class DocumentosTests
             Assert.Contains("RD$1,100.00", texto)
             Assert.Contains(Config.curConf.shortFecha(New Date(2024, 4, 5)), texto)
             Assert.Contains(Config.curConf.shortFecha(New Date(2025, 3, 5)), texto)
+            ' Sin tasa propia, la mora que se cobra es la del parámetro cargoPorMora.
+            Assert.Contains("mora de 10%", texto)
             Assert.Contains("Ana Pérez" & New String(" "c, 31) & vbLf & "Testigo", texto)
             Assert.DoesNotContain("[", texto)
             Assert.Contains(IO.Directory.GetFiles(impresiones), Function(f) IO.File.ReadAllText(f) = texto)
@@ -220,6 +222,23 @@ Public Class DocumentosTests
             Assert.Contains("(RD$13,200.00)", texto)
             Assert.Contains(PTent.oLoans.currentDate.ToString("D", New Globalization.CultureInfo("es-DO")), texto)
             Assert.Equal(CShort(estadoDePrestamo.enNotificacion), PTent.oLoans.retrievePrestamoRow(prestamoID).Estado)
+
+            ' Hecho el aviso, el puntero sobre la cuota 1 muestra su abono.
+            Dim oAbono As cobrosDS.spAbonosRow = New cobrosDS.spAbonosDataTable().NewspAbonosRow()
+            oAbono.CuotaID = PTent.oLoans.spCuotasTA.spCuotasPrestamoID(prestamoID)(0).CuotaID : oAbono.PrestamoID = prestamoID
+            oAbono.Abono = 200 : oAbono.TipoDeAbono = TipoDeCobro.abonoDeCuotas : oAbono.Estado = 1 : oAbono.Recibo = "R-1"
+            oAbono.Table.Rows.Add(oAbono)
+            PTent.oLoans.spAbonosTA.Update(oAbono)
+            Dim oCuotas As ListView = PTent.ManageLoan.ListCuotas
+            PTent.ManageLoan.distributeCuotas(PTent.oLoans.retrievePrestamoRow(prestamoID))
+            Threading.Thread.Sleep(500)
+            oCuotas.Items(0).Selected = True : oCuotas.Items(0).Focused = True
+            Using Prueba.contestar(Function(oForm) False)
+                GetType(ListView).GetMethod("OnItemMouseHover", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                    Invoke(oCuotas, {New ListViewItemMouseHoverEventArgs(oCuotas.Items(0))})
+            End Using
+            Dim oVentana As Control = GetType(ToolTip).GetField("tooltip_window", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(PTent.descriptionTip)
+            Assert.Contains("RD$200.00 cobrados", oVentana.Text)
 
             clic(PTent.ManageLoan.ConfirmarNotificaciónToolStripMenuItem)
             Assert.Equal(CShort(estadoDePrestamo.notificado), PTent.oLoans.retrievePrestamoRow(prestamoID).Estado)
