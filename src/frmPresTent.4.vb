@@ -60,8 +60,9 @@ Partial Public Class frmPresTent
                 End If
 
                 ' The view at index 0 is taken here whatever listViewIndex is, and its
-                ' seguroCuotaNumero below decides which branch runs. The row's own view is at
-                ' listViewIndex + 1 (slot 0 is the placeholder); past the end of oCuotaViews
+                ' seguroCuotaNumero below decides which branch runs. The row's installment view
+                ' is at listViewIndex + 1 (slot 0 is the placeholder), while the row's paid seguro
+                ' is kept at listViewIndex (LoanControl.13); past the end of oCuotaViews
                 ' curCuotaView is left empty, and then no abonos or moras are gathered at all.
                 If listViewIndex + 1 < ManageLoan.oCuotaViews.Length Then
                     ManageLoan.curCuotaView = ManageLoan.oCuotaViews.GetValue(0)
@@ -73,14 +74,15 @@ Partial Public Class frmPresTent
                 If Not IsNothing(ManageLoan.curCuotaView) Then
                     If ManageLoan.curCuotaView.seguroCuotaNumero = 0 Then
                         ManageLoan.curCuotaView = ManageLoan.oCuotaViews.GetValue(listViewIndex + 1)
+                        Dim oSeguroView As loanBase.cuotasView = ManageLoan.oCuotaViews.GetValue(listViewIndex)
                         ' The loop variable is the shared oLoans.spAbonosRow, so after the loop
                         ' that member holds the last row of curAbonosTable, not a matching one.
                         For Each oLoans.spAbonosRow In ManageLoan.curAbonosTable
 
-                            ' A row is counted here only when its CuotaID is the view's
+                            ' A row is counted here only when its CuotaID is the row's
                             ' seguroCuotaID and its type is seguro. Other types on that ID are
                             ' ignored.
-                            If oLoans.spAbonosRow.CuotaID = ManageLoan.curCuotaView.seguroCuotaID _
+                            If oLoans.spAbonosRow.CuotaID = oSeguroView.seguroCuotaID _
                                     And oLoans.spAbonosRow.TipoDeAbono = TipoDeCobro.seguro Then
 
                                 msg += abonosCount.ToString & ") " _
@@ -95,7 +97,7 @@ Partial Public Class frmPresTent
                                 abonoAFecha += oLoans.spAbonosRow.Abono
                                 abonosCount += 1
                                 AbonosFound = True
-                                descriptionTip.ToolTipTitle = "Abonos para el préstamo " & PrestamoID & " en la cuota de seguro " & ManageLoan.curCuotaView.seguroCuotaNumero
+                                descriptionTip.ToolTipTitle = "Abonos para el préstamo " & PrestamoID & " en la cuota de seguro " & oSeguroView.seguroCuotaNumero
                                 ' This line is added once per matching seguro row and shows the
                                 ' running abonoAFecha at that point. It also includes cost and
                                 ' installment rows counted earlier in the loop. Example: rows of

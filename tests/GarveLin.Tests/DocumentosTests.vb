@@ -223,22 +223,38 @@ Public Class DocumentosTests
             Assert.Contains(PTent.oLoans.currentDate.ToString("D", New Globalization.CultureInfo("es-DO")), texto)
             Assert.Equal(CShort(estadoDePrestamo.enNotificacion), PTent.oLoans.retrievePrestamoRow(prestamoID).Estado)
 
-            ' Hecho el aviso, el puntero sobre la cuota 1 muestra su abono.
-            Dim oAbono As cobrosDS.spAbonosRow = New cobrosDS.spAbonosDataTable().NewspAbonosRow()
-            oAbono.CuotaID = PTent.oLoans.spCuotasTA.spCuotasPrestamoID(prestamoID)(0).CuotaID : oAbono.PrestamoID = prestamoID
-            oAbono.Abono = 200 : oAbono.TipoDeAbono = TipoDeCobro.abonoDeCuotas : oAbono.Estado = 1 : oAbono.Recibo = "R-1"
-            oAbono.Table.Rows.Add(oAbono)
-            PTent.oLoans.spAbonosTA.Update(oAbono)
+            ' Hecho el aviso, el puntero sobre una cuota muestra sus abonos: la 1 su abono, la 2 su seguro pagado.
+            Dim oSeguro As segurosDS.spSegurosPagosRow = New segurosDS.spSegurosPagosDataTable().NewspSegurosPagosRow()
+            oSeguro.PrestamoID = prestamoID : oSeguro.Numero = 2 : oSeguro.TipoDeCuota = TipoDeCobro.Seguro : oSeguro.Monto = 50
+            oSeguro.Fecha = New Date(2024, 5, 5) : oSeguro.Estado = ProBase.loanDocuments.cargoSaldado : oSeguro.FechaSaldada = Now : oSeguro.Recibo = "R-2"
+            oSeguro.Table.Rows.Add(oSeguro)
+            PTent.oLoans.spSegurosPagosTA.Update(oSeguro)
+            Dim oAbonos As New cobrosDS.spAbonosDataTable
+            For Each abono In {(PTent.oLoans.spCuotasTA.spCuotasPrestamoID(prestamoID)(0).CuotaID, 200D, TipoDeCobro.abonoDeCuotas, "R-1"),
+                               (PTent.oLoans.spSegurosPagosTA.spSegurosPagosPrestamoID(prestamoID)(0).SeguroPagoID, 50D, TipoDeCobro.Seguro, "R-2")}
+                Dim oAbono As cobrosDS.spAbonosRow = oAbonos.NewspAbonosRow()
+                oAbono.CuotaID = abono.Item1 : oAbono.PrestamoID = prestamoID : oAbono.Abono = abono.Item2 : oAbono.TipoDeAbono = abono.Item3
+                oAbono.Estado = 1 : oAbono.Recibo = abono.Item4
+                oAbonos.AddspAbonosRow(oAbono)
+            Next
+            PTent.oLoans.spAbonosTA.Update(oAbonos)
             Dim oCuotas As ListView = PTent.ManageLoan.ListCuotas
             PTent.ManageLoan.distributeCuotas(PTent.oLoans.retrievePrestamoRow(prestamoID))
             Threading.Thread.Sleep(500)
-            oCuotas.Items(0).Selected = True : oCuotas.Items(0).Focused = True
-            Using Prueba.contestar(Function(oForm) False)
-                GetType(ListView).GetMethod("OnItemMouseHover", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-                    Invoke(oCuotas, {New ListViewItemMouseHoverEventArgs(oCuotas.Items(0))})
-            End Using
             Dim oVentana As Control = GetType(ToolTip).GetField("tooltip_window", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(PTent.descriptionTip)
-            Assert.Contains("RD$200.00 cobrados", oVentana.Text)
+            Dim pasarPuntero = Function(fila As Integer) As String
+                                   oCuotas.SelectedItems.Clear()
+                                   oCuotas.Items(fila).Selected = True : oCuotas.Items(fila).Focused = True
+                                   Using Prueba.contestar(Function(oForm) False)
+                                       GetType(ListView).GetMethod("OnItemMouseHover", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                                           Invoke(oCuotas, {New ListViewItemMouseHoverEventArgs(oCuotas.Items(fila))})
+                                   End Using
+                                   Return oVentana.Text
+                               End Function
+            Dim primera As String = pasarPuntero(0)
+            Assert.Contains("RD$200.00 cobrados", primera)
+            Assert.DoesNotContain("Seguro", primera)
+            Assert.Contains("Seguro de RD$50.00 cobrados", pasarPuntero(1))
 
             clic(PTent.ManageLoan.ConfirmarNotificaciónToolStripMenuItem)
             Assert.Equal(CShort(estadoDePrestamo.notificado), PTent.oLoans.retrievePrestamoRow(prestamoID).Estado)
