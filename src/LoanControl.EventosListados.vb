@@ -142,53 +142,22 @@ Partial Public Class LoanControl
             ToolStripMenuItem29.Click, ToolStripMenuItem30.Click, ToolStripMenuItem31.Click, ToolStripMenuItem32.Click, ToolStripMenuItem33.Click, ToolStripMenuItem34.Click,
             ToolStripMenuItem35.Click, ToolStripMenuItem36.Click, ToolStripMenuItem38.Click, ToolStripMenuItem39.Click, ToolStripMenuItem40.Click, ToolStripMenuItem41.Click,
             ToolStripMenuItem42.Click
-        Dim tipo As apartaciones = apartaciones.currentEstadosDePrestamos
-        Dim filtro As Object = Nothing
         Try
-            Select Case CType(sender, ToolStripItem).Text
-                Case "Pendientes" : tipo = apartaciones.pendiente
-                Case "Confirmadas" : tipo = apartaciones.confirmada
-                Case "Anuladas" : tipo = apartaciones.anulada
-                Case "En Legal" : tipo = apartaciones.enlegal
-                Case "En Notificación" : filtro = estadoDePrestamo.enNotificacion
-                Case "En Advertencia" : filtro = estadoDePrestamo.enAdvertencia
-                Case "En Demanda" : filtro = estadoDePrestamo.enDemanda
-                Case "En Inticación" : filtro = estadoDePrestamo.enIntimacion
-                Case "Notificado" : filtro = estadoDePrestamo.notificado
-                Case "Advertido" : filtro = estadoDePrestamo.advertido
-                Case "Demandado" : filtro = estadoDePrestamo.demandado
-                Case "Intimado" : filtro = estadoDePrestamo.Intimado
-                Case "Notificación Anulada" : filtro = estadoDePrestamo.notificacionAnulada
-                Case "Advertencia Anulada" : filtro = estadoDePrestamo.advertenciaAnulada
-                Case "Demanda Anulada" : filtro = estadoDePrestamo.demandaAnulada
-                Case "Intimación Anulada" : filtro = estadoDePrestamo.intimacionAnulada
-                Case "Emitido" : filtro = estadoDePrestamo.emitido
-                Case "Cumpliendo" : filtro = estadoDePrestamo.cumpliendo
-                Case "Atrasado" : filtro = estadoDePrestamo.atrasado
-                Case "Incumpliendo" : filtro = estadoDePrestamo.incumpliendo
-                Case "Acto En Proceso" : filtro = actoEnProceso
-                Case "Saldados Cumpliendo" : filtro = estadoDePrestamo.saldadoCumpliendo
-                Case "Saldados Prematuros" : filtro = estadoDePrestamo.saldadoPrematuro
-                Case "Saldados Atrasados" : filtro = estadoDePrestamo.saldadoAtrasado
-                Case "Saldados Notificados" : filtro = estadoDePrestamo.SaldadoNotificado
-                Case "Saldados Advertidos" : filtro = estadoDePrestamo.SaldadoAdvertido
-                Case "Saldados Demandados" : filtro = estadoDePrestamo.SaldadoDemandado
-                Case "Saldados Intimados" : filtro = estadoDePrestamo.SaldadoIntimado
-                Case "Saldados Embargados" : filtro = estadoDePrestamo.SaldadoEmbargado
-                Case "Saldados Colectando" : filtro = saldadosColectando
-                Case "En Embargo" : filtro = estadoDePrestamo.embargando
-                Case "Embargado" : filtro = estadoDePrestamo.embargado
-                Case "En Fijación de Edicto" : filtro = estadoDePrestamo.EnFijacionDeEdicto
-                Case "En Subasta" : filtro = estadoDePrestamo.EnSubasta
-            End Select
             reapartarEntreCargados = True
-            downloadPrestamos(filtro, tipo, 0, True)
+            gemeloEnApartar(CType(sender, ToolStripItem)).PerformClick()
         Catch ex As Exception
             debugg.debugLog(ex, True, Nothing)
         Finally
             reapartarEntreCargados = False
         End Try
     End Sub
+
+    ''' <summary>El menú de Apartar ▸ Estados en el mismo lugar que oItem en Reapartar ▸ Estados (los dos tienen el mismo orden).</summary>
+    Private Function gemeloEnApartar(oItem As ToolStripItem) As ToolStripItem
+        If oItem Is ToolStripMenuItem1 Then Return EstadosToolStripMenuItem
+        Dim oPadre As ToolStripMenuItem = CType(oItem.OwnerItem, ToolStripMenuItem)
+        Return CType(gemeloEnApartar(oPadre), ToolStripMenuItem).DropDownItems(oPadre.DropDownItems.IndexOf(oItem))
+    End Function
 
     ''' <summary>Apartar ▸ Estados ▸ Corrientes ▸ Acto En Proceso.</summary>
     Private Sub ActoEnProcesoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ActoEnProcesoToolStripMenuItem.Click

@@ -37,53 +37,15 @@ Public Class CambiosTests
         s.Table.Rows.Add(s)
         oLoans.spSegurosPagosTA.Update(s)
         Dim lc As GarveLin.LoanControl = PTent.ManageLoan
-        lc.downloadPrestamos(p.ClienteID, apartaciones.Cliente, 0, True)
-        For i As Integer = 1 To 100
-            Application.DoEvents()
-            If lc.ListPrestamos.Items.Count > 0 Then Exit For
-            Threading.Thread.Sleep(50)
-        Next
-        lc.ListPrestamos.Items(0).Focused = True
-        lc.ListPrestamos.Items(0).Selected = True
+        Prueba.mostrarPrestamos(lc, p.ClienteID)
         lc.distributeCuotas(p)
         Return PTent
     End Function
 
-    ' Contesta Sí a cada mensaje (guarda su texto) y pasa las demás ventanas modales a responder.
-    Private Class ContestarSi
-        Implements IDisposable
-        Private WithEvents oTimer As New Timer With {.Interval = 100}
-        Private responder As Func(Of Form, Boolean)
-        Private atendidas As New HashSet(Of Form)
-        Public Sub New(responder As Func(Of Form, Boolean))
-            Me.responder = responder
-            oTimer.Start()
-        End Sub
-        Private Sub oTimer_Tick(sender As Object, e As EventArgs) Handles oTimer.Tick
-            For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                If Not oForm.Visible OrElse Not oForm.Modal OrElse atendidas.Contains(oForm) Then Continue For
-                atendidas.Add(oForm)
-                Dim oVista As Form = oForm
-                AddHandler oForm.VisibleChanged, Sub() If Not oVista.Visible Then atendidas.Remove(oVista)
-                If oForm.GetType().Name.Contains("MessageBox") Then
-                    Dim oCampo = oForm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                    Prueba.mensajes.Add(If(oCampo Is Nothing, oForm.Text, CStr(oCampo.GetValue(oForm))))
-                    oForm.DialogResult = DialogResult.Yes
-                ElseIf Not responder(oForm) Then
-                    oForm.Close()
-                End If
-            Next
-        End Sub
-        Public Sub Dispose() Implements IDisposable.Dispose
-            oTimer.Stop()
-            oTimer.Dispose()
-        End Sub
-    End Class
-
     ' Un clic en el menú; el calendario elige la fecha y frmInput recibe el texto.
     Private Sub clic(oItem As ToolStripItem, Optional fecha As Date = Nothing, Optional texto As String = Nothing, Optional responder As Func(Of Form, Boolean) = Nothing)
         Prueba.mensajes.Clear()
-        Using New ContestarSi(Function(oForm)
+        Using Prueba.contestar(Function(oForm)
             If TypeOf oForm Is CoreBase.frmCalendar Then
                 CType(oForm, CoreBase.frmCalendar).calMes.SetDate(fecha)
                 CType(oForm, CoreBase.frmCalendar).btnAceptar.PerformClick()
@@ -94,7 +56,7 @@ Public Class CambiosTests
                 Return responder IsNot Nothing AndAlso responder(oForm)
             End If
             Return True
-        End Function)
+        End Function, si:=True)
             oItem.PerformClick()
             For i As Integer = 1 To 5
                 Application.DoEvents()

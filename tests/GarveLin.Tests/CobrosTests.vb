@@ -47,14 +47,7 @@ Public Class CobrosTests
         oLoans.costosLegales(prestamoID, 200, hoy.AddDays(-10), 0)
 
         Dim lc As GarveLin.LoanControl = PTent.ManageLoan
-        lc.downloadPrestamos(clienteID, apartaciones.Cliente, 0, True)
-        For i As Integer = 1 To 100
-            Application.DoEvents()
-            If lc.ListPrestamos.Items.Count > 0 Then Exit For
-            Threading.Thread.Sleep(50)
-        Next
-        lc.ListPrestamos.Items(0).Focused = True
-        lc.ListPrestamos.Items(0).Selected = True
+        Prueba.mostrarPrestamos(lc, clienteID)
         Prueba.mensajes.Clear()
         Using Prueba.contestar(Function(oForm) False)
             lc.distributeCuotas(p)

@@ -467,36 +467,9 @@ Public Class CuentasTests
         End Using
     End Function
 
-    ''' <summary>Mientras dure, contesta Sí a cada MessageBox (y guarda su texto en Prueba.mensajes).</summary>
+    ''' <summary>Mientras dure, contesta Sí a cada MessageBox (y guarda su texto en Prueba.mensajes) y cierra las demás ventanas modales.</summary>
     Private Function confirmar() As IDisposable
-        Return New Confirmador()
+        Return Prueba.contestar(Function(oForm) False, si:=True)
     End Function
-
-    Private Class Confirmador
-        Implements IDisposable
-
-        Private WithEvents oTimer As New Timer With {.Interval = 100}
-        Private atendidas As New HashSet(Of Form)
-
-        Public Sub New()
-            oTimer.Start()
-        End Sub
-
-        Private Sub oTimer_Tick(sender As Object, e As EventArgs) Handles oTimer.Tick
-            For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                If Not oForm.Modal OrElse atendidas.Contains(oForm) OrElse Not oForm.GetType().Name.Contains("MessageBox") Then Continue For
-                atendidas.Add(oForm)
-                Dim oCampo = oForm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                Prueba.mensajes.Add(If(oCampo Is Nothing, oForm.Text, CStr(oCampo.GetValue(oForm))))
-                oForm.DialogResult = DialogResult.Yes
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            oTimer.Stop()
-            oTimer.Dispose()
-        End Sub
-
-    End Class
 
 End Class

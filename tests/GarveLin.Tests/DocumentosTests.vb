@@ -43,14 +43,7 @@ Public Class DocumentosTests
         oLoans.spCuotasTA.Update(oCuotas)
 
         Dim lc As GarveLin.LoanControl = PTent.ManageLoan
-        lc.downloadPrestamos(clienteID, apartaciones.Cliente, 0, True)
-        For i As Integer = 1 To 100
-            Application.DoEvents()
-            If lc.ListPrestamos.Items.Count > 0 Then Exit For
-            Threading.Thread.Sleep(50)
-        Next
-        lc.ListPrestamos.Items(0).Focused = True
-        lc.ListPrestamos.Items(0).Selected = True
+        Prueba.mostrarPrestamos(lc, clienteID)
         Return PTent
     End Function
 

@@ -59,6 +59,18 @@ Public Module Prueba
         Return oLoans.spClientesTA.spClientesBuscarNombres(nombres)(0).ClienteID
     End Function
 
+    ''' <summary>Lista los préstamos del cliente en la pestaña de préstamos y enfoca el primero, como lo deja un clic.</summary>
+    Public Sub mostrarPrestamos(lc As GarveLin.LoanControl, clienteID As Integer)
+        lc.downloadPrestamos(clienteID, coreTypes.apartaciones.Cliente, 0, True)
+        For i As Integer = 1 To 100
+            Application.DoEvents()
+            If lc.ListPrestamos.Items.Count > 0 Then Exit For
+            Threading.Thread.Sleep(50)
+        Next
+        lc.ListPrestamos.Items(0).Focused = True
+        lc.ListPrestamos.Items(0).Selected = True
+    End Sub
+
     ''' <summary>Un servidor SMTP de prueba en el puerto de la configuración: acepta un correo y devuelve lo que recibió.</summary>
     Public Function servidorSmtp() As Threading.Tasks.Task(Of String)
         Dim oListener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
@@ -101,10 +113,10 @@ Public Module Prueba
 
     ''' <summary>
     ''' Mientras dure, cada ventana modal nueva se pasa a responder (o se cierra si responder
-    ''' devuelve False); los MessageBox se cierran y su texto queda en mensajes.
+    ''' devuelve False); los MessageBox se cierran (con si, se contestan Sí) y su texto queda en mensajes.
     ''' </summary>
-    Public Function contestar(responder As Func(Of Form, Boolean)) As IDisposable
-        Return New Contestador(responder)
+    Public Function contestar(responder As Func(Of Form, Boolean), Optional si As Boolean = False) As IDisposable
+        Return New Contestador(responder, si:=si)
     End Function
 
     Private Class Contestador
@@ -116,10 +128,12 @@ Public Module Prueba
         ''' <summary>Cuánto espera un mensaje antes de cerrarlo (la guardia deja que la prueba conteste antes).</summary>
         Private espera As Integer
         Private vistas As New Dictionary(Of Form, Date)
+        Private si As Boolean
 
-        Public Sub New(responder As Func(Of Form, Boolean), Optional espera As Integer = 0)
+        Public Sub New(responder As Func(Of Form, Boolean), Optional espera As Integer = 0, Optional si As Boolean = False)
             Me.responder = responder
             Me.espera = espera
+            Me.si = si
             oTimer.Start()
         End Sub
 
@@ -136,7 +150,7 @@ Public Module Prueba
                     ' El MessageBox de Mono dibuja su texto, guardado en el campo msgbox_text.
                     Dim oCampo = oForm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                     mensajes.Add(If(oCampo Is Nothing, oForm.Text, CStr(oCampo.GetValue(oForm))))
-                    oForm.Close()
+                    If si Then oForm.DialogResult = DialogResult.Yes Else oForm.Close()
                 ElseIf Not responder(oForm) Then
                     oForm.Close()
                 End If
