@@ -185,12 +185,19 @@ Partial Public Class frmPresTent
 
     Private Sub IngresarPagoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles IngresarPagoToolStripMenuItem.Click
         Try
-            ' Se cobra el préstamo elegido en la lista; sin préstamo elegido, se muestra la lista.
-            switchToManejarPrestamos(oConfig.curEmpleadoOficinaID)
-            If ManageLoan.cmdCobros.Enabled Then ManageLoan.cmdCobros.PerformClick()
+            cobrarElegidoOListar()
         Catch ex As Exception
             debugg.debugLog(ex)
         End Try
+    End Sub
+
+    ''' <summary>Se cobra el préstamo elegido en la lista; sin préstamo elegido, se muestra la lista.</summary>
+    Private Sub cobrarElegidoOListar()
+        If ManageLoan.ListPrestamos.SelectedItems.Count = 0 Then
+            switchToManejarPrestamos(oConfig.curEmpleadoOficinaID)
+        ElseIf ManageLoan.cmdCobros.Enabled Then
+            ManageLoan.cobrar()
+        End If
     End Sub
 
     Private Sub RecalcularMorasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RecalcularMorasToolStripMenuItem.Click
@@ -295,8 +302,7 @@ Partial Public Class frmPresTent
 
     Private Sub PrestamosToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles PrestamosToolStripMenuItem1.Click, CobrarCuotasToolStripMenuItem.Click
         Try
-            switchToManejarPrestamos(oConfig.curEmpleadoOficinaID)
-            If sender Is CobrarCuotasToolStripMenuItem AndAlso ManageLoan.cmdCobros.Enabled Then ManageLoan.cmdCobros.PerformClick()
+            If sender Is CobrarCuotasToolStripMenuItem Then cobrarElegidoOListar() Else switchToManejarPrestamos(oConfig.curEmpleadoOficinaID)
         Catch ex As Exception
             debugg.debugLog(ex)
         End Try

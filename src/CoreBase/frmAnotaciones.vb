@@ -25,6 +25,7 @@ Namespace Global.CoreBase
             Me.MinimizeBox = False
             Me.ShowInTaskbar = False
             Me.StartPosition = FormStartPosition.CenterParent
+            Me.ClientSize = New Size(440, 264)
             lblTitulo.SetBounds(8, 8, 424, 20)
             txtNotas.Multiline = True
             txtNotas.ScrollBars = ScrollBars.Vertical
@@ -38,7 +39,6 @@ Namespace Global.CoreBase
             btnCerrar.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
             Me.Controls.AddRange(New Control() {lblTitulo, txtNotas, btnGuardar, btnCerrar})
             Me.CancelButton = btnCerrar
-            Me.ClientSize = New Size(440, 264)
         End Sub
 
         ''' <summary>Prepara la anotación del préstamo o de la cuenta itemID, del cliente tituladoID.</summary>

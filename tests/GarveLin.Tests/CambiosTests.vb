@@ -139,9 +139,12 @@ Public Class CambiosTests
             Assert.Equal(1, lc.ListPrestamos.Items.Count)
 
             ' Saldado el día elegido; la nota que se abre termina en "debido a " y se completa.
+            ' Su texto y sus botones caben en la ventana.
+            Dim cabe As Boolean = False
             clic(lc.CambiarASaldadoToolStripMenuItem, Today.AddDays(-2), responder:=Function(oForm)
                 Dim oNotas As CoreBase.frmAnotaciones = TryCast(oForm, CoreBase.frmAnotaciones)
                 If oNotas Is Nothing Then Return False
+                cabe = oNotas.ClientRectangle.Contains(oNotas.txtNotas.Bounds) AndAlso oNotas.ClientRectangle.Contains(oNotas.btnCerrar.Bounds)
                 oNotas.txtNotas.Text &= "un acuerdo"
                 oNotas.btnGuardar.PerformClick()
                 Return True
@@ -154,6 +157,7 @@ Public Class CambiosTests
             Dim notas() As String = IO.File.ReadAllLines(IO.Path.Combine(Config.curConf.dataDir, "Anotaciones", prestamoID & ".txt"))
             Assert.Contains(notas, Function(n) n.Contains("ha sido cambiado desde") And n.Contains(" por "))
             Assert.EndsWith("debido a un acuerdo", notas.Last())
+            Assert.True(cabe)
         Finally
             PTent.Dispose()
         End Try

@@ -77,9 +77,9 @@ Public Class CobrosTests
         End Using
     End Sub
 
-    ' Cobra ese monto desde Préstamo ▸ Registrar Pago.
-    Private Sub cobrar(PTent As GarveLin.frmPresTent, monto As String, Optional descuento As String = "0")
-        clic(PTent.ManageLoan.CobrarToolStripMenuItem,
+    ' Cobra ese monto desde Préstamo ▸ Registrar Pago, o desde el menú dado.
+    Private Sub cobrar(PTent As GarveLin.frmPresTent, monto As String, Optional descuento As String = "0", Optional oMenu As ToolStripMenuItem = Nothing)
+        clic(If(oMenu, PTent.ManageLoan.CobrarToolStripMenuItem),
              Function(oForm)
                  Dim oCobros As CoreBase.frmCobros = TryCast(oForm, CoreBase.frmCobros)
                  If oCobros Is Nothing Then Return False
@@ -176,14 +176,17 @@ Public Class CobrosTests
         Dim PTent As GarveLin.frmPresTent = prepararPrestamo()
         Try
             Dim lc As GarveLin.LoanControl = PTent.ManageLoan
-            cobrar(PTent, "0")
+            ' Con el préstamo elegido en la lista, Datos ▸ Exportar Datos ▸ Cobrar Cuotas y
+            ' Préstamos ▸ Ingresar Pago abren su cobro.
+            cobrar(PTent, "0", oMenu:=PTent.CobrarCuotasToolStripMenuItem)
             Assert.Contains(Prueba.mensajes, Function(m) m.Contains("mayor que cero"))
             Assert.Empty(PTent.oLoans.spAbonosTA.spAbonosPrestamoIDEstadoRows(estados.vigente, prestamoID))
 
             ' 700.00: 110 a la mora, 50 al seguro, 200 al gasto y 340 abonados a la cuota 1.
-            cobrar(PTent, "700")
+            cobrar(PTent, "700", oMenu:=PTent.IngresarPagoToolStripMenuItem)
             Dim oAbono = PTent.oLoans.spAbonosTA.spAbonosCuotaIDEstado(CLng(lc.ListCuotas.Items(0).Text), estados.vigente).Single()
             Assert.Equal(340D, oAbono.Abono)
+            Assert.Equal(700D, PTent.oLoans.spRecibosTA.spReciboID(oAbono.Recibo)(0).Monto)
             Assert.Equal(CShort(TipoDeCobro.abonoDeCuotas), oAbono.TipoDeAbono)
             Assert.Equal(ProBase.loanDocuments.cargoPendiente, estadoDe(PTent, lc.ListCuotas.Items(0).Text))
             Assert.Equal("Ha abonado " & FormatCurrency(340), celda(PTent, 0, lc.listCuotaSaldada))
