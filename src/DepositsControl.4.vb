@@ -33,6 +33,7 @@ Partial Public Class DepositsControl
             ' one from InitializeComponent, is swallowed and the control is still created.
             otrosParametros = New String() {"Nombres", "Apellidos", "Nombre Completo", "Cuenta", "Fecha De Nacimiento", "Apodo", "Número de " & curConf.curConsumidor}
             prepararListasDeUnClic(ListCuentas, ListTransacciones)
+            prepararCasillasDeBarra(txtBuscadoToolStrip)
             ' Llena su pestaña: en Mono la letra agranda lo de adentro y los enlaces de páginas quedaban fuera.
             Dock = DockStyle.Fill
         Catch ex As Exception

@@ -17,6 +17,7 @@ Partial Public Class LoanControl
             InitializeComponent()
             ' Add any initialization after the InitializeComponent() call.
             prepararListasDeUnClic(ListPrestamos, ListCuotas, garantiaList, garantiaListGarante, listCuotasNuevas)
+            prepararCasillasDeBarra(txtBuscadoToolStrip)
         Catch ex As Exception
             debugg.debugLog(ex, True, Nothing)
         End Try

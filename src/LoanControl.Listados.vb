@@ -201,6 +201,16 @@ Partial Public Class LoanControl
         fillingLoanList = False
     End Sub
 
+    ''' <summary>
+    ''' Trae de nuevo los datos de los préstamos que la lista muestra (ldrTimer): la lista, el
+    ''' préstamo elegido y sus cuotas quedan como están.
+    ''' </summary>
+    Public Sub recargarListado()
+        Dim cargados() As String = curPrestamosTable.Select(Function(fila) fila.PrestamoID).ToArray()
+        curPrestamosTable.Merge(PTent.oLoans.spPrestamosTA.spPrestamosDonde("p.PrestamoID = ANY(@p0)", {cargados}))
+        curPrestamosTable.AcceptChanges()
+    End Sub
+
     ''' <summary>Los préstamos en ese estado.</summary>
     Public Sub prestamosEstatus(estado As estadoDePrestamo, tipo As apartaciones)
         downloadPrestamos(estado, tipo, 0, True)

@@ -17,10 +17,10 @@ Partial Public Class frmPresTent
 
 #Region "Relojes"
 
-    ''' <summary>Cada dos minutos recarga la lista de préstamos, si el usuario está en ella.</summary>
+    ''' <summary>Cada dos minutos recarga los préstamos de la lista, si el usuario está en ella.</summary>
     Private Sub ldrTimer_Tick(sender As Object, e As EventArgs) Handles ldrTimer.Tick
         Try
-            If progLoaded AndAlso tabFrame.SelectedTab Is TabPrestamos AndAlso ManageLoan.TabLoanTech.SelectedTab Is ManageLoan.TabPrestamos Then ManageLoan.readPrestamos()
+            If progLoaded AndAlso tabFrame.SelectedTab Is TabPrestamos AndAlso ManageLoan.TabLoanTech.SelectedTab Is ManageLoan.TabPrestamos Then ManageLoan.recargarListado()
         Catch ex As Exception
             debugg.debugLog(ex, False)
         End Try

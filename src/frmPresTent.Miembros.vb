@@ -23,11 +23,18 @@ Partial Public Class frmPresTent
         statusProgressBar.Visible = ocupado
     End Sub
 
-    ''' <summary>La pestaña Gestionar de préstamos, con un préstamo nuevo.</summary>
-    Public Sub switchToAgregarNuevoPrestamo()
+    ''' <summary>La pestaña Gestionar de préstamos, con un préstamo nuevo (del cliente dado, si lo hay).</summary>
+    Public Sub switchToAgregarNuevoPrestamo(Optional oClienteRow As CoreDB.ClientesDS.spClientesRow = Nothing)
         tabFrame.SelectedTab = TabPrestamos
         ManageLoan.TabLoanTech.SelectedTab = ManageLoan.TabCrearPrestamo
-        ManageLoan.nuevoPrestamo()
+        ManageLoan.nuevoPrestamo(oClienteRow)
+    End Sub
+
+    ''' <summary>Agregar Préstamo ▸ Sí: guardado el cliente nuevo, sigue con el préstamo de ese cliente.</summary>
+    Private Sub oClientes_clienteAgregado(oClienteRow As CoreDB.ClientesDS.spClientesRow) Handles oClientes.clienteAgregado
+        If Not ManageLoan.continuarPrestamo Then Exit Sub
+        ManageLoan.continuarPrestamo = False
+        switchToAgregarNuevoPrestamo(oClienteRow)
     End Sub
 
     ''' <summary>La lista de préstamos de esa oficina.</summary>
@@ -160,6 +167,7 @@ Partial Public Class frmPresTent
     ''' </summary>
     Friend Sub prepararPartes()
         oDataBase = oLogin.oDataBase
+        CoreBase.prepararCasillasDeBarra(ToolStripCrearGrupoTxt, ToolStripRenombrarTxt)
         ' En el primer inicio la ventana de acceso no mostró la pantalla de bienvenida; Info de Sistema toma su logo.
         If nextSplash Is Nothing Then nextSplash = New SplashScreen
         If oLoans Is Nothing Then oLoans = New ProBase.loanDocuments
@@ -181,6 +189,7 @@ Partial Public Class frmPresTent
         folderForLocalBackup = Config.curConf.carpetaDeRespaldoLocal
         oLoans.empleadoAutorizaciones = oConfig.curEmpleadoID
         ImplementarAutorizaciones()
+        displayToolBars()
         progLoaded = True
         topTitle()
         ' Los relojes de la ventana: el arreglo de recibos, la lista de préstamos, las alertas y los respaldos.

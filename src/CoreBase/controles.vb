@@ -18,6 +18,8 @@ Namespace Global.CoreBase
             End Set
         End Property
 
+        ''' <summary>Un cliente nuevo quedó guardado (la ventana principal sigue con su préstamo si lo pidió).</summary>
+        Public Event clienteAgregado(oClienteRow As ClientesDS.spClientesRow)
         Public WithEvents clienteToolStrip As New ToolStrip
         Public WithEvents NuevoToolStripButton As New ToolStripButton("Nuevo")
         Public WithEvents GuardarToolStripButton As New ToolStripButton("Guardar")
@@ -70,6 +72,7 @@ Namespace Global.CoreBase
             TabLista.Controls.Add(clientesList)
             Me.Controls.Add(TabClientes)
             Me.Controls.Add(clienteToolStrip)
+            prepararCasillasDeBarra(txtBuscarToolStrip)
             nuevoCliente()
         End Sub
 
@@ -123,6 +126,7 @@ Namespace Global.CoreBase
                     Dim clienteID As Integer = spClientesTA.InsertCliente(txtNombres.Text.Trim, txtApellidos.Text.Trim, If(txtApodo.Text.Trim = "", Nothing, txtApodo.Text.Trim), 0S, 0S, dtpNacimiento.Value.Date, txtPais.Text.Trim, txtProfesion.Text.Trim, oficinaID)
                     mostrarCliente(spClientesTA.spClienteID(clienteID)(0))
                     Debug.debugg.handleMessage("El cliente " & clienteID & " ha sido agregado.")
+                    RaiseEvent clienteAgregado(curClienteRow)
                 Else
                     curClienteRow.Nombres = txtNombres.Text.Trim
                     curClienteRow.Apellidos = txtApellidos.Text.Trim
@@ -357,6 +361,19 @@ Namespace Global.CoreBase
             If Type.GetType("Mono.Runtime") Is Nothing Then Exit Sub
             For Each oLista As ListView In oListas
                 oLista.HotTracking = False
+            Next
+        End Sub
+
+        ''' <summary>
+        ''' En Mono una casilla de texto de una barra o de un menú se dibuja del ancho de su texto
+        ''' (sin ancho si está vacía), cualquiera que sea su Size; Mono guarda ese Size en
+        ''' explicit_size. Ahí estas casillas toman ese ancho como mínimo; en Windows no cambian.
+        ''' </summary>
+        Friend Sub prepararCasillasDeBarra(ParamArray oCasillas() As ToolStripTextBox)
+            If Type.GetType("Mono.Runtime") Is Nothing Then Exit Sub
+            Dim oTamano As Reflection.FieldInfo = GetType(ToolStripItem).GetField("explicit_size", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            For Each oCasilla As ToolStripTextBox In oCasillas
+                oCasilla.TextBox.MinimumSize = New Size(CType(oTamano.GetValue(oCasilla), Size).Width, 0)
             Next
         End Sub
 

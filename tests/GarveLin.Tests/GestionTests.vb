@@ -56,24 +56,36 @@ Public Class GestionTests
     End Sub
 
     ''' <summary>
-    ''' Desde el botón Nuevo Préstamo, con un cliente nuevo elegido en frmItemList: 12,000 al 2 %
-    ''' en 12 cuotas, forma de pago mensual y fórmula Amortizado de sus menús, y Hacer Cálculos.
+    ''' Desde el botón Nuevo Préstamo, con un cliente nuevo elegido en frmItemList (o, con
+    ''' porMenu, desde Préstamos ▸ Agregar Préstamo ▸ Sí, agregándolo en la pestaña Clientes):
+    ''' 12,000 al 2 % en 12 cuotas, forma de pago mensual y fórmula Amortizado de sus menús, y
+    ''' Hacer Cálculos.
     ''' </summary>
-    Private Shared Function comenzarPrestamo(oPres As GarveLin.frmPresTent, nombre As String) As GarveLin.LoanControl
-        consultar("INSERT INTO spClientes (Nombres, Apellidos) VALUES (@p0, 'Prueba')", nombre)
+    Private Shared Function comenzarPrestamo(oPres As GarveLin.frmPresTent, nombre As String, Optional porMenu As Boolean = False) As GarveLin.LoanControl
         Dim oLC As GarveLin.LoanControl = oPres.ManageLoan
         ' La moneda de la empresa (sin ella, bajo la cultura invariante, el préstamo queda sin moneda).
         If curConf.curMoneda = "" Then curConf.curMoneda = "es-DO"
-        Using Prueba.contestar(Function(oForm)
-                                   If TypeOf oForm Is CoreBase.frmItemList Then
-                                       CType(oForm, CoreBase.frmItemList).txtBuscar.Text = nombre
-                                       CType(oForm, CoreBase.frmItemList).btnAceptar.PerformClick()
-                                       Return True
-                                   End If
-                                   Return False
-                               End Function)
-            oLC.NuevoPrestamoButton.PerformClick()
-        End Using
+        If porMenu Then
+            ' Cualquier otra ventana (como la lista para elegir el cliente) se cierra y el préstamo no empieza.
+            Using Prueba.contestar(Function(oForm) False, si:=True)
+                oPres.AgregarPréstamoToolStripMenuItem.PerformClick()
+                oPres.oClientes.txtNombres.Text = nombre
+                oPres.oClientes.txtApellidos.Text = "Prueba"
+                oPres.oClientes.GuardarToolStripButton.PerformClick()
+            End Using
+        Else
+            consultar("INSERT INTO spClientes (Nombres, Apellidos) VALUES (@p0, 'Prueba')", nombre)
+            Using Prueba.contestar(Function(oForm)
+                                       If TypeOf oForm Is CoreBase.frmItemList Then
+                                           CType(oForm, CoreBase.frmItemList).txtBuscar.Text = nombre
+                                           CType(oForm, CoreBase.frmItemList).btnAceptar.PerformClick()
+                                           Return True
+                                       End If
+                                       Return False
+                                   End Function)
+                oLC.NuevoPrestamoButton.PerformClick()
+            End Using
+        End If
         oLC.txtMontoAprobado.Text = "12000"
         oLC.txtIntereses.Text = "2%"
         oLC.txtCuotas.Text = "12"
@@ -103,9 +115,14 @@ Public Class GestionTests
     Public Sub UnPrestamoNuevoSeCalculaGuardaApruebaYDesembolsa()
         Dim oPres As GarveLin.frmPresTent = Prueba.iniciarSesion()
         Try
+            ' Al entrar, la barra de búsqueda de la lista muestra su casilla (Mono la dejaba sin ancho).
+            Assert.True(oPres.ManageLoan.LoansToolStrip.Visible)
+            Assert.Equal(140, oPres.ManageLoan.txtBuscadoToolStrip.Width)
             modoLanbemex(oPres)
             Prueba.mensajes.Clear()
-            Dim oLC As GarveLin.LoanControl = comenzarPrestamo(oPres, "Marta")
+            Dim oLC As GarveLin.LoanControl = comenzarPrestamo(oPres, "Marta", porMenu:=True)
+            Assert.Contains("Marta", oLC.prestamoBox.Text)
+            Assert.True(oLC.PrestamoToolStrip.Visible)
             ' Cuota fija: 12,000 × 0.02 / (1 − 1.02^−12) = 1,134.72; el redondeo deja 0.05 menos en la última.
             Assert.Equal(12, oLC.listCuotasNuevas.Items.Count)
             Assert.Equal(1134.72D, oLC.cuotasNuevas(0).Monto)

@@ -162,6 +162,19 @@ Public Class ListadosTests
                        End Using
                        ' Su único préstamo: se muestran sus cuotas.
                        Assert.NotEmpty(oLoan.ListCuotas.Items)
+                       ' El reloj de la lista (cada dos minutos) deja el listado, el préstamo elegido y sus cuotas.
+                       seleccionar(oLoan, "N1")
+                       oPTent.tabFrame.SelectedTab = oPTent.TabPrestamos
+                       oLoan.TabLoanTech.SelectedTab = oLoan.TabPrestamos
+                       GetType(Timer).GetMethod("OnTick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(oPTent.ldrTimer, {EventArgs.Empty})
+                       Dim hasta As Date = Now.AddSeconds(2)
+                       While Now < hasta
+                           Application.DoEvents()
+                           Threading.Thread.Sleep(20)
+                       End While
+                       Assert.Equal("N1", String.Join(",", oLoan.ListPrestamos.SelectedItems.Cast(Of ListViewItem).Select(Function(i) i.Text)))
+                       Assert.Equal(1, oLoan.ListPrestamos.Items.Count)
+                       Assert.NotEmpty(oLoan.ListCuotas.Items)
                    End Sub)
     End Sub
 
