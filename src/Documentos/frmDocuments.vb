@@ -23,7 +23,7 @@ Namespace Global.Documentos
             Text = "Modelo de Documento - " & DocPortes.Notificaciones.titulo(tipoDeDocumento.ContratoNotarial, tipoDeActo)
             ClientSize = New Size(760, 560)
             lblModelo.Text = rutaDelModelo & vbCrLf & "Los marcadores entre corchetes ([ClienteNombre], [MontoAprobadoLetras], ...) se reemplazan con los datos del préstamo."
-            cmdCerrar.Left = 760 - 92
+            cmdCerrar.Left = pnlBotones.Width - 92
             pnlBotones.Controls.Add(lnkAplicarCambios)
             pnlBotones.Controls.Add(cmdCerrar)
             Controls.Add(txtModelo)

@@ -49,7 +49,7 @@ Namespace Global.ProBase
             txtMonto.SetBounds(110, 222, 120, 22)
             lblFecha.SetBounds(12, 256, 90, 20)
             lblFecha.Text = "Fecha:"
-            dtpFecha.SetBounds(110, 252, 200, 22)
+            dtpFecha.SetBounds(110, 252, 240, 22)
             dtpFecha.Value = oLoans.currentDate
             btnAgregar.SetBounds(110, 290, 100, 28)
             btnAgregar.Text = "&Agregar"

@@ -56,6 +56,13 @@ Public Class PrincipalTests
                        Assert.Contains("Financiera Prueba", oPTent.Text)
                        Assert.Equal(GarveLin.PlanControl.prestamosMaximos, 25)
                        Assert.Contains("Sin licencia", oPTent.oPlanControl.licenciaCorriente)
+                       ' Con la letra del diseño (src/fonts.conf) la ventana cabe en la pantalla y la pestaña de
+                       ' préstamos muestra sus dos botones y el recuadro Atrasado En enteros.
+                       Assert.InRange(oPTent.Width, 1, Screen.PrimaryScreen.Bounds.Width)
+                       Dim oLoan As GarveLin.LoanControl = oPTent.ManageLoan
+                       For Each oParte As Control In {oLoan.btnManejarPrestamos, oLoan.btnGestionarPrestamos, oLoan.grpAtrasado}
+                           Assert.True(oLoan.RectangleToScreen(oLoan.ClientRectangle).Contains(oParte.RectangleToScreen(oParte.ClientRectangle)), oParte.Name)
+                       Next
                        Assert.True(oPTent.UsuarioToolStripMenuItem.DropDownItems.Count > 4)
                        Assert.Equal("Cambiar Clave", oPTent.CambiarClaveToolStripMenuItem.Text)
                        ' El menú Inicio y los botones de Inicio llevan a su pestaña.
@@ -200,6 +207,17 @@ Public Class PrincipalTests
                            oPTent.OpcionesToolStripMenuItem.PerformClick()
                        End Using
                        Assert.Equal("3", oPTent.oLoans.downloadParametro(coreTypes.Parametros.cantidadPrestamosMaximos))
+                       ' Documentos: el modelo del contrato muestra Cerrar dentro de su ventana, y Cerrar la cierra.
+                       Dim cerrarVisible As Boolean = False
+                       Using New ContestarSi() With {.elegir = Sub(oForm)
+                                                                   Dim oModelo = TryCast(oForm, Documentos.frmDocuments)
+                                                                   If oModelo Is Nothing Then Return
+                                                                   cerrarVisible = oModelo.pnlBotones.ClientRectangle.Contains(oModelo.cmdCerrar.Bounds)
+                                                                   oModelo.cmdCerrar.PerformClick()
+                                                               End Sub}
+                           oPTent.DocumentosToolStripMenuItem.PerformClick()
+                       End Using
+                       Assert.True(cerrarVisible)
                    End Sub)
     End Sub
 

@@ -84,10 +84,15 @@ Public Class ReportesTests
 
     End Class
 
-    ''' <summary>Contesta los calendarios con la fecha que marcan y las listas con su primera fila.</summary>
-    Private Function aceptarTodo() As IDisposable
+    ''' <summary>Contesta los calendarios con la fecha que marcan (en dibujados, si se da, cada mes como se ve) y las listas con su primera fila.</summary>
+    Private Function aceptarTodo(Optional dibujados As List(Of Drawing.Bitmap) = Nothing) As IDisposable
         Return contestar(Function(oForm)
                                     If TypeOf oForm Is CoreBase.frmCalendar Then
+                                        Dim calMes As MonthCalendar = CType(oForm, CoreBase.frmCalendar).calMes
+                                        If dibujados IsNot Nothing Then
+                                            dibujados.Add(New Drawing.Bitmap(calMes.Width, calMes.Height))
+                                            calMes.DrawToBitmap(dibujados.Last(), calMes.ClientRectangle)
+                                        End If
                                         CType(oForm, CoreBase.frmCalendar).btnAceptar.PerformClick()
                                     ElseIf TypeOf oForm Is CoreBase.frmItemList Then
                                         CType(oForm, CoreBase.frmItemList).btnAceptar.PerformClick()
@@ -127,7 +132,8 @@ Public Class ReportesTests
         Dim oPT As GarveLin.frmPresTent = Prueba.iniciarSesion()
         Try
             prestamoConUnCobro(oPT)
-            Using aceptarTodo()
+            Dim calendarios As New List(Of Drawing.Bitmap)
+            Using aceptarTodo(calendarios)
                 ' Informes > Informe para Cobros Hasta: calendario (hoy) y empleado (la gerente: todos).
                 oPT.InformeParaCobrosHastaToolStripMenuItem.PerformClick()
                 ' Reportes > Cobrados por Empleado: Desde y Hasta hoy.
@@ -136,6 +142,13 @@ Public Class ReportesTests
                 oPT.SaldosCorrientesToolStripMenuItem.PerformClick()
                 oPT.SaldosCorrientesToolStripMenuItem1.PerformClick()
             End Using
+            ' Cada calendario dibuja los días del mes: letra oscura entre el encabezado y la línea de hoy.
+            Assert.Equal(3, calendarios.Count)
+            For Each oMes As Drawing.Bitmap In calendarios
+                Dim oscuros As Integer = (From y In Enumerable.Range(oMes.Height * 3 \ 10, oMes.Height * 4 \ 10) From x In Enumerable.Range(0, oMes.Width)
+                                          Let c As Drawing.Color = oMes.GetPixel(x, y) Where Math.Max(c.R, Math.Max(c.G, c.B)) < 100).Count()
+                Assert.True(oscuros > 100, "píxeles oscuros: " & oscuros)
+            Next
 
             ' Queda pendiente la segunda cuota, entera.
             Dim pendientes As String = informe("Informe_De_Cobros_Hasta")
