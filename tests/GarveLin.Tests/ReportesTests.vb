@@ -88,12 +88,12 @@ Public Class ReportesTests
     Private Function aceptarTodo(Optional dibujados As List(Of Drawing.Bitmap) = Nothing) As IDisposable
         Return contestar(Function(oForm)
                                     If TypeOf oForm Is CoreBase.frmCalendar Then
-                                        Dim calMes As MonthCalendar = CType(oForm, CoreBase.frmCalendar).calMes
+                                        Dim oCalendario As CoreBase.frmCalendar = CType(oForm, CoreBase.frmCalendar)
                                         If dibujados IsNot Nothing Then
-                                            dibujados.Add(New Drawing.Bitmap(calMes.Width, calMes.Height))
-                                            calMes.DrawToBitmap(dibujados.Last(), calMes.ClientRectangle)
+                                            dibujados.Add(New Drawing.Bitmap(oCalendario.calMes.Width, oCalendario.calMes.Height))
+                                            oCalendario.calMes.DrawToBitmap(dibujados.Last(), oCalendario.calMes.ClientRectangle)
                                         End If
-                                        CType(oForm, CoreBase.frmCalendar).btnAceptar.PerformClick()
+                                        oCalendario.btnAceptar.PerformClick()
                                     ElseIf TypeOf oForm Is CoreBase.frmItemList Then
                                         CType(oForm, CoreBase.frmItemList).btnAceptar.PerformClick()
                                     Else
