@@ -180,6 +180,8 @@ Partial Public Class DepositsControl
 
         Catch ex As Exception
             debugg.debugLog(ex, curConf.displayMessages, Nothing)
+        Finally
+            If cuentaRow IsNot Nothing Then Thread.CurrentThread.CurrentCulture = New CultureInfo(oConfig.curMoneda)
         End Try
     End Sub
 
@@ -336,9 +338,8 @@ Partial Public Class DepositsControl
 
             If progLoaded Then
                 Dim devArray(-1) As Object
-                Dim oCalendar As New frmCalendar(PTent.oConfig, oLoans.currentTime)
                 Dim oClienteRow As ClientesDS.spClientesRow = Nothing
-                Dim ListClientes As New frmItemList(PTent.oLoans.coreDataCopy, oConfig, loadingOption.Full)
+                Using oCalendar As New frmCalendar(PTent.oConfig, oLoans.currentTime), ListClientes As New frmItemList(PTent.oLoans.coreDataCopy, oConfig, loadingOption.Full)
 
                 ListCuentas.Items.Clear()
                 ListTransacciones.Items.Clear()
@@ -384,6 +385,7 @@ Partial Public Class DepositsControl
                 End If
                 ' Remembered so the next load starts with the same search term.
                 curConf.defaultCuentasSearchTermIndex = busquedaComboBox.ComboBox.SelectedIndex
+                End Using
             End If
         Catch ex As Exception
             debugg.debugLog(ex, curConf.developingMachine, Nothing)
