@@ -53,6 +53,7 @@ Partial Public Class DepositsControl
         Dim genText As String = Nothing
         Dim elTitular As String = Nothing
         Dim elGenero As String = Nothing
+        Dim prevCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
 
 
         Try
@@ -351,6 +352,8 @@ Partial Public Class DepositsControl
 
                 If dc.operacionCancelada Then
                     PTent.statusText.Text = "La operación ha sido cancelada."
+                    If docOpened Then oLoans.oDoc.Close(False)
+                    If wordopened Then oLoans.oWord.Quit(False)
                     Exit Try
                 End If
 
@@ -553,6 +556,8 @@ Partial Public Class DepositsControl
 
                 If dc.operacionCancelada Then
                     PTent.statusText.Text = "La operación ha sido cancelada."
+                    If docOpened Then oLoans.oDoc.Close(False)
+                    If wordopened Then oLoans.oWord.Quit(False)
                     Exit Try
                 End If
 
@@ -629,6 +634,7 @@ Partial Public Class DepositsControl
             ' The status reset and the collection are in separate Try blocks, so a failure in one
             ' does not stop the other.
             Try
+                Threading.Thread.CurrentThread.CurrentCulture = prevCulture
                 PTent.creatingInforme = False
                 PTent.switchStatus(False)
             Catch err As Exception
