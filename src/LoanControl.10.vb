@@ -305,6 +305,7 @@ Partial Public Class LoanControl
             Throw ex
         Finally
             Try
+                If solicitudDialog IsNot Nothing Then solicitudDialog.Dispose()
                 solicitudDialog = Nothing
             Catch enx As Exception
                 debugg.debugLog(enx, False, Nothing)
