@@ -279,6 +279,7 @@ Partial Public Class LoanControl
 
                     If Not IsNothing(tmpEmployees) Then
                         If tmpEmployees.Length > 0 Then
+                            cbxRepPrestamosToolStrip.ComboBox.Enabled = cbxRepPrestamosToolStrip.Enabled
                             cbxRepPrestamosToolStrip.ComboBox.Items.AddRange(tmpEmployees)
                             cbxRepPrestamosToolStrip.SelectedIndex = 0
                         Else
