@@ -144,6 +144,7 @@ Partial Public Class LoanControl
             ' summary then shows zeros.
             Do Until PTent.oLoans.spCuotasListViewTAble.Count <= totalPagos
                 PTent.oLoans.spCuotaListViewRow = PTent.oLoans.spCuotasListViewTAble.Item(totalPagos)
+                PTent.oLoans.spPagosViewRow = PTent.oLoans.spCuotasListViewTAble.Item(totalPagos)
 
                 curTipoCobro = PTent.oLoans.spPagosViewRow.TipoDeCuota
                 If developingMachine Then
@@ -345,6 +346,7 @@ Partial Public Class LoanControl
                         montoCobradoTotal = 0
                         abonosACosto = 0
                         descuentoMora = 0
+                        montoImpuesto = 0
 
                         ' Rows with Estado 4 never query partial payments.
                         If Not PTent.oLoans.spPagosViewRow.Estado = 4 Then
@@ -393,9 +395,8 @@ Partial Public Class LoanControl
 
                         If Not PTent.oLoans.spPagosViewRow.Estado = 4 Then
                             curCuotaView.cuotaAbono = abonoACosto
-                            ' montoImpuesto is not reset between rows. It stays 0 until an
-                            ' OtroCobro row of type Cuota sets it, and that value is then added to
-                            ' this installment and to every later one.
+                            ' montoImpuesto is reset to 0 at the start of each installment row; an
+                            ' OtroCobro row of type Cuota adds onto this installment's line later.
                             curCuotaView.montoPago = PTent.oLoans.spPagosViewRow.Monto + montoImpuesto
                             curCuotaView.showAbono = True
                         End If
@@ -442,7 +443,7 @@ Partial Public Class LoanControl
                                         listCuotaSaldada.Text = "Saldada El"
                                     End If
                                 Else
-                                    ListCuotas.Items(cc).SubItems(listCuotaCobrado.Index).Text = "No Saldada"
+                                    ListCuotas.Items(cc).SubItems.Add("No Saldada")
                                 End If
                             End If
                         End If
@@ -450,8 +451,12 @@ Partial Public Class LoanControl
                         ListCuotas.Items(cc).SubItems.Add(FormatCurrency(0, decimalPlaces)) ' total impuestos 7
 
                         If PTent.oLoans.spPagosViewRow.Estado = 4 Then
-                            If Not PTent.oLoans.spPagosViewRow.IsReciboNull Then ListCuotas.Items(cc).SubItems.Add(
-                                PTent.oLoans.spPagosViewRow.Recibo)
+                            If PTent.oLoans.spPagosViewRow.IsReciboNull Then
+                                ListCuotas.Items(cc).SubItems.Add("")
+                            Else
+                                ListCuotas.Items(cc).SubItems.Add(
+                                    PTent.oLoans.spPagosViewRow.Recibo)
+                            End If
                             cuotasPagadas = cuotasPagadas + PTent.oLoans.spPagosViewRow.Monto
                             pagosPendientes = pagosPendientes + 1
                         Else
@@ -610,8 +615,12 @@ Partial Public Class LoanControl
                             curMorasView.montoPago += PTent.oLoans.spPagosViewRow.Monto
                             curMorasView.abonoMoratorio += PTent.oLoans.spPagosViewRow.Monto
                             curMorasView.abonosAMoras += PTent.oLoans.spPagosViewRow.Monto
-                            curMorasView.recibo = PTent.oLoans.spPagosViewRow.Recibo
-                            curMorasView.fechaSaldado = Date.Parse(CStr(PTent.oLoans.spPagosViewRow.FechaSaldada))
+                            If Not PTent.oLoans.spPagosViewRow.IsReciboNull Then
+                                curMorasView.recibo = PTent.oLoans.spPagosViewRow.Recibo
+                            End If
+                            If Not PTent.oLoans.spPagosViewRow.IsFechaSaldadaNull Then
+                                curMorasView.fechaSaldado = Date.Parse(CStr(PTent.oLoans.spPagosViewRow.FechaSaldada))
+                            End If
                             curMorasView.montoMoratorio = morasMonto
                             curMorasView.DescuentosMoratorios = descuentoMora
                             curMorasView.totalCobrado += PTent.oLoans.spPagosViewRow.Monto
@@ -632,7 +641,7 @@ Partial Public Class LoanControl
                                 PTent.oLoans.spPagosViewRow.Numero - 1).
                                 SubItems(listCuotaCobrado.Index).Text)
                             ListCuotas.Items(PTent.oLoans.spPagosViewRow.Numero - 1).SubItems(listCuotaCobrado.Index).Text =
-                           FormatCurrency(montoCobradoTotal, decimalPlaces)
+                           FormatCurrency(montoCobradoTotal + abonoACosto, decimalPlaces)
 
                             curMorasView.moraCuotaID = PTent.oLoans.spPagosViewRow.PagoID
                             curMorasView.cuotaAbono = curMorasView.cuotaAbono + abonoACosto
@@ -672,12 +681,12 @@ Partial Public Class LoanControl
                             ' installment 3 reads row 3 instead of row 2.
                             segurosIndex = PTent.oLoans.spPagosViewRow.Numero - 1 + sumSeguros
 
+                            montoTotal = 0
                             Try
                                 ' Subitem 15 is read as the row's total because that is where the
                                 ' Cuota and Costo branches add their total, so adding or removing
                                 ' a column before it moves this value. If the read fails, the
-                                ' error is logged and montoTotal keeps whatever the previous row
-                                ' left in it.
+                                ' error is logged and montoTotal starts from 0.
                                 montoTotal = toDecimal(ListCuotas.Items(segurosIndex).SubItems(15).Text)
                             Catch exx As Exception
                                 debugg.debugLog(exx, displayMessages)
@@ -764,7 +773,7 @@ Partial Public Class LoanControl
                                         End If
 
                                         curSegurosView.montoPago += abonoACosto
-                                        curSegurosView.totalCobrado = abonoACosto
+                                        curSegurosView.totalCobrado += abonoACosto
 
                                         montoTotal = montoTotal + abonoACosto
                                         montoCobradoTotal = montoCobradoTotal + abonoACosto
@@ -778,7 +787,7 @@ Partial Public Class LoanControl
                                 End If
                             End If
 
-                            montoTotal = montoTotal + (PTent.oLoans.spPagosViewRow.Monto + abonoACosto)
+                            montoTotal = montoTotal + PTent.oLoans.spPagosViewRow.Monto
                             abonosACosto = abonosACosto + abonoACosto
 
                             ' The insurance cell shows only this row's Monto, while the total cell
