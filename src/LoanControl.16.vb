@@ -376,10 +376,11 @@ Partial Public Class LoanControl
                     CalendarNuevoPago.Top = PTent.getcurPoint.Y
                     CalendarNuevoPago.Left = PTent.getcurPoint.X
                     ' The calendar title is set before the dialog opens and cleared after it
-                    ' closes, except when the operation is cancelled.
+                    ' closes, including when the operation is cancelled.
                     PTent.oConfig.calendarTopText = "Desde "
                     CalendarNuevoPago.ShowDialog()
                     If CalendarNuevoPago.operacionCancelada Then
+                        PTent.oConfig.calendarTopText = ""
                         handleMessage("La operación ha sido cancelada")
                         Exit Sub
                     End If
