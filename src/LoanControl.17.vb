@@ -109,6 +109,7 @@ Partial Public Class LoanControl
 
         'Aqui Aprobamos el prestamo
         Dim tipoDeFechaDeDesembolsos As fechaDeDesembolsos = 0
+        Dim desembolsado As Boolean = False
         Try
             PTent.oPlanControl.checkMaxLoans()
             curPrestamoRow = curPrestamosTable.FindByPrestamoID(ListPrestamos.FocusedItem.Text)
@@ -168,6 +169,7 @@ Partial Public Class LoanControl
             PTent.oLoans.RegistrarEntradaDeDiarioDeDesembolsoDePRestamo(curPrestamoRow, False)
 
 
+            desembolsado = True
             PTent.statusText.Text = "El Préstamo " & curPrestamoRow.PrestamoID & " ha sido aprobado y desembolsado."
 
             Dim mniBody As String = Nothing
@@ -195,6 +197,7 @@ Partial Public Class LoanControl
 
         Catch ex As Exception
             debugLog(ex, True, Nothing)
+            If Not desembolsado Then Exit Sub
         End Try
 
         'Registrar Entrada de Diario del Desembolso
@@ -225,6 +228,7 @@ Partial Public Class LoanControl
         'Aqui Desembolsamos cuando los prestamos estan aprobados
 
         Dim tipoDeFechaDeDesembolsos As fechaDeDesembolsos = 0
+        Dim desembolsado As Boolean = False
         Try
             PTent.oPlanControl.checkMaxLoans()
             curPrestamoRow = curPrestamosTable.FindByPrestamoID(ListPrestamos.FocusedItem.Text)
@@ -281,6 +285,7 @@ Partial Public Class LoanControl
                 PTent.oLoans.RegistrarEntradaDeDiarioDeDesembolsoDePRestamo(curPrestamoRow, False)
 
 
+                desembolsado = True
                 PTent.statusText.Text = "El Préstamo " & curPrestamoRow.PrestamoID & " ha sido desembolsado."
                 Dim mniBody As String = Nothing
                 mniBody = "Saludos,<br><br>" & PTent.statusText.Text & "<br><br>Detalles: <br><br>"
@@ -307,6 +312,7 @@ Partial Public Class LoanControl
             End If
         Catch ex As Exception
             debugLog(ex, True, Nothing)
+            If Not desembolsado Then Exit Sub
         End Try
 
         'Registrar Entrada de Diario del Desembolso
