@@ -64,6 +64,8 @@ Partial Public Class LoanControl
 
                 If PTent.oLoans.spImpuestoPrestamosTable.Count > 0 Then
                     PTent.oLoans.spImpuestoPrestamoRow = PTent.oLoans.spImpuestoPrestamosTable(0)
+                Else
+                    PTent.oLoans.spImpuestoPrestamoRow = Nothing
                 End If
 
                 If Not IsNothing(PTent.oLoans.spImpuestoPrestamoRow) Then
@@ -116,7 +118,8 @@ Partial Public Class LoanControl
 
 
             Catch ex As Exception
-
+                debugg.handleMessage("editarPrestamo impuestos " & ex.ToString, "editarPrestamo", curConf.developingMachine, curConf.developingMachine)
+                debugg.debugLog(ex, curConf.developingMachine)
             End Try
 
             Try
