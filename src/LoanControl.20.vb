@@ -342,7 +342,7 @@ Partial Public Class LoanControl
     ''' </summary>
     Private Sub lnkCuotaInicial_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkCuotaInicial.LinkClicked
         Try
-            Dim ofrmCalendar As New CoreBase.frmCalendar(Me.PTent.oConfig, Me.PTent.oLoans.currentTime)
+            Using ofrmCalendar As New CoreBase.frmCalendar(Me.PTent.oConfig, Me.PTent.oLoans.currentTime)
             Dim cuotaIndex As Integer = 0
 
             Dim ValorCuotas As Decimal = 0
@@ -383,6 +383,7 @@ Partial Public Class LoanControl
             Else
                 Debug.handleMessage("No está autorizado para cambiar la fecha de gestionar Préstamos.")
             End If
+            End Using
 
         Catch ex As Exception
             Debug.handleMessage(ex, curConf.developingMachine, True)
@@ -490,7 +491,7 @@ Partial Public Class LoanControl
     ''' </summary>
     Private Sub ReasignarSucursalToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReasignarSucursalToolStripMenuItem.Click
         Try
-            Dim oFrmInput As New CoreBase.frmInput
+            Using oFrmInput As New CoreBase.frmInput
             Dim sucursalID As Integer = 0
             Dim changeCounter As Integer = 0
             Dim mPrestamosTable As New prestamosDS.spPrestamosDataTable
@@ -546,6 +547,7 @@ Partial Public Class LoanControl
             ' The count is the number of selected loans. The message repeats the typed text, so
             ' "007" is shown rather than 7.
             Me.PTent.statusText.Text = changeCounter & " han sido transferidos a la sucursal " & oFrmInput.txtMonto.Text & " satisfactoriamente."
+            End Using
 
         Catch ex As Exception
             Debug.debugLog(ex, True, Nothing)
