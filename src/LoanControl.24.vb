@@ -506,6 +506,7 @@ Partial Public Class LoanControl
                 debugg.handleMessage("Debe adquirir el servicio de SMS")
             End If
         Catch ex As Exception
+            debugg.debugLog(ex, True, Nothing)
         End Try
     End Sub
 End Class
