@@ -275,6 +275,8 @@ Partial Public Class LoanControl
 
         Catch ex As Exception
             debugLog(ex, True)
+        Finally
+            If logInputg IsNot Nothing Then logInputg.Dispose()
         End Try
     End Sub
 
@@ -309,6 +311,8 @@ Partial Public Class LoanControl
 
         Catch ex As Exception
             debugLog(ex, True)
+        Finally
+            If logInputg IsNot Nothing Then logInputg.Dispose()
         End Try
     End Sub
 #End Region
