@@ -392,7 +392,7 @@ Partial Public Class LoanControl
                     curPrestamo.AlguacilID = oFrmRecMin.oRecursoRow.EmpleadoID
                     PTent.oLoans.actualizarPrestamo(curPrestamo)
                 Else
-                    Return True
+                    Return False
                 End If
             Else
                 Return True
@@ -400,6 +400,8 @@ Partial Public Class LoanControl
             Return oFrmRecMin.estaElRecursoElegido
         Catch ex As Exception
             debugg.debugLog(ex, True, Nothing)
+        Finally
+            oFrmRecMin.Dispose()
         End Try
     End Function
     ''' <summary>
@@ -418,7 +420,7 @@ Partial Public Class LoanControl
                     curPrestamo.FirmaLegalID = oFrmRecMin.oRecursoRow.EmpleadoID
                     PTent.oLoans.actualizarPrestamo(curPrestamo)
                 Else
-                    Return True
+                    Return False
                 End If
             Else
                 Return True
@@ -426,6 +428,8 @@ Partial Public Class LoanControl
             Return oFrmRecMin.estaElRecursoElegido
         Catch ex As Exception
             debugg.debugLog(ex, True, Nothing)
+        Finally
+            oFrmRecMin.Dispose()
         End Try
     End Function
 
@@ -445,7 +449,7 @@ Partial Public Class LoanControl
                     curPrestamo.NotarioID = oFrmNotario.oRecursoRow.EmpleadoID
                     PTent.oLoans.actualizarPrestamo(curPrestamo)
                 Else
-                    Return True
+                    Return False
                 End If
             Else
                 Return True
@@ -453,6 +457,8 @@ Partial Public Class LoanControl
             Return oFrmNotario.estaElRecursoElegido
         Catch ex As Exception
             debugg.debugLog(ex, True, Nothing)
+        Finally
+            oFrmNotario.Dispose()
         End Try
     End Function
 
@@ -477,20 +483,23 @@ Partial Public Class LoanControl
     End Sub
 
     ''' <summary>
-    ''' The form is built from the focused loan ID before the Try. A missing focused item therefore
-    ''' throws outside this handler's Catch. The seizure document is produced after the dialog
+    ''' The form is built from the focused loan ID inside the Try. A missing focused item therefore
+    ''' is logged by this handler's Catch. The seizure document is produced after the dialog
     ''' closes, whatever the dialog result was.
     ''' </summary>
     Private Sub EmbargoEjecutivoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EmbargoEjecutivoToolStripMenuItem.Click
-        Dim oFrmEmbargo As frmEmbargo = New frmEmbargo(PTent, ListPrestamos.FocusedItem.Text)
+        Dim oFrmEmbargo As frmEmbargo = Nothing
 
         Try
+            oFrmEmbargo = New frmEmbargo(PTent, ListPrestamos.FocusedItem.Text)
             curPrestamoRow = curPrestamosTable.FindByPrestamoID(ListPrestamos.FocusedItem.Text)
             oFrmEmbargo.Owner = PTent
             oFrmEmbargo.ShowDialog()
             PTent.oLoans.selectDoc(tipoDeDocumento.embargo, Nothing, 0, RecursoRol.Mensajero)
         Catch ex As Exception
             debugg.debugLog(ex, True, Nothing)
+        Finally
+            If oFrmEmbargo IsNot Nothing Then oFrmEmbargo.Dispose()
         End Try
     End Sub
 
@@ -515,6 +524,8 @@ Partial Public Class LoanControl
             End If
         Catch ex As Exception
             debugg.debugLog(ex, True, Nothing)
+        Finally
+            curFrmInput.Dispose()
         End Try
     End Sub
 
