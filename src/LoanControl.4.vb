@@ -115,7 +115,7 @@ Partial Public Class LoanControl
         Try
 
             For Each item In Me.ListPrestamos.Items
-                If item.Text = oldPrestamoRow.PrestamoID Then
+                If Not IsNothing(oldPrestamoRow) AndAlso item.Text = oldPrestamoRow.PrestamoID Then
                     Me.curPrestamosTable.RemovespPrestamosRow(oldPrestamoRow)
                     Me.ListPrestamos.Items.RemoveAt(item.Index)
                     Exit For
