@@ -137,10 +137,10 @@ Partial Public Class LoanControl
         Dim carteraName As String
 
         Try
-            carteraName = ToolStripAddGrupoBox.ComboBox.SelectedItem.ToString
             ' The SelectedIndexChanged event also fires on programmatic changes. This guard keeps
             ' a refresh or startup from moving loans.
             If progLoaded = True And updatingBoxes = False Then ' to keep from loading when using updateGrupoBoxes
+                carteraName = ToolStripAddGrupoBox.ComboBox.SelectedItem.ToString
                 For Each listItem In ListPrestamos.SelectedItems
                     ' The array grows by one per selected loan. It stays Nothing when no loan is
                     ' selected.
@@ -279,6 +279,8 @@ Partial Public Class LoanControl
 
         Catch ex As Exception
             debugLog(ex, True)
+        Finally
+            frmRecurso.Dispose()
         End Try
     End Sub
 
