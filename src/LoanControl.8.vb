@@ -235,8 +235,8 @@ Partial Public Class LoanControl
                 IDPrincipal = PTent.oLoans.spIDCardsTA.spIDCardPrimaria(PTent.aContract.GaranteSegundoRow.ClienteID, CType(Entidades.Clientes, Byte), CType(0, Byte))
                 If IDPrincipal = Nothing Then
                     If MsgBox("Una identificación principal no se ha elegido. No le recomendamos que siga con la gestión del Préstamo, muy especialmetne si piensa automatizar un Préstamo de Préstamos.  Puede cambiar cualquier identificación del cliente  en la ventana de manejar identificaciones con sólo cambiarle el estado en el menú de acceso.  Si desea continuar con la gestión del Préstamo sin identificación principal elija Sí, de lo contrario, si desea comenzar de nuevo para asignar una identficación Principal elija No.", MsgBoxStyle.YesNo, "Identificación Principal") = MsgBoxResult.Yes Then
-                        GarantiaClienteBox.Text = "Garantías de: " + PTent.aContract.GaranteSegundoRow.Nombres + " " + PTent.aContract.GaranteSegundoRow.Apellidos
-                        prestamoBox.Text = curConf.curConsumidor + ": " + PTent.aContract.GaranteSegundoRow.Nombres + " " + PTent.aContract.GaranteSegundoRow.Apellidos
+                        GarantiaClienteBox.Text = "Garantías de: " + PTent.aContract.ClienteRow.Nombres + " " + PTent.aContract.ClienteRow.Apellidos
+                        prestamoBox.Text = curConf.curConsumidor + ": " + PTent.aContract.ClienteRow.Nombres + " " + PTent.aContract.ClienteRow.Apellidos
                     Else
                         suspenderPrestamo()
                         Throw New Exception("La operación ha sido cancelada por falta de identificación Principal para " + PTent.aContract.GaranteSegundoRow.Nombres + " " + PTent.aContract.GaranteSegundoRow.Apellidos)
