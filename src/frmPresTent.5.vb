@@ -124,9 +124,9 @@ Partial Public Class frmPresTent
             debugg.debugLog(ex)
         Finally
             ' Cleanup errors are swallowed. If retrieveEmpleado failed, curUsuario is still
-            ' Nothing and the destroy call would throw.
+            ' Nothing and its destroy call is skipped.
             Try
-                curUsuario.destroy()
+                If curUsuario IsNot Nothing Then curUsuario.destroy()
                 oFrmManejarCredentials.destroy()
             Catch eex As System.Exception
             End Try
@@ -363,7 +363,7 @@ Partial Public Class frmPresTent
     End Sub
 
     Private Sub ACercaDeToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ACercaDeToolStripMenuItem.Click
-        Dim oFrmAcerca As frmACerca
+        Dim oFrmAcerca As frmACerca = Nothing
         Try
             oFrmAcerca = New frmACerca
             oFrmAcerca.lblDBName.Text = oDataBase.retrieveDataBase
@@ -373,6 +373,8 @@ Partial Public Class frmPresTent
             oFrmAcerca.ShowDialog()
         Catch ex As Exception
             debugg.debugLog(ex)
+        Finally
+            If oFrmAcerca IsNot Nothing Then oFrmAcerca.Dispose()
         End Try
     End Sub
 
