@@ -175,7 +175,7 @@ Partial Public Class frmPresTent
             ' calendar closes without a selected date.
             Dim desde As Date = oLoans.currentDate.Date
             Dim hasta As Date = oLoans.currentDate.Date
-            Dim frmCalend As CoreBase.frmCalendar = _
+            Using frmCalend As CoreBase.frmCalendar = _
                  New CoreBase.frmCalendar(oConfig, oLoans.currentTime)
 
             frmCalend.Top = getcurPoint.Y
@@ -211,6 +211,7 @@ Partial Public Class frmPresTent
             ' Repaints the area the dialogs covered before the report call runs on this thread.
             Me.Refresh()
             oLoans.DesgloseDeCobros(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
+            End Using
 
 
         Catch ex As Exception
@@ -339,9 +340,8 @@ Partial Public Class frmPresTent
 
         Catch ex As Exception
             debugg.debugLog(ex, Config.curConf.displayMessages, Nothing)
-            ' Unlike the other report handlers, this one rethrows after logging, so the exception
-            ' leaves the event handler.
-            Throw ex
+            ' Like the other report handlers, this one logs the exception and does not rethrow it,
+            ' so the exception stays in the event handler.
         End Try
     End Sub
 
@@ -516,9 +516,8 @@ Partial Public Class frmPresTent
 
         Catch ex As Exception
             debugg.debugLog(ex, Config.curConf.displayMessages, Nothing)
-            ' Rethrows after logging, as the collections-by-employee handler does, so the
-            ' exception leaves the event handler.
-            Throw ex
+            ' Logs without rethrowing, as the collections-by-employee handler does, so the
+            ' exception stays in the event handler.
         End Try
     End Sub
 
