@@ -37,7 +37,7 @@ Partial Public Class frmPresTent
         Try
             Dim fechaDesde As Date = oLoans.currentDate.Date
             Dim fechaHasta As Date = oLoans.currentDate.Date
-            Dim myDate As New CoreBase.frmCalendar(oConfig, oLoans.currentTime)
+            Using myDate As New CoreBase.frmCalendar(oConfig, oLoans.currentTime)
             myDate.Top = getcurPoint.Y
             myDate.Left = getcurPoint.X
             oConfig.calendarTopText = ("Desde ")
@@ -70,6 +70,7 @@ Partial Public Class frmPresTent
             oConfig.calendarTopText = ("")
             Me.Refresh()
             Call oLoans.DesgloseDeCobrosExcel(fechaDesde, fechaHasta)
+            End Using
         Catch ex As Exception
             debugg.debugLog(ex, True)
         End Try
@@ -95,6 +96,8 @@ Partial Public Class frmPresTent
             frm.ShowDialog()
         Catch ex As Exception
             debugg.debugLog(ex, True)
+        Finally
+            If frm IsNot Nothing Then frm.Dispose()
         End Try
     End Sub
 
