@@ -90,7 +90,7 @@ Partial Public Class LoanControl
     Private Sub ClieteCuotasToolStripB_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ClieteCuotasToolStripB.Click
         Try
 
-            Dim oform As New frmItemList(PTent.oLoans.coreDataCopy, oConfig, loadingOption.loadTableNoEvents)
+            Using oform As New frmItemList(PTent.oLoans.coreDataCopy, oConfig, loadingOption.loadTableNoEvents)
             oform.Owner = PTent
             oform.ShowDialog()
             ' Cancel is checked first. A cancelled dialog may still hold an ID that must not load
@@ -103,6 +103,7 @@ Partial Public Class LoanControl
             If oform.individualID <> vbNullString Then
                 downloadPrestamos(oform.individualID, apartaciones.frmCuotas, 0, True)
             End If
+            End Using
         Catch ex As Exception
             debugLog(ex, curConf.displayMessages)
         End Try
@@ -211,6 +212,7 @@ Partial Public Class LoanControl
                                 End Select
 
                             End If
+                            mFrmItemList.Dispose()
                         Else
                             handleMessage("No se encontró el parámetro que busca.")
                         End If
