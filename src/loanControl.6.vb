@@ -165,10 +165,12 @@ Partial Public Class LoanControl
     End Sub
 
     Private Sub RegisraciónDeActoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RegisraciónDeActoToolStripMenuItem.Click
+        Dim dateForm As frmCalendar = Nothing
+        Dim costInputForm As frmInput = Nothing
         Try
-            Dim dateForm As New frmCalendar(PTent.oConfig, PTent.oLoans.currentTime)
+            dateForm = New frmCalendar(PTent.oConfig, PTent.oLoans.currentTime)
             Dim executionDate As Date = Nothing
-            Dim costInputForm As New frmInput
+            costInputForm = New frmInput
             ' Est. the cal
             dateForm.Top = PTent.getcurPoint.Y
             dateForm.Left = PTent.getcurPoint.X
@@ -190,6 +192,9 @@ Partial Public Class LoanControl
 
         Catch ex As Exception
             debugg.debugLog(ex, True)
+        Finally
+            If dateForm IsNot Nothing Then dateForm.Dispose()
+            If costInputForm IsNot Nothing Then costInputForm.Dispose()
         End Try
 
     End Sub
@@ -351,8 +356,8 @@ Partial Public Class LoanControl
 
     Private Sub FijaciónDeEdictoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FijaciónDeEdictoToolStripMenuItem.Click
 
-        Dim fijarEdicto = New ProBase.frmEdicto(PTent, ListPrestamos.FocusedItem.Text)
         Try
+            Dim fijarEdicto = New ProBase.frmEdicto(PTent, ListPrestamos.FocusedItem.Text)
 
             ' curPrestamoRow is set before the dialog and the document step that follow.
             curPrestamoRow = curPrestamosTable.FindByPrestamoID(ListPrestamos.FocusedItem.Text)
@@ -368,8 +373,8 @@ Partial Public Class LoanControl
 
     Private Sub VentaPorSubastaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VentaPorSubastaToolStripMenuItem.Click
 
-        Dim ventaSubasta = New frmSubasta(PTent, ListPrestamos.FocusedItem.Text)
         Try
+            Dim ventaSubasta = New frmSubasta(PTent, ListPrestamos.FocusedItem.Text)
 
             curPrestamoRow = curPrestamosTable.FindByPrestamoID(ListPrestamos.FocusedItem.Text)
             ventaSubasta.Owner = PTent
@@ -386,8 +391,8 @@ Partial Public Class LoanControl
     Private Sub SolicitudDeFurezaPúblicaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SolicitudDeFurezaPúblicaToolStripMenuItem.Click
 
 
-        Dim furezaPublica = New frmFuerzaPublica(PTent, ListPrestamos.FocusedItem.Text)
         Try
+            Dim furezaPublica = New frmFuerzaPublica(PTent, ListPrestamos.FocusedItem.Text)
 
             curPrestamoRow = curPrestamosTable.FindByPrestamoID(ListPrestamos.FocusedItem.Text)
             furezaPublica.Owner = PTent
