@@ -42,10 +42,14 @@ Namespace Global.CoreBase
             Me.ClientSize = New Size(Math.Max(calMes.Width + 16, 210), 234)
         End Sub
 
-        ''' <summary>Cada vez que se muestra pone el texto de curConf.calendarTopText y prepara el paso.</summary>
+        ''' <summary>Cada vez que se muestra pone el texto de curConf.calendarTopText y prepara el paso;
+        ''' al cancelarse lo borra, ya que quien lo puso sale sin borrarlo.</summary>
         Private Sub frmCalendar_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
             Try
-                If Not Me.Visible Then Exit Sub
+                If Not Me.Visible Then
+                    If operacionCancelada Then curConf.calendarTopText = ""
+                    Exit Sub
+                End If
                 operacionCancelada = True
                 lblTop.Text = curConf.calendarTopText
                 If setHasta Then
