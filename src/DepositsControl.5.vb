@@ -54,6 +54,7 @@ Partial Public Class DepositsControl
         Dim cLOTHer As String = Nothing
         Dim cLOTHerG As String = Nothing
         Dim cGenero As String = Nothing
+        Dim prevCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
 
         Try
 
@@ -81,7 +82,7 @@ Partial Public Class DepositsControl
 
             ' Everything after this point formats with the account's currency culture:
             ' FormatCurrency, the long and short dates, and the number round trip in the term
-            ' calculation. The setting is made on the current thread and stays on it after this
+            ' calculation. The previous culture is put back on the current thread when this
             ' method returns. An unknown culture name throws here, and the Catch block handles it
             ' before Word is started.
             System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(curCuentaRow.MonedaCulture)
@@ -412,6 +413,8 @@ Partial Public Class DepositsControl
 
                     If currCliente.operacionCancelada Then
                         PTent.statusText.Text = "La operación ha sido cancelada."
+                        If fileCreated Then oLoans.oDoc.Close(False)
+                        If wordOpened Then oLoans.oWord.Quit(False)
                         Exit Try
                     End If
 
@@ -870,6 +873,8 @@ Partial Public Class DepositsControl
 
                     If currCliente.operacionCancelada Then
                         PTent.statusText.Text = "La operación ha sido cancelada."
+                        If fileCreated Then oLoans.oDoc.Close(False)
+                        If wordOpened Then oLoans.oWord.Quit(False)
                         Exit Try
                     End If
 
@@ -976,6 +981,8 @@ Partial Public Class DepositsControl
 
                         If currCliente.operacionCancelada Then
                             PTent.statusText.Text = "La operación ha sido cancelada."
+                            If fileCreated Then oLoans.oDoc.Close(False)
+                            If wordOpened Then oLoans.oWord.Quit(False)
                             Exit Try
                         End If
 
@@ -1096,6 +1103,7 @@ Partial Public Class DepositsControl
 
                 ' Each cleanup step has its own Try, so a failure resetting the status still lets
                 ' the collection below run.
+                System.Threading.Thread.CurrentThread.CurrentCulture = prevCulture
                 PTent.creatingInforme = False
                 PTent.switchStatus(False)
             Catch ex As Exception
