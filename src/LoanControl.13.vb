@@ -313,6 +313,8 @@ Partial Public Class LoanControl
                             curPagadoCuotas += 1
                             If Not PTent.oLoans.spPagosViewRow.IsReciboNull Then
                                 ListCuotas.Items(ListViewCounting).SubItems.Add(PTent.oLoans.spPagosViewRow.Recibo)
+                            Else
+                                ListCuotas.Items(ListViewCounting).SubItems.Add("")
                             End If
                         Else
                             ListCuotas.Items(ListViewCounting).SubItems.Add("Ninguno")
@@ -389,6 +391,8 @@ Partial Public Class LoanControl
                         ' last installment and the rows after it added.
                         curTotalAbonos = 0
                         curImpuesto = 0
+                        curImpuestoCuota = 0
+                        impuestosGastosCobrado = 0
 
                         If PTent.oLoans.spPagosViewRow.Estado <> Procesado Then
                             ' The first two unpaid installments get an abono lookup. With
@@ -425,8 +429,8 @@ Partial Public Class LoanControl
                         curCuotaView.cuotaNumero = PTent.oLoans.spPagosViewRow.Numero
                         If PTent.oLoans.spPagosViewRow.Estado <> Procesado Then
                             curCuotaView.cuotaAbono = curGastosAbono
-                            ' curImpuestoCuota is not reset in this case. It holds whatever the
-                            ' last gasto tax pairing, mora or seguro row left in it.
+                            ' curImpuestoCuota is reset to 0 at the start of each installment row;
+                            ' tax rows add onto this installment's line later.
                             curCuotaView.montoPago = PTent.oLoans.spPagosViewRow.Monto + curImpuestoCuota
                             curCuotaView.showAbono = True
                         End If
@@ -471,7 +475,7 @@ Partial Public Class LoanControl
                                         listCuotaSaldada.Text = "Saldada El"
                                     End If
                                 Else
-                                    ListCuotas.Items(ListViewCounting).SubItems(listCuotaCobrado.Index).Text = "No Saldada"
+                                    ListCuotas.Items(ListViewCounting).SubItems.Add("No Saldada")
                                 End If
                             End If
                         End If
@@ -481,6 +485,8 @@ Partial Public Class LoanControl
                         If PTent.oLoans.spPagosViewRow.Estado = Procesado Then
                             If Not PTent.oLoans.spPagosViewRow.IsReciboNull Then
                                 ListCuotas.Items(ListViewCounting).SubItems.Add(PTent.oLoans.spPagosViewRow.Recibo)
+                            Else
+                                ListCuotas.Items(ListViewCounting).SubItems.Add("")
                             End If
                             curPagado += PTent.oLoans.spPagosViewRow.Monto
                             curPagadoCuotas += 1
@@ -495,8 +501,8 @@ Partial Public Class LoanControl
                             End If
                         End If
 
-                        ' Starts from impuestosGastosCobrado, the paid tax of the most recent
-                        ' gasto, which is not reset per installment.
+                        ' Starts from impuestosGastosCobrado, which is reset to 0 at the start of
+                        ' each installment row; a gasto's paid tax stays on the gasto's own line.
                         curAbonoCuota = impuestosGastosCobrado
 
                         If PTent.oLoans.spPagosViewRow.Estado = Procesado Then
@@ -639,8 +645,12 @@ Partial Public Class LoanControl
                             curMorasView.montoPago += PTent.oLoans.spPagosViewRow.Monto
                             curMorasView.abonoMoratorio += moraCobrada
                             curMorasView.abonosAMoras += moraCobrada
-                            curMorasView.recibo = PTent.oLoans.spPagosViewRow.Recibo
-                            curMorasView.fechaSaldado = DateTime.Parse(PTent.oLoans.spPagosViewRow.FechaSaldada)
+                            If Not PTent.oLoans.spPagosViewRow.IsReciboNull Then
+                                curMorasView.recibo = PTent.oLoans.spPagosViewRow.Recibo
+                            End If
+                            If Not PTent.oLoans.spPagosViewRow.IsFechaSaldadaNull Then
+                                curMorasView.fechaSaldado = DateTime.Parse(PTent.oLoans.spPagosViewRow.FechaSaldada)
+                            End If
 
                             curMorasView.montoMoratorio = curAbonosTotal
                             curMorasView.DescuentosMoratorios = curImpuesto
@@ -659,7 +669,7 @@ Partial Public Class LoanControl
                             curGastosAbono = CDec(PTent.oLoans.spAbonosTA.spAbonosCuotaIDMonto(PTent.oLoans.spPagosViewRow.PagoID, 1, 5, 251, 251))
 
                             curAbonoCuota = oConfig.toDecimal(ListCuotas.Items(morasIndex).SubItems(listCuotaCobrado.Index).Text, False, False)
-                            ListCuotas.Items(morasIndex).SubItems(listCuotaCobrado.Index).Text = FormatCurrency(curAbonoCuota, oConfig.decimalPlaces)
+                            ListCuotas.Items(morasIndex).SubItems(listCuotaCobrado.Index).Text = FormatCurrency(curAbonoCuota + curGastosAbono, oConfig.decimalPlaces)
 
                             curMorasView.moraCuotaID = PTent.oLoans.spPagosViewRow.PagoID
                             curMorasView.cuotaAbono += curGastosAbono
@@ -710,10 +720,11 @@ Partial Public Class LoanControl
                                 End If
                             End If
 
+                            curTotal = 0
                             Try
                                 ' Column 15 is read by fixed position rather than through
                                 ' listCuotaTotal.Index. If the read fails, the error is logged and
-                                ' curTotal keeps the value left by the previous row.
+                                ' curTotal starts from 0.
                                 curTotal = oConfig.toDecimal(ListCuotas.Items(segurosIndex).SubItems(15).Text, False, False)
                             Catch ex As Exception
                                 debugg.debugLog(ex, displayMessages, Nothing)
@@ -799,7 +810,7 @@ Partial Public Class LoanControl
 
                                         curSegurosView.montoPago += curGastosAbono
 
-                                        curSegurosView.totalCobrado = curGastosAbono
+                                        curSegurosView.totalCobrado += curGastosAbono
 
                                         curTotal += curGastosAbono
                                         curAbonoCuota += curGastosAbono
@@ -818,9 +829,9 @@ Partial Public Class LoanControl
 
                             End If
 
-                            ' The total grows by this seguro and any abono found. The seguro
-                            ' column shows only this row's amount, replacing rather than adding.
-                            curTotal += PTent.oLoans.spPagosViewRow.Monto + curGastosAbono
+                            ' The total grows by this seguro; an abono found was added above. The
+                            ' seguro column shows only this row's amount, replacing, not adding.
+                            curTotal += PTent.oLoans.spPagosViewRow.Monto
                             curTotalAbonos += curGastosAbono
 
                             ListCuotas.Items(segurosIndex).SubItems(listCuotaSeguro.Index).Text = FormatCurrency(PTent.oLoans.spPagosViewRow.Monto, oConfig.decimalPlaces)
@@ -880,7 +891,7 @@ Partial Public Class LoanControl
                                         curItem.SubItems.Add(oConfig.shortFecha(PTent.oLoans.spPagosViewRow.FechaSaldada))
                                     End If
                                 Else
-                                    curItem.SubItems(listCuotaCobrado.Index).Text = "No Saldada"
+                                    curItem.SubItems.Add("No Saldada")
                                 End If
                             End If
 
@@ -905,6 +916,8 @@ Partial Public Class LoanControl
 
                                 If Not PTent.oLoans.spPagosViewRow.IsReciboNull Then
                                     curItem.SubItems.Add(PTent.oLoans.spPagosViewRow.Recibo)
+                                Else
+                                    curItem.SubItems.Add("")
                                 End If
 
                                 curAbonoCuota = oConfig.toDecimal(PTent.oLoans.spPagosViewRow.Monto, False, False)
@@ -961,7 +974,7 @@ Partial Public Class LoanControl
                                         curSegurosView.fechaSaldado = DateTime.Parse(PTent.oLoans.spPagosViewRow.FechaSaldada)
                                     End If
                                     curSegurosView.montoPago += curGastosAbono
-                                    curSegurosView.totalCobrado = curGastosAbono
+                                    curSegurosView.totalCobrado += curGastosAbono
 
                                     curTotal += curGastosAbono
                                     curAbonoCuota += curGastosAbono

@@ -285,7 +285,11 @@ Partial Public Class LoanControl
                         If PTent.oLoans.spPagosViewRow.Estado = 4 Then
                             cuotasPagadas = cuotasPagadas + PTent.oLoans.spPagosViewRow.Monto
                             pagosPendientes = pagosPendientes + 1
-                            If Not PTent.oLoans.spPagosViewRow.IsReciboNull Then ListCuotas.Items(cc).SubItems.Add(PTent.oLoans.spPagosViewRow.Recibo)
+                            If PTent.oLoans.spPagosViewRow.IsReciboNull Then
+                                ListCuotas.Items(cc).SubItems.Add("")
+                            Else
+                                ListCuotas.Items(cc).SubItems.Add(PTent.oLoans.spPagosViewRow.Recibo)
+                            End If
                         Else
                             ListCuotas.Items(cc).SubItems.Add("Ninguno")
                             cuotasPendientesMonto = cuotasPendientesMonto + PTent.oLoans.spPagosViewRow.Monto
@@ -845,7 +849,7 @@ Partial Public Class LoanControl
                                         listviewSeguros.SubItems.Add(shortFecha(PTent.oLoans.spPagosViewRow.FechaSaldada))
                                     End If
                                 Else
-                                    listviewSeguros.SubItems(listCuotaCobrado.Index).Text = "No Saldada"
+                                    listviewSeguros.SubItems.Add("No Saldada")
                                 End If
                             End If
 
@@ -871,7 +875,9 @@ Partial Public Class LoanControl
                             listviewSeguros.SubItems.Add(FormatCurrency(PTent.oLoans.spPagosViewRow.Monto, decimalPlaces))
                             oCuotaViews.SetValue(curCuotaView, segurosIndex)
                             If PTent.oLoans.spPagosViewRow.Estado = 4 Then
-                                If Not PTent.oLoans.spPagosViewRow.IsReciboNull Then
+                                If PTent.oLoans.spPagosViewRow.IsReciboNull Then
+                                    listviewSeguros.SubItems.Add("")
+                                Else
                                     listviewSeguros.SubItems.Add(PTent.oLoans.spPagosViewRow.Recibo)
                                 End If
 
@@ -934,7 +940,7 @@ Partial Public Class LoanControl
                                     End If
 
                                     curSegurosView.montoPago += abonoACosto
-                                    curSegurosView.totalCobrado = abonoACosto
+                                    curSegurosView.totalCobrado += abonoACosto
 
                                     montoTotal = montoTotal + abonoACosto
                                     montoCobradoTotal = montoCobradoTotal + abonoACosto
