@@ -22,6 +22,8 @@ Partial Public Class frmPresTent
             ManageLoan.cargarRecursos(False, False)
         Catch ex As Exception
             debugg.debugLog(ex, Config.curConf.displayMessages, Nothing)
+        Finally
+            If frmEncargado IsNot Nothing Then frmEncargado.Dispose()
         End Try
     End Sub
 
@@ -224,9 +226,9 @@ Partial Public Class frmPresTent
         Try
             Dim desde As Date = oLoans.currentDate.Date
             Dim hasta As Date = oLoans.currentDate.Date
-            Dim frmCalend As CoreBase.frmCalendar = _
+            Using frmCalend As CoreBase.frmCalendar = _
                  New CoreBase.frmCalendar(oConfig, oLoans.currentTime)
-            Dim frmItemList As New frmSucursalesList(Me)
+            Using frmItemList As New frmSucursalesList(Me)
             Dim sucursalID As Integer = 0
 
             frmCalend.Top = getcurPoint.Y
@@ -271,6 +273,8 @@ Partial Public Class frmPresTent
             ' The list returns the branch as an Integer, and it is passed on as text, so 5 becomes
             ' "5". Unlike the typed-code reports, there is no three-character rule here.
             oLoans.DesgloseDeCobros(desde, hasta, CStr(sucursalID), oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
+            End Using
+            End Using
 
 
         Catch ex As Exception
@@ -279,9 +283,9 @@ Partial Public Class frmPresTent
     End Sub
 
     Private Sub EmpleadoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EmpleadoToolStripMenuItem.Click
+        Dim frmLista As CoreBase.frmItemList = Nothing
+        Dim frmCalnd As CoreBase.frmCalendar = Nothing
         Try
-            Dim frmLista As CoreBase.frmItemList = Nothing
-            Dim frmCalnd As CoreBase.frmCalendar = Nothing
             Dim desde As Date = oLoans.currentDate.Date
             Dim hasta As Date = oLoans.currentDate.Date
             Dim empleadoID As Integer = 0
@@ -342,6 +346,9 @@ Partial Public Class frmPresTent
             debugg.debugLog(ex, Config.curConf.displayMessages, Nothing)
             ' Like the other report handlers, this one logs the exception and does not rethrow it,
             ' so the exception stays in the event handler.
+        Finally
+            If frmLista IsNot Nothing Then frmLista.Dispose()
+            If frmCalnd IsNot Nothing Then frmCalnd.Dispose()
         End Try
     End Sub
 
@@ -349,7 +356,7 @@ Partial Public Class frmPresTent
         Try
             Dim desde As Date = oLoans.currentDate.Date
             Dim hasta As Date = oLoans.currentDate.Date
-            Dim frmCalend As CoreBase.frmCalendar = _
+            Using frmCalend As CoreBase.frmCalendar = _
                  New CoreBase.frmCalendar(oConfig, oLoans.currentTime)
 
             frmCalend.Top = getcurPoint.Y
@@ -380,6 +387,7 @@ Partial Public Class frmPresTent
 
             Me.Refresh()
             oLoans.DesgloseDeCobrosenPrestamos(desde, hasta, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
+            End Using
 
 
         Catch ex As Exception
@@ -392,9 +400,9 @@ Partial Public Class frmPresTent
         Try
             Dim desde As Date = oLoans.currentDate.Date
             Dim hasta As Date = oLoans.currentDate.Date
-            Dim frmCalend As CoreBase.frmCalendar = _
+            Using frmCalend As CoreBase.frmCalendar = _
                  New CoreBase.frmCalendar(oConfig, oLoans.currentTime)
-            Dim frmInpt As New CoreBase.frmInput
+            Using frmInpt As New CoreBase.frmInput
             Dim sucID As Integer = 0
 
             frmCalend.Top = getcurPoint.Y
@@ -450,6 +458,8 @@ Partial Public Class frmPresTent
             ' The typed text, not sucID, is passed on, so leading zeros such as in "007" reach the
             ' report unchanged. sucID only serves the check above.
             oLoans.DesgloseDeCobrosPorPrestamos(desde, hasta, frmInpt.txtMonto.Text, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
+            End Using
+            End Using
 
 
         Catch ex As Exception
@@ -458,9 +468,9 @@ Partial Public Class frmPresTent
     End Sub
 
     Private Sub EmpleadoToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles EmpleadoToolStripMenuItem1.Click
+        Dim frmLista As CoreBase.frmItemList = Nothing
+        Dim frmCalnd As CoreBase.frmCalendar = Nothing
         Try
-            Dim frmLista As CoreBase.frmItemList = Nothing
-            Dim frmCalnd As CoreBase.frmCalendar = Nothing
             Dim desde As Date = oLoans.currentDate.Date
             Dim hasta As Date = oLoans.currentDate.Date
             Dim empleadoID As Integer = 0
@@ -518,6 +528,9 @@ Partial Public Class frmPresTent
             debugg.debugLog(ex, Config.curConf.displayMessages, Nothing)
             ' Logs without rethrowing, as the collections-by-employee handler does, so the
             ' exception stays in the event handler.
+        Finally
+            If frmLista IsNot Nothing Then frmLista.Dispose()
+            If frmCalnd IsNot Nothing Then frmCalnd.Dispose()
         End Try
     End Sub
 
@@ -526,7 +539,7 @@ Partial Public Class frmPresTent
 
             Dim desde As Date = oLoans.currentDate.Date
             Dim hasta As Date = oLoans.currentDate.Date
-            Dim frmCalend As CoreBase.frmCalendar = _
+            Using frmCalend As CoreBase.frmCalendar = _
                  New CoreBase.frmCalendar(oConfig, oLoans.currentTime)
 
             frmCalend.Top = getcurPoint.Y
@@ -559,6 +572,7 @@ Partial Public Class frmPresTent
             ' The branch comes from the current employee's office rather than a prompt, unlike the
             ' Sucursal variants.
             oLoans.DesgloseDePrestamosGestionados(desde, hasta, oConfig.curEmpleadoOficinaID, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
+            End Using
 
         Catch ex As Exception
             debugg.debugLog(ex, True, Nothing)
@@ -570,7 +584,7 @@ Partial Public Class frmPresTent
 
             Dim desde As Date = oLoans.currentDate.Date
             Dim hasta As Date = oLoans.currentDate.Date
-            Dim frmCalend As CoreBase.frmCalendar = _
+            Using frmCalend As CoreBase.frmCalendar = _
                  New CoreBase.frmCalendar(oConfig, oLoans.currentTime)
 
             frmCalend.Top = getcurPoint.Y
@@ -602,6 +616,7 @@ Partial Public Class frmPresTent
             Me.Refresh()
             ' The branch comes from the current employee's office rather than a prompt.
             oLoans.DesgloseDePrestamosSaldados(desde, hasta, oConfig.curEmpleadoOficinaID, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
+            End Using
 
 
         Catch ex As Exception
@@ -614,9 +629,9 @@ Partial Public Class frmPresTent
 
             Dim desde As Date = oLoans.currentDate.Date
             Dim hasta As Date = oLoans.currentDate.Date
-            Dim frmCalend As CoreBase.frmCalendar = _
+            Using frmCalend As CoreBase.frmCalendar = _
                  New CoreBase.frmCalendar(oConfig, oLoans.currentTime)
-            Dim frmInpt As New CoreBase.frmInput
+            Using frmInpt As New CoreBase.frmInput
             Dim sucID As Integer = 0
 
             frmCalend.Top = getcurPoint.Y
@@ -670,6 +685,8 @@ Partial Public Class frmPresTent
             Me.Refresh()
             ' The typed text is passed, not sucID, so leading zeros are kept.
             oLoans.DesgloseDePrestamosSucursal(desde, hasta, frmInpt.txtMonto.Text, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
+            End Using
+            End Using
 
         Catch ex As Exception
             debugg.debugLog(ex, True, Nothing)
@@ -681,9 +698,9 @@ Partial Public Class frmPresTent
 
             Dim desde As Date = oLoans.currentDate.Date
             Dim hasta As Date = oLoans.currentDate.Date
-            Dim frmCalend As CoreBase.frmCalendar = _
+            Using frmCalend As CoreBase.frmCalendar = _
                  New CoreBase.frmCalendar(oConfig, oLoans.currentTime)
-            Dim frmInpt As New CoreBase.frmInput
+            Using frmInpt As New CoreBase.frmInput
             Dim sucID As Integer = 0
 
             frmCalend.Top = getcurPoint.Y
@@ -736,6 +753,8 @@ Partial Public Class frmPresTent
             Me.Refresh()
             ' The typed text is passed, not sucID, so leading zeros are kept.
             oLoans.DesgloseDePrestamosSaldadosSucursal(desde, hasta, frmInpt.txtMonto.Text, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID)
+            End Using
+            End Using
 
         Catch ex As Exception
             debugg.debugLog(ex, True, Nothing)

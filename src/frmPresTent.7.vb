@@ -22,7 +22,7 @@ Partial Public Class frmPresTent
             ' untouched gives a one-day range, today to today.
             Dim elDate As Date = oLoans.currentDate.Date
             Dim hastaDate As Date = oLoans.currentDate.Date
-            Dim oCal As New frmCalendar(oConfig, oLoans.currentTime)
+            Using oCal As New frmCalendar(oConfig, oLoans.currentTime)
             oCal.Top = getcurPoint.Y
             oCal.Left = getcurPoint.X
             oConfig.calendarTopText = "Desde "
@@ -54,6 +54,7 @@ Partial Public Class frmPresTent
             ' cobrables with the signed-in employee's cargo and ID scopes this to the whole
             ' office, over every account type.
             oLoans.reporteTransacciones(elDate, hastaDate, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.cobrables, TipoDeCuenta.General)
+            End Using
         Catch ex As Exception
             debugg.debugLog(ex)
         End Try
@@ -65,8 +66,8 @@ Partial Public Class frmPresTent
         Try
             Dim elDate As Date = oLoans.currentDate.Date
             Dim hastaDate As Date = oLoans.currentDate.Date
-            Dim oCal As New frmCalendar(oConfig, oLoans.currentTime)
-            Dim oInp As New frmInput
+            Using oCal As New frmCalendar(oConfig, oLoans.currentTime)
+            Using oInp As New frmInput
             Dim idSucursal As Integer = 0
 
             oCal.Top = getcurPoint.Y
@@ -119,6 +120,8 @@ Partial Public Class frmPresTent
             ' report with its leading zeros.
             oLoans.reporteTransacciones(elDate, hastaDate, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.sucursal, _
                                         TipoDeCuenta.General, oInp.txtMonto.Text)
+            End Using
+            End Using
         Catch ex As Exception
             debugg.debugLog(ex)
         End Try
@@ -127,9 +130,9 @@ Partial Public Class frmPresTent
     Private Sub TransaccionesToolStripMenuItem2_Click(ByVal sender As System.Object,
                                                       ByVal e As System.EventArgs) _
                                                       Handles TransaccionesToolStripMenuItem2.Click
+        Dim oSelectedEmpleado As frmItemList = Nothing
+        Dim oCal As frmCalendar = Nothing
         Try
-            Dim oSelectedEmpleado As frmItemList = Nothing
-            Dim oCal As frmCalendar = Nothing
             Dim unDate As Date = oLoans.currentDate.Date
             Dim hastaDate As Date = oLoans.currentDate.Date
 
@@ -185,6 +188,9 @@ Partial Public Class frmPresTent
 
         Catch ex As Exception
             debugg.debugLog(ex)
+        Finally
+            If oSelectedEmpleado IsNot Nothing Then oSelectedEmpleado.Dispose()
+            If oCal IsNot Nothing Then oCal.Dispose()
         End Try
     End Sub
 
@@ -192,7 +198,7 @@ Partial Public Class frmPresTent
         Try
             Dim elDate As Date = oLoans.currentDate.Date
             Dim hastaDate As Date = oLoans.currentDate.Date
-            Dim oCal As New frmCalendar(oConfig, oLoans.currentTime)
+            Using oCal As New frmCalendar(oConfig, oLoans.currentTime)
             oCal.Top = getcurPoint.Y
             oCal.Left = getcurPoint.X
             oConfig.calendarTopText = "Desde "
@@ -213,6 +219,7 @@ Partial Public Class frmPresTent
             oConfig.calendarTopText = ""
             Call Me.Refresh()
             oLoans.reporteTransacciones(elDate, hastaDate, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.cobrables, TipoDeCuenta.General)
+            End Using
 
         Catch ex As Exception
             debugg.debugLog(ex)
@@ -229,10 +236,10 @@ Partial Public Class frmPresTent
     ''' the report without calling Refresh first.
     ''' </summary>
     Private Sub doCuentaGeneral(elTipoDeCuenta As TipoDeCuenta)
+        Dim oCal As frmCalendar = Nothing
         Try
             Dim elDate As Date = oLoans.currentDate.Date
             Dim hastaDate As Date = oLoans.currentDate.Date
-            Dim oCal As frmCalendar = Nothing
 
 
             oCal = New frmCalendar(oConfig, oLoans.currentTime)
@@ -260,6 +267,8 @@ Partial Public Class frmPresTent
 
         Catch ex As Exception
             Call debugg.debugLog(ex)
+        Finally
+            If oCal IsNot Nothing Then oCal.Dispose()
         End Try
     End Sub
 
@@ -271,8 +280,8 @@ Partial Public Class frmPresTent
         Try
             Dim elDate As Date = oLoans.currentDate.Date
             Dim hastaDate As Date = oLoans.currentDate.Date
-            Dim oCal As New frmCalendar(oConfig, oLoans.currentTime)
-            Dim oInp As New frmInput
+            Using oCal As New frmCalendar(oConfig, oLoans.currentTime)
+            Using oInp As New frmInput
             Dim idSucursal As Integer = 0
 
             oCal.Top = getcurPoint.Y
@@ -321,6 +330,8 @@ Partial Public Class frmPresTent
             ' are kept.
             oLoans.reporteTransacciones(elDate, hastaDate, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.sucursal, _
                                         cTipoDeCuenta, oInp.txtMonto.Text)
+            End Using
+            End Using
         Catch ex As Exception
             debugg.debugLog(ex)
         End Try
@@ -331,11 +342,11 @@ Partial Public Class frmPresTent
     ''' the report only runs when the list returns an ID.
     ''' </summary>
     Private Sub doEmpleadosCuentas(cTipoDeCuenta As TipoDeCuenta)
+        Dim oSelectedEmpleado As frmItemList = Nothing
+        Dim oCal As frmCalendar = Nothing
         Try
             Dim unDate As Date = oLoans.currentDate.Date
             Dim hastaDate As Date = oLoans.currentDate.Date
-            Dim oSelectedEmpleado As frmItemList = Nothing
-            Dim oCal As frmCalendar = Nothing
 
             oSelectedEmpleado = New frmItemList(oLoans.coreDataCopy, oConfig, loadingOption.empleado)
             oCal = New frmCalendar(oConfig, oLoans.currentTime)
@@ -377,6 +388,9 @@ Partial Public Class frmPresTent
             End If
         Catch ex As Exception
             debugg.debugLog(ex)
+        Finally
+            If oSelectedEmpleado IsNot Nothing Then oSelectedEmpleado.Dispose()
+            If oCal IsNot Nothing Then oCal.Dispose()
         End Try
 
     End Sub
@@ -548,7 +562,7 @@ Partial Public Class frmPresTent
         Try
             Dim elDate As Date = oLoans.currentDate.Date
             Dim hastaDate As Date = oLoans.currentDate.Date
-            Dim oCal As New frmCalendar(oConfig, oLoans.currentTime)
+            Using oCal As New frmCalendar(oConfig, oLoans.currentTime)
             oCal.Top = getcurPoint.Y
             oCal.Left = getcurPoint.X
             oConfig.calendarTopText = "Desde "
@@ -571,6 +585,7 @@ Partial Public Class frmPresTent
             ' Same date flow as the other reports, but this calls the itemized transaction report
             ' for the whole office.
             oLoans.reporteDesglosadoDeTransacciones(elDate, hastaDate, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.cobrables, TipoDeCuenta.General)
+            End Using
         Catch ex As Exception
             debugg.debugLog(ex)
         End Try
@@ -582,7 +597,7 @@ Partial Public Class frmPresTent
         Try
             Dim elDate As Date = oLoans.currentDate.Date
             Dim hastaDate As Date = oLoans.currentDate.Date
-            Dim oCal As New frmCalendar(oConfig, oLoans.currentTime)
+            Using oCal As New frmCalendar(oConfig, oLoans.currentTime)
             oCal.Top = getcurPoint.Y
             oCal.Left = getcurPoint.X
             oConfig.calendarTopText = "Desde "
@@ -605,6 +620,7 @@ Partial Public Class frmPresTent
             ' Same date flow. This calls the transactions-by-account report, scoped with cobrables
             ' and the signed-in employee.
             oLoans.reporteDeTransaccionesPorCuentas(elDate, hastaDate, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.cobrables, TipoDeCuenta.General)
+            End Using
         Catch ex As Exception
             debugg.debugLog(ex)
         End Try
@@ -616,7 +632,7 @@ Partial Public Class frmPresTent
         Try
             Dim elDate As Date = oLoans.currentDate.Date
             Dim hastaDate As Date = oLoans.currentDate.Date
-            Dim oCal As New frmCalendar(oConfig, oLoans.currentTime)
+            Using oCal As New frmCalendar(oConfig, oLoans.currentTime)
             oCal.Top = getcurPoint.Y
             oCal.Left = getcurPoint.X
             oConfig.calendarTopText = "Desde "
@@ -638,6 +654,7 @@ Partial Public Class frmPresTent
             Call Me.Refresh()
             ' Same date flow. This calls the income-at-cut report for the chosen range.
             oLoans.reporteDesgloseIngresosAlCorte(elDate, hastaDate, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.cobrables, TipoDeCuenta.General)
+            End Using
 
         Catch ex As Exception
             debugg.debugLog(ex)
@@ -650,7 +667,7 @@ Partial Public Class frmPresTent
         Try
             Dim elDate As Date = oLoans.currentDate.Date
             Dim hastaDate As Date = oLoans.currentDate.Date
-            Dim oCal As New frmCalendar(oConfig, oLoans.currentTime)
+            Using oCal As New frmCalendar(oConfig, oLoans.currentTime)
             oCal.Top = getcurPoint.Y
             oCal.Left = getcurPoint.X
             oConfig.calendarTopText = "Desde "
@@ -673,6 +690,7 @@ Partial Public Class frmPresTent
             Call Me.Refresh()
             ' Same date flow. This calls the loans-at-cut report for the chosen range.
             oLoans.reporteDesglosePrestamosAlCorte(elDate, hastaDate, oConfig.curEmpleadoCargo, oConfig.curEmpleadoID, reportesDeCobros.cobrables, TipoDeCuenta.General)
+            End Using
 
         Catch ex As Exception
             debugg.debugLog(ex)

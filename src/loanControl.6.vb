@@ -351,13 +351,15 @@ Partial Public Class LoanControl
             refrescarCuotas(ListPrestamos.FocusedItem.Text)
         Catch ex As Exception
             debugg.debugLog(ex, True)
+        Finally
+            If costosLegales IsNot Nothing Then costosLegales.Dispose()
         End Try
     End Sub
 
     Private Sub FijaciónDeEdictoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FijaciónDeEdictoToolStripMenuItem.Click
 
         Try
-            Dim fijarEdicto = New ProBase.frmEdicto(PTent, ListPrestamos.FocusedItem.Text)
+            Using fijarEdicto = New ProBase.frmEdicto(PTent, ListPrestamos.FocusedItem.Text)
 
             ' curPrestamoRow is set before the dialog and the document step that follow.
             curPrestamoRow = curPrestamosTable.FindByPrestamoID(ListPrestamos.FocusedItem.Text)
@@ -365,6 +367,7 @@ Partial Public Class LoanControl
             fijarEdicto.ShowDialog()
             ' The edict document is chosen only after the dialog closes.
             PTent.oLoans.selectDoc(tipoDeDocumento.Edicto, Nothing, 0D, TipoDeActo.Ninguno)
+            End Using
 
         Catch ex As Exception
             debugg.debugLog(ex, True)
@@ -374,13 +377,14 @@ Partial Public Class LoanControl
     Private Sub VentaPorSubastaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VentaPorSubastaToolStripMenuItem.Click
 
         Try
-            Dim ventaSubasta = New frmSubasta(PTent, ListPrestamos.FocusedItem.Text)
+            Using ventaSubasta = New frmSubasta(PTent, ListPrestamos.FocusedItem.Text)
 
             curPrestamoRow = curPrestamosTable.FindByPrestamoID(ListPrestamos.FocusedItem.Text)
             ventaSubasta.Owner = PTent
             ventaSubasta.ShowDialog()
             ' Runs after the auction dialog closes, selecting the edict publication document.
             PTent.oLoans.selectDoc(tipoDeDocumento.PublicaciónDeEdicto, Nothing, 0D, TipoDeActo.Ninguno)
+            End Using
 
         Catch ex As Exception
             debugg.debugLog(ex, True)
@@ -392,13 +396,14 @@ Partial Public Class LoanControl
 
 
         Try
-            Dim furezaPublica = New frmFuerzaPublica(PTent, ListPrestamos.FocusedItem.Text)
+            Using furezaPublica = New frmFuerzaPublica(PTent, ListPrestamos.FocusedItem.Text)
 
             curPrestamoRow = curPrestamosTable.FindByPrestamoID(ListPrestamos.FocusedItem.Text)
             furezaPublica.Owner = PTent
             furezaPublica.ShowDialog()
             ' Runs after the dialog closes, selecting the police support request document.
             PTent.oLoans.selectDoc(tipoDeDocumento.fuerzaPublica, Nothing, 0D, TipoDeActo.Ninguno)
+            End Using
 
         Catch ex As Exception
             debugg.debugLog(ex, True)
