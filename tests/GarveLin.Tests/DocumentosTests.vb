@@ -128,6 +128,9 @@ Public Class DocumentosTests
             oEmpleados.InsertEmpleado("Alba", "Mena", RecursoRol.Alguacil, 1, "")
             oEmpleados.InsertEmpleado("Nora", "Díaz", RecursoRol.Notario, 1, "")
             oEmpleados.InsertEmpleado("Fabio", "Cruz", RecursoRol.FirmaLegal, 1, "")
+            ' Si se cancela la elección del alguacil no sale el mandamiento.
+            clic(lc.IntimacionDePagoToolStripMenuItem, atender(Of CoreBase.frmGetRecurso)(Sub(f) f.btnCancelar.PerformClick()))
+            Assert.NotEqual(CShort(estadoDePrestamo.enIntimacion), PTent.oLoans.retrievePrestamoRow(prestamoID).Estado)
             ' El préstamo no tiene notario, firma ni alguacil: cada uno se elige en frmGetRecurso.
             clic(lc.IntimacionDePagoToolStripMenuItem, atender(Of CoreBase.frmGetRecurso)(Sub(f) f.btnAceptar.PerformClick()))
             Dim texto As String = documento("Mandamiento de Pago")
@@ -148,6 +151,10 @@ Public Class DocumentosTests
             Assert.Equal(CShort(estadoDePrestamo.embargando), PTent.oLoans.retrievePrestamoRow(prestamoID).Estado)
             clic(lc.ConfirmarEmbargoToolStripMenuItem)
             Assert.Equal(CShort(estadoDePrestamo.embargado), PTent.oLoans.retrievePrestamoRow(prestamoID).Estado)
+            ' Sin préstamo enfocado el embargo solo anota el error.
+            lc.ListPrestamos.Items.Clear()
+            clic(lc.EmbargoEjecutivoToolStripMenuItem)
+            Assert.NotEmpty(Prueba.mensajes)
         Finally
             cerrar(PTent)
         End Try

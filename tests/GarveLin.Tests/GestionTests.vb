@@ -188,13 +188,15 @@ Public Class GestionTests
             ' Doce semanas; el préstamo nuevo excluye los domingos y los días festivos.
             Assert.Equal(New loanBase.loanManager().proximoDiaHabil(Today.AddDays(84)), CDate(consultar("SELECT max(Fecha) FROM spCuotas")).Date)
 
-            ' Revisar lo lee en la pestaña Gestionar; con 6 cuotas se guarda de nuevo.
+            ' Revisar lo lee en la pestaña Gestionar, con el impuesto propio del préstamo; con 6 cuotas se guarda de nuevo.
+            consultar("INSERT INTO spImpuestoPrestamos (PrestamoID, ImpuestoPorcentaje) VALUES (@p0, 0.18)", prestamoID)
             enfocarSometido(oLC, prestamoID)
             Prueba.mensajes.Clear()
             Using Prueba.contestar(Function(oForm) False)
                 oLC.RevisarToolStripMenuItem.PerformClick()
             End Using
             Assert.Equal("", String.Join("|", Prueba.mensajes))
+            Assert.Equal(18D, oLC.porcentajeImpuestos)
             Assert.Equal("12", oLC.txtCuotas.Text)
             Assert.Equal(12000D, curConf.toDecimal(oLC.txtMontoAprobado.Text))
             Assert.True(oLC.SemanalToolStripMenuItem1.Checked)
@@ -204,6 +206,14 @@ Public Class GestionTests
             guardar(oLC)
             Assert.Equal(1L, CLng(consultar("SELECT count(*) FROM spPrestamos")))
             Assert.Equal(6L, CLng(consultar("SELECT count(*) FROM spCuotas WHERE PrestamoID = @p0", prestamoID)))
+            ' Sin impuesto propio rige el del parámetro, no el del préstamo revisado antes.
+            consultar("DELETE FROM spImpuestoPrestamos")
+            oPres.oLoans.changeParametro(Parametros.impuestoPorcentaje, "0")
+            enfocarSometido(oLC, prestamoID)
+            Using Prueba.contestar(Function(oForm) False)
+                oLC.RevisarToolStripMenuItem.PerformClick()
+            End Using
+            Assert.Equal(0D, oLC.porcentajeImpuestos)
 
             enfocarSometido(oLC, prestamoID)
             Using Prueba.contestar(Function(oForm) False)
