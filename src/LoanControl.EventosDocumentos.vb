@@ -195,7 +195,7 @@ Partial Public Class LoanControl
         End Try
     End Sub
 
-    ' WhatsApp ▸ Pago Atrasado (su manejador de LoanControl.23 está vacío): la alerta de atraso de
+    ' WhatsApp ▸ Pago Atrasado (su manejador de LoanControl.Contactos está vacío): la alerta de atraso de
     ' cada préstamo seleccionado, escrita y enviada al teléfono de WhatsApp de su cliente.
     Private Sub enviarAlertaDeAtrasoPorWhatsApp(sender As Object, e As EventArgs) Handles MnuWhatsAppPagoAtrasado.Click
         Try

@@ -63,7 +63,7 @@ Partial Public Class LoanControl
         apartarFormaDePago(FrecuenciaDePagos.Anual)
     End Sub
 
-    ''' <summary>Los préstamos vigentes con esa forma de pago, como Semanal y Mensual (LoanControl.5).</summary>
+    ''' <summary>Los préstamos vigentes con esa forma de pago, como Semanal y Mensual (LoanControl.Apartados).</summary>
     Private Sub apartarFormaDePago(forma As FrecuenciaDePagos)
         Try
             downloadPrestamos(forma, apartaciones.PrestamosFrecuenciaDePagos, 0, True)
@@ -211,7 +211,7 @@ Partial Public Class LoanControl
 
     ''' <summary>
     ''' Pone el empleado elegido en la lista (un coreTech.Empleado) en cada préstamo seleccionado,
-    ''' lo guarda y refresca la lista, como la asignación de notario (LoanControl.11).
+    ''' lo guarda y refresca la lista, como la asignación de notario (LoanControl.Contratos).
     ''' </summary>
     Private Sub asignarRecursoLegal(oCombo As ToolStripComboBox, asignar As Action(Of spPrestamosRow, Integer), papel As String)
         Dim dtPrestamosTable As New spPrestamosDataTable

@@ -191,7 +191,7 @@ Partial Public Class LoanControl
         Next
         ListPrestamos.EndUpdate()
         ListCuotas.Items.Clear()
-        ' La búsqueda por fecha de nacimiento (LoanControl.16) muestra las cuotas del cliente de un solo préstamo cuando llega su lista.
+        ' La búsqueda por fecha de nacimiento (LoanControl.Desgloses) muestra las cuotas del cliente de un solo préstamo cuando llega su lista.
         If varfilterType = apartaciones.buscarPorCliente AndAlso curPrestamosTable.Count = 1 Then distributeCuotas(curPrestamosTable(0))
         If showPrestamosTotals Then
             PTent.statusText.Text = curPrestamosTable.Count & " préstamos; aprobado " & FormatCurrency(curPrestamosTable.Sum(Function(fila) fila.MontoAprobado)) & "; cobrado " & FormatCurrency(curPrestamosTable.Sum(Function(fila) fila.MontoCobrado))

@@ -62,7 +62,7 @@ Partial Public Class frmPresTent
                 ' The view at index 0 is taken here whatever listViewIndex is, and its
                 ' seguroCuotaNumero below decides which branch runs. The row's installment view
                 ' is at listViewIndex + 1 (slot 0 is the placeholder), while the row's paid seguro
-                ' is kept at listViewIndex (LoanControl.13); past the end of oCuotaViews
+                ' is kept at listViewIndex (LoanControl.Cuotas); past the end of oCuotaViews
                 ' curCuotaView is left empty, and then no abonos or moras are gathered at all.
                 If listViewIndex + 1 < ManageLoan.oCuotaViews.Length Then
                     ManageLoan.curCuotaView = ManageLoan.oCuotaViews.GetValue(0)

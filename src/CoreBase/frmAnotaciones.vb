@@ -69,7 +69,7 @@ Namespace Global.CoreBase
                 End If
                 Dim clienteID As Integer = 0
                 Integer.TryParse(tituladoID, clienteID)
-                ' Mismo orden de argumentos que las anotaciones de cambio de estado de LoanControl.12.
+                ' Mismo orden de argumentos que las anotaciones de cambio de estado de LoanControl.Retiros.
                 oPTent.oLoans.guardarAnotaciones(txtNotas.Text.Trim, itemID, 0, clienteID, oPTent.oLoans.currentTime, False, Nothing, False, Nothing, Nothing, True)
                 Me.DialogResult = DialogResult.OK
                 Me.Close()

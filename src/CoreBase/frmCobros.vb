@@ -9,7 +9,7 @@ Namespace Global.CoreBase
         Inherits System.Windows.Forms.Form
 
         Private PTent As GarveLin.frmPresTent
-        ''' <summary>Los préstamos de la ventana principal (PTent.oLoans, que se lee sin tipo: frmPresTent.3 lo declara).</summary>
+        ''' <summary>Los préstamos de la ventana principal (PTent.oLoans, que se lee sin tipo: frmPresTent.CargaYCierre lo declara).</summary>
         Private oLoans As ProBase.loanDocuments
         Private curPrestamoRow As prestamosDS.spPrestamosRow
         Private esPrueba As Boolean

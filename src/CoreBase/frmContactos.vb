@@ -16,7 +16,7 @@ Namespace Global.CoreBase
         Public selectedDIRow As spDireccionesRow = Nothing
 
         Private PTent As GarveLin.frmPresTent
-        ''' <summary>Los préstamos de la ventana principal (PTent.oLoans, que se lee sin tipo: frmPresTent.3 lo declara).</summary>
+        ''' <summary>Los préstamos de la ventana principal (PTent.oLoans, que se lee sin tipo: frmPresTent.CargaYCierre lo declara).</summary>
         Private oLoans As ProBase.loanDocuments
         Private curEntidadID As Long
         Private curEntidad As Entidades

@@ -12,7 +12,7 @@ Namespace Global.CoreBase
         Private Const reciboAnulado As Short = 0
 
         Private PTent As GarveLin.frmPresTent
-        ''' <summary>Los préstamos de la ventana principal (PTent.oLoans, que se lee sin tipo: frmPresTent.3 lo declara).</summary>
+        ''' <summary>Los préstamos de la ventana principal (PTent.oLoans, que se lee sin tipo: frmPresTent.CargaYCierre lo declara).</summary>
         Private oLoans As ProBase.loanDocuments
         Private curPrestamoRow As prestamosDS.spPrestamosRow
         ''' <summary>La función CancelarDocumentos5 del cargo del empleado: sin ella no se anulan recibos.</summary>

@@ -13,7 +13,7 @@ Namespace Global.CoreBase
         Inherits System.Windows.Forms.Form
 
         Private PTent As GarveLin.frmPresTent
-        ''' <summary>Los préstamos de la ventana principal (PTent.oLoans, que se lee sin tipo: frmPresTent.3 lo declara).</summary>
+        ''' <summary>Los préstamos de la ventana principal (PTent.oLoans, que se lee sin tipo: frmPresTent.CargaYCierre lo declara).</summary>
         Private oPrestamos As ProBase.loanDocuments
         ''' <summary>El motor de los préstamos del llamador (fracción de mes de cada forma de pago).</summary>
         Private oLoans As loanBase.loanManager

@@ -17,7 +17,7 @@ Namespace Global.coreTech
             End Get
         End Property
 
-        ''' <summary>El nombre del tipo: LoanControl.10 lo busca por este texto.</summary>
+        ''' <summary>El nombre del tipo: LoanControl.NuevoPrestamo lo busca por este texto.</summary>
         Public Overrides Function ToString() As String
             Return tipoDePrestamoRow.TipoDePrestamo
         End Function

@@ -4,12 +4,12 @@ Namespace Global.coreTypes
 
         ''' <summary>Tipo de un cargo del préstamo (spPagosView.TipoDeCuota) o de un abono (spAbonos.TipoDeAbono).</summary>
         ''' <remarks>
-        ''' Los números salen de distributeCuotas (LoanControl.13 y .15):
+        ''' Los números salen de distributeCuotas (LoanControl.Cuotas y LoanControl.CuotasVersionAnterior):
         ''' la columna 3 de ListCuotas lleva 4 en las cuotas (y seguros) y 6 en los gastos, y
         ''' readAbonos y DesgloseMoratorio comparan esa columna con costoLegales y Moras, así que
         ''' Cuota = Moras = 4 y Gasto = Costo = costoLegales = 6. Las consultas de abonos usan los
         ''' códigos 6 (gasto), 12 (cuota), 5 (mora) y 13 (seguro), y 251 como "ninguno".
-        ''' Gasto/Costo y Mora/interesVencido son los nombres de LoanControl.13 y de LoanControl.15.
+        ''' Gasto/Costo y Mora/interesVencido son los nombres de LoanControl.Cuotas y de LoanControl.CuotasVersionAnterior.
         ''' </remarks>
         Public Enum TipoDeCobro
             Cuota = 4
@@ -31,8 +31,8 @@ Namespace Global.coreTypes
 
         ''' <summary>Tipo de cuota en la columna 3 de ListCuotas y en las consultas de abonos.</summary>
         ''' <remarks>
-        ''' LoanControl.15 llama spAbonosCuotaIDMonto(id, 1, 12, TipoDeCuota.Cuota,
-        ''' TipoDeCuota.Abono + TipoDeCuota.interesVencido) donde LoanControl.13 escribe
+        ''' LoanControl.CuotasVersionAnterior llama spAbonosCuotaIDMonto(id, 1, 12, TipoDeCuota.Cuota,
+        ''' TipoDeCuota.Abono + TipoDeCuota.interesVencido) donde LoanControl.Cuotas escribe
         ''' (id, 1, 12, 4, 16): Cuota = 4 y Abono + interesVencido = 16. La columna 3 sólo lleva 4 o
         ''' 6, así que Pagos = 4 y Costos = Gastos = 6 (EliminarPago, EliminarCosto y DesactivarGasto
         ''' comparan con ella).
@@ -47,14 +47,14 @@ Namespace Global.coreTypes
         End Enum
 
         ''' <summary>Clase de movimiento en las consultas de abonos.</summary>
-        ''' <remarks>tipoDeCuota = 1: LoanControl.13 pasa el literal 1 donde LoanControl.15 pasa este valor.</remarks>
+        ''' <remarks>tipoDeCuota = 1: LoanControl.Cuotas pasa el literal 1 donde LoanControl.CuotasVersionAnterior pasa este valor.</remarks>
         Public Enum TipoDeMovimiento
             tipoDeCuota = 1
         End Enum
 
         ''' <summary>Tipo de impuesto de un préstamo o de una fila de impuesto (spPagosView.Tipo).</summary>
         ''' <remarks>
-        ''' Impuesto = 0 viene del archivo original. LoanControl.13 compara el tipo con 18 (impuesto
+        ''' Impuesto = 0 viene del archivo original. LoanControl.Cuotas compara el tipo con 18 (impuesto
         ''' sobre la mora) y 19 (sobre el seguro) y empieza con 255 (desconocido).
         ''' </remarks>
         Public Enum tipoDeImpuesto
@@ -70,7 +70,7 @@ Namespace Global.coreTypes
 
         ''' <summary>Estado de un abono (columna Estado de spAbonos).</summary>
         ''' <remarks>
-        ''' vigente = 1: loanControl.2 carga los abonos con spAbonosPrestamoIDEstadoRows(1, id), y
+        ''' vigente = 1: LoanControl.Busqueda carga los abonos con spAbonosPrestamoIDEstadoRows(1, id), y
         ''' readAbonos excluye los cuatro estados de pago y salta los reversed, así que el abono
         ''' normal no es ninguno de ellos.
         ''' </remarks>
@@ -91,7 +91,7 @@ Namespace Global.coreTypes
 
         ''' <summary>Importes que muestra cada línea de la lista de préstamos (parámetro EstilosDeImportesEnListadosDePrestamos).</summary>
         ''' <remarks>
-        ''' LoanControl.23 guarda 5 y 6 al elegir PrestadoCapitalCobradoCostoCobrado y
+        ''' LoanControl.Contactos guarda 5 y 6 al elegir PrestadoCapitalCobradoCostoCobrado y
         ''' PrestadoPendienteAtrasado90PromedioCp180. Ninguno = 0 viene del archivo original; es el
         ''' estilo por omisión (curEstiloDeImporteEnLinea = Nothing), TOTALPRESTADO.
         ''' </remarks>
@@ -108,13 +108,13 @@ Namespace Global.coreTypes
 
         ''' <summary>Fórmula de cálculo de un préstamo (columna Incurrimiento, Byte, de spPrestamos).</summary>
         ''' <remarks>
-        ''' LoanControl.13:525 escribe 1, 0, 8, 11, 10, 4 y 3 donde LoanControl.15:503 escribe
+        ''' LoanControl.Cuotas escribe 1, 0, 8, 11, 10, 4 y 3 donde LoanControl.CuotasVersionAnterior escribe
         ''' PagoVariable, OpcionDesconocida, pagoVariableSaBea, LineaDeCredito, SaltoDePago,
         ''' CasiVariable y Variable. El combo cbxIncurrimiento lista "Linear", "Amortizado", "Sólo A
         ''' Interés" y "Amortización Cmpta" (0 a 3); con 2 la última cuota (capital al término)
-        ''' siempre consulta sus abonos (LoanControl.13:399). Cada grupo de alias une el nombre del
-        ''' menú de fórmulas (adjustFormulaMenu, LoanControl.20), el que pasa su manejador y el del
-        ''' filtro por método de cálculo (LoanControl.22 y .24). 250 es "desconocido".
+        ''' siempre consulta sus abonos (LoanControl.Cuotas). Cada grupo de alias une el nombre del
+        ''' menú de fórmulas (adjustFormulaMenu, LoanControl.Formulas), el que pasa su manejador y el del
+        ''' filtro por método de cálculo (LoanControl.AjustesDeCuotas y LoanControl.MensajesPorWhatsApp). 250 es "desconocido".
         ''' </remarks>
         Public Enum Incurrimiento
             ' "Capital Linear"
@@ -165,7 +165,7 @@ Namespace Global.coreTypes
         End Enum
 
         ''' <summary>Frecuencia de pago de las cuotas de un préstamo (columna FrecuenciaDePagos).</summary>
-        ''' <remarks>En el orden del menú Forma De Pago (LoanControl.4.Designer).</remarks>
+        ''' <remarks>En el orden del menú Forma De Pago (LoanControl.ResumenDeSaldos.Designer).</remarks>
         Public Enum FrecuenciaDePagos
             Diario = 0
             Interdiario = 1
@@ -181,7 +181,7 @@ Namespace Global.coreTypes
         End Enum
 
         ''' <summary>Fechas que toma un préstamo al desembolsarlo (parámetro Load_Fecha_Desembolsos).</summary>
-        ''' <remarks>LoanControl.17: 2 pone la fecha de hoy, 1 la pide en un calendario y 0 conserva las fechas de la fila.</remarks>
+        ''' <remarks>LoanControl.Desembolsos: 2 pone la fecha de hoy, 1 la pide en un calendario y 0 conserva las fechas de la fila.</remarks>
         Public Enum fechaDeDesembolsos
             conservarFechas = 0
             elegirFecha = 1

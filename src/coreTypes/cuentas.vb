@@ -7,7 +7,7 @@ Namespace Global.coreTypes
         ''' El código usa cuatro familias de nombres para los mismos estados; los alias las unen.
         ''' noSyncrozida = EnApertura = pendiente: frmCuenta guarda las cuentas nuevas como
         ''' noSyncrozida y doTrans pasa una cuenta pendiente a vigente en su primera transacción.
-        ''' todos = 0 es "todas las cuentas"; DepositsControl.4 usa 250 como estado desconocido.
+        ''' todos = 0 es "todas las cuentas"; DepositsControl.EventosCuentas usa 250 como estado desconocido.
         ''' </remarks>
         Public Enum estadoDeCuenta
             todos = 0
@@ -56,7 +56,7 @@ Namespace Global.coreTypes
         End Enum
 
         ''' <summary>Estado de las filas (transacciones, libretas) que se consultan.</summary>
-        ''' <remarks>Current = 1: DepositsControl.5 pasa el literal 1 a spTopXTransaccionesCuentaID donde DepositsControl.3 pasa Current.</remarks>
+        ''' <remarks>Current = 1: DepositsControl.ContratoCertificadoFinanciero pasa el literal 1 a spTopXTransaccionesCuentaID donde DepositsControl.Listados pasa Current.</remarks>
         Public Enum estadoDeItem
             Current = 1
         End Enum
@@ -68,7 +68,7 @@ Namespace Global.coreTypes
         End Enum
 
         ''' <summary>Naturaleza contable de una transacción.</summary>
-        ''' <remarks>Credito = 1, como el literal 1 que DepositsControl.5 pasa en la misma consulta; 0 es débito.</remarks>
+        ''' <remarks>Credito = 1, como el literal 1 que DepositsControl.ContratoCertificadoFinanciero pasa en la misma consulta; 0 es débito.</remarks>
         Public Enum eTransacciones
             Credito = 1
         End Enum
@@ -81,8 +81,8 @@ Namespace Global.coreTypes
 
         ''' <summary>Página de transacciones que carga distributeTransacciones.</summary>
         ''' <remarks>
-        ''' DepositsControl.3 compara con Reset/Recientes/Previas/First/Last/Actual y
-        ''' DepositsControl.4 pasa los nombres NAV_…; son alias.
+        ''' DepositsControl.Listados compara con Reset/Recientes/Previas/First/Last/Actual y
+        ''' DepositsControl.EventosCuentas pasa los nombres NAV_…; son alias.
         ''' </remarks>
         Public Enum modoNavegacion
             Reset = 0

@@ -5,7 +5,7 @@ Namespace Global.coreTypes
         ''' <summary>Documento que produce selectDoc, crearDemanda o imprimirContrato.</summary>
         ''' <remarks>
         ''' contrato = 0: el menú Pagaré Simple llama imprimirContrato(ImpresionNormal, 0).
-        ''' NotificacionDeCobro = 4: LoanControl.3 llama selectDoc(4, ...) desde el menú
+        ''' NotificacionDeCobro = 4: LoanControl.DocumentosLegales llama selectDoc(4, ...) desde el menú
         ''' "Notificación de Cobro".
         ''' </remarks>
         Public Enum tipoDeDocumento
@@ -34,11 +34,11 @@ Namespace Global.coreTypes
 
         ''' <summary>Tipo de acto (contrato) de un préstamo (columna TipoDeActo, Byte, de spPrestamos).</summary>
         ''' <remarks>
-        ''' LoanControl.8 guarda CByte(cbxTipoActo.SelectedIndex), LoanControl.19 pone
-        ''' SelectedIndex = TipoDeActo y LoanControl.10 hace [Enum].Parse del texto del combo sin
-        ''' espacios. Por eso los siete textos del combo (LoanControl.7.designer) son miembros con
+        ''' LoanControl.Garantes guarda CByte(cbxTipoActo.SelectedIndex), LoanControl.Edicion pone
+        ''' SelectedIndex = TipoDeActo y LoanControl.NuevoPrestamo hace [Enum].Parse del texto del combo sin
+        ''' espacios. Por eso los siete textos del combo (LoanControl.Terminos.Designer) son miembros con
         ''' su índice como valor, y los nombres que usan los menús son alias de ellos. Ninguno = 250:
-        ''' LoanControl.11 pasa 250 en su lugar a selectDoc.
+        ''' LoanControl.Contratos pasa 250 en su lugar a selectDoc.
         ''' </remarks>
         Public Enum TipoDeActo
             ' "Contrato De Préstamo"

@@ -3,7 +3,7 @@ Namespace Global.coreTypes
     ' Las enumeraciones de coreTypes están dentro del módulo parcial enumerados, repartido en
     ' varios archivos de esta carpeta (préstamos, cobros, documentos, parámetros, personas y
     ' cuentas). Así se alcanzan de tres formas: coreTypes.X (VB promueve los tipos de un módulo a
-    ' su espacio de nombres), Imports coreTypes e Imports coreTypes.enumerados (LoanControl.22 usa
+    ' su espacio de nombres), Imports coreTypes e Imports coreTypes.enumerados (LoanControl.AjustesDeCuotas usa
     ' TipoDeCuota sin calificar y sólo importa coreTypes.enumerados).
     '
     ' Muchos valores se guardan en la base de datos (columnas Byte/smallint) o se comparan con

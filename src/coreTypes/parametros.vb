@@ -11,15 +11,15 @@ Namespace Global.coreTypes
         ''' Esos van nombrados aquí o en ParametrosID; los demás empiezan en 100 para no chocar.
         ''' Alias (dos nombres para un mismo ajuste, con el mismo uso en el código):
         ''' NombreDeEmpresa = spPresTentEmpresaRes (el nombre de la empresa);
-        ''' impuestoTipo, impuestoPorcentaje, impuestoMontoMinimo e impuestoNombre (LoanControl.19) =
+        ''' impuestoTipo, impuestoPorcentaje, impuestoMontoMinimo e impuestoNombre (LoanControl.Edicion) =
         ''' tipoDeImpuesto, PorcentajeImpuesto, PorcentajeImpuestoMonto y NombreImpuesto
-        ''' (LoanControl.10); autoSolicitud (LoanControl.8) = autoSolicitudID (LoanControl.10), el
+        ''' (LoanControl.NuevoPrestamo); autoSolicitud (LoanControl.Garantes) = autoSolicitudID (LoanControl.NuevoPrestamo), el
         ''' Boolean del número automático de solicitud; PorcientoMoratorioFijo (lo guarda
-        ''' LoanControl.20) = cargoPorMora (LoanControl.10 lo lee como % de mora de un préstamo
+        ''' LoanControl.Formulas) = cargoPorMora (LoanControl.NuevoPrestamo lo lee como % de mora de un préstamo
         ''' nuevo); CalculoEnLineaDeImportes = EstilosDeImportesEnListadosDePrestamos
-        ''' (LoanControl.23 guarda allí 5 y 6, que son valores de OpcionesEnLineaDeImportes);
+        ''' (LoanControl.Contactos guarda allí 5 y 6, que son valores de OpcionesEnLineaDeImportes);
         ''' PaisPorDefectoCodigoMonetario = curMoneda y PaisReferenciaCodigoMonetario =
-        ''' curMonedaExtranjera (mismo país por omisión y mismo uso en LoanControl.20 y .21).
+        ''' curMonedaExtranjera (mismo país por omisión y mismo uso en LoanControl.Formulas y LoanControl.TiposDePrestamo).
         ''' </remarks>
         Public Enum Parametros
             NombreDeEmpresa = 1
@@ -77,7 +77,7 @@ Namespace Global.coreTypes
 
         ''' <summary>Parámetros de cuentas que se leen con spParametrosTA.spParametroID.</summary>
         ''' <remarks>
-        ''' Misma tabla que Parametros. confirmacionDeCuentaNueva = 22: frmPresTent.3 guarda la
+        ''' Misma tabla que Parametros. confirmacionDeCuentaNueva = 22: frmPresTent.CargaYCierre guarda la
         ''' casilla "confirmar siempre" de frmConfirmDatos en el parámetro 22 con el mismo código que
         ''' frmCuenta usa con este nombre. nacionalidadDeMoneda es el país de la moneda nacional,
         ''' el mismo ajuste que Parametros.curMoneda (125).
@@ -96,7 +96,7 @@ Namespace Global.coreTypes
         ''' <summary>Parámetros del sistema que se leen con spParametrosTA.spParametroID.</summary>
         ''' <remarks>
         ''' Misma tabla que Parametros. ObSocioEconimico es el valor por omisión que recibe
-        ''' frmAddJob en LoanControl.24; en la misma llamada LoanControl.23 pasa
+        ''' frmAddJob en LoanControl.MensajesPorWhatsApp; en la misma llamada LoanControl.Contactos pasa
         ''' Parametros.TipoDeRecursoPorDefecto (124).
         ''' </remarks>
         Public Enum parametrosDelSistema

@@ -7,7 +7,7 @@ Namespace Global.coreTypes
         ''' Gerente = 1: ImplementarAutorizaciones da todo al cargo 1 y el primer empleado de una
         ''' empresa nueva se crea con cargo 1. cargoInactivo = 0 es el "ninguno" que rellena
         ''' retrieveteam. Los usr…Juris son el mismo cargo que Notario, FirmaLegal y Alguacil: los
-        ''' combos de reasignación (LoanControl.12) y frmGetRecurso (LoanControl.3) eligen a los
+        ''' combos de reasignación (LoanControl.Retiros) y frmGetRecurso (LoanControl.DocumentosLegales) eligen a los
         ''' mismos empleados para NotarioID, FirmaLegalID y AlguacilID.
         ''' </remarks>
         Public Enum RecursoRol
@@ -32,9 +32,9 @@ Namespace Global.coreTypes
 
         ''' <summary>Clase de entidad a la que pertenecen direcciones, teléfonos, identificaciones y copias digitales.</summary>
         ''' <remarks>
-        ''' Clientes = 1: LoanControl.8 cuenta las identificaciones con Entidades.Clientes y luego
-        ''' las lee con el literal 1, y LoanControl.19 pasa 1 a spIDCardPrimaria. DepositsControl.5 y
-        ''' .6 usan dos familias de nombres para las mismas filas: contacto = clientes (el titular),
+        ''' Clientes = 1: LoanControl.Garantes cuenta las identificaciones con Entidades.Clientes y luego
+        ''' las lee con el literal 1, y LoanControl.Edicion pasa 1 a spIDCardPrimaria. DepositsControl.ContratoCertificadoFinanciero y
+        ''' DepositsControl.ContratoDeTitular usan dos familias de nombres para las mismas filas: contacto = clientes (el titular),
         ''' empresa = oficinas (se busca con OficinaID) y gerente = empleados (se busca con EmpleadoID).
         ''' </remarks>
         Public Enum Entidades
@@ -55,26 +55,26 @@ Namespace Global.coreTypes
             Principal = 1
         End Enum
 
-        ''' <summary>Tipo de identificación (nombres de DepositsControl.5).</summary>
-        ''' <remarks>cedula = 0: LoanControl pasa 0 a spIDCardPrimaria donde DepositsControl.6 pasa la cédula.</remarks>
+        ''' <summary>Tipo de identificación (nombres de DepositsControl.ContratoCertificadoFinanciero).</summary>
+        ''' <remarks>cedula = 0: LoanControl pasa 0 a spIDCardPrimaria donde DepositsControl.ContratoDeTitular pasa la cédula.</remarks>
         Public Enum IDCards
             cedula = 0
             pasaporteID = 1
         End Enum
 
-        ''' <summary>Tipo de identificación (nombres de DepositsControl.6); mismos valores que IDCards.</summary>
+        ''' <summary>Tipo de identificación (nombres de DepositsControl.ContratoDeTitular); mismos valores que IDCards.</summary>
         Public Enum eTipoDeID
             CedulaDeIdentidad = 0
             pasaporte = 1
         End Enum
 
-        ''' <summary>Género de un cliente o empleado (nombres de DepositsControl.5).</summary>
+        ''' <summary>Género de un cliente o empleado (nombres de DepositsControl.ContratoCertificadoFinanciero).</summary>
         Public Enum Generos
             femenino = 0
             masculino = 1
         End Enum
 
-        ''' <summary>Género de un cliente o empleado (nombres de DepositsControl.6); mismos valores que Generos.</summary>
+        ''' <summary>Género de un cliente o empleado (nombres de DepositsControl.ContratoDeTitular); mismos valores que Generos.</summary>
         Public Enum eGenero
             Femenino = 0
             Masculino = 1
@@ -83,7 +83,7 @@ Namespace Global.coreTypes
         ''' <summary>Clase de una dirección (columna Estado de spDirecciones).</summary>
         ''' <remarks>
         ''' corriente = residencia: la dirección del titular se busca como residencia en
-        ''' DepositsControl.5 y como corriente en DepositsControl.6.
+        ''' DepositsControl.ContratoCertificadoFinanciero y como corriente en DepositsControl.ContratoDeTitular.
         ''' </remarks>
         Public Enum estadoDeDireccion
             residencia = 0
@@ -112,7 +112,7 @@ Namespace Global.coreTypes
 
         ''' <summary>Contador con que se numeran solicitudes, préstamos y cuentas (processIndex, retrieveNextIndex).</summary>
         ''' <remarks>
-        ''' frmPresTent.3 numera los préstamos con CType(SucursalID, IndexesID): los números bajos
+        ''' frmPresTent.CargaYCierre numera los préstamos con CType(SucursalID, IndexesID): los números bajos
         ''' son los contadores de préstamos de cada oficina. Los contadores con nombre empiezan en
         ''' 1001 para no compartir contador con una oficina.
         ''' </remarks>
@@ -124,13 +124,13 @@ Namespace Global.coreTypes
         End Enum
 
         ''' <summary>Clase de número que genera processIndex.</summary>
-        ''' <remarks>operativeID = 2: LoanControl.8 y .10 pasan el literal 2 donde frmCuenta pasa operativeID.</remarks>
+        ''' <remarks>operativeID = 2: LoanControl.Garantes y LoanControl.NuevoPrestamo pasan el literal 2 donde frmCuenta pasa operativeID.</remarks>
         Public Enum IDtype
             operativeID = 2
         End Enum
 
         ''' <summary>Qué carga frmItemList al abrirse.</summary>
-        ''' <remarks>regularLoad = 0: LoanControl.16 pasa 0 para elegir un cliente, como LoanControl.8 con regularLoad.</remarks>
+        ''' <remarks>regularLoad = 0: LoanControl.Desgloses pasa 0 para elegir un cliente, como LoanControl.Garantes con regularLoad.</remarks>
         Public Enum loadingOption
             regularLoad = 0
             Full = 1
@@ -143,8 +143,8 @@ Namespace Global.coreTypes
 
         ''' <summary>Clase de seguimiento (anotación) que se guarda sobre un préstamo o una cuenta.</summary>
         ''' <remarks>
-        ''' Normal = 0: LoanControl.12 pasa Nothing en las notas de cambio de estado, donde
-        ''' LoanControl.21 pasa Normal.
+        ''' Normal = 0: LoanControl.Retiros pasa Nothing en las notas de cambio de estado, donde
+        ''' LoanControl.TiposDePrestamo pasa Normal.
         ''' </remarks>
         Public Enum tipoDeSeguimientos
             Normal = 0

@@ -5,9 +5,9 @@ Namespace Global.coreTypes
         ''' <summary>Criterio con que se apartan (filtran) los préstamos o las cuentas de una lista.</summary>
         ''' <remarks>
         ''' Todas = 0 viene del archivo original. buscarPorEstatus = 9 porque los botones de estado
-        ''' de LoanControl.3 (564, 580, 588, 597) pasan el literal 9 a prestamosEstatus, donde
-        ''' LoanControl.16 pasa apartaciones.buscarPorEstatus. [Nothing] (escrito
-        ''' apartaciones.nothing en DepositsControl.3) y Ninguna significan "sin consulta".
+        ''' de LoanControl.DocumentosLegales pasan el literal 9 a prestamosEstatus, donde
+        ''' LoanControl.Desgloses pasa apartaciones.buscarPorEstatus. [Nothing] (escrito
+        ''' apartaciones.nothing en DepositsControl.Listados) y Ninguna significan "sin consulta".
         ''' </remarks>
         Public Enum apartaciones
             Todas = 0
@@ -87,7 +87,7 @@ Namespace Global.coreTypes
 
         ''' <summary>Estado de un préstamo (columna Estado, Byte, de spPrestamos).</summary>
         ''' <remarks>
-        ''' Fijados por LoanControl.17 y LoanControl.3: Autorizado = 1 (Aprobar pone Estado 1 y sólo
+        ''' Fijados por LoanControl.Desembolsos y LoanControl.DocumentosLegales: Autorizado = 1 (Aprobar pone Estado 1 y sólo
         ''' se desembolsa con Estado 1), emitido = 53 (Desembolsar pone 53), Declinado = 54
         ''' (Declinar pone 54) y cumpliendo = 0 (Reactivar llama modificarEstado(row, 0, 1), que
         ''' devuelve el préstamo a la etapa activa). Los demás siguen el orden de la lista.
@@ -139,10 +139,10 @@ Namespace Global.coreTypes
         ''' <remarks>
         ''' Fijados por el código: _Inactivo = 0 (Declinar y Anular ponen Etapa 0), Activo = 1
         ''' (Aprobar y Desembolsar y Reactivar ponen 1), Suspendido = 10 (Suspender llama
-        ''' modificarEstado(row, Sespendido, 10)). updatePrestamoList (LoanControl.4) conserva en
+        ''' modificarEstado(row, Sespendido, 10)). updatePrestamoList (LoanControl.ActualizacionDeListado) conserva en
         ''' la lista sólo las etapas 1, 4, 5, 8 y 9: son las cinco etapas vivas (Activo, Legal,
         ''' ventanillaDeCobranza, Por_Legalizar, DemandaPorlegalizar). Inactivos y Saldados son
-        ''' los plurales que usan los filtros de LoanControl.22.
+        ''' los plurales que usan los filtros de LoanControl.AjustesDeCuotas.
         ''' </remarks>
         Public Enum etapaDePrestamo
             _Inactivo = 0
@@ -190,7 +190,7 @@ Namespace Global.coreTypes
         End Enum
 
         ''' <summary>Condición física de una garantía (columna Condicion de spGarantias).</summary>
-        ''' <remarks>En el orden del menú Condición de LoanControl.3.Designer; se muestra con [Enum].GetName.</remarks>
+        ''' <remarks>En el orden del menú Condición de LoanControl.MenuPrestamosAcciones.Designer; se muestra con [Enum].GetName.</remarks>
         Public Enum GarantiaCondicion
             Excelente = 0
             MuyBuena = 1
@@ -230,7 +230,7 @@ Namespace Global.coreTypes
 
         ''' <summary>Modo de gestión de préstamos de la empresa (parámetros gestionDePrestamos y modoDePrestamo).</summary>
         ''' <remarks>
-        ''' deshabilitada = 0: LoanControl.10 dice que sin parámetro el modo queda en 0 y el préstamo
+        ''' deshabilitada = 0: LoanControl.NuevoPrestamo dice que sin parámetro el modo queda en 0 y el préstamo
         ''' se arma solo, sin elegir una solicitud.
         ''' </remarks>
         Public Enum gestionDePrestamos
@@ -243,7 +243,7 @@ Namespace Global.coreTypes
 
         ''' <summary>Estado de las solicitudes que lista frmSolicitudes.</summary>
         ''' <remarks>
-        ''' Aprovadas = 3: LoanControl.10 guarda la solicitud automática con Estatus 3 (aprobada).
+        ''' Aprovadas = 3: LoanControl.NuevoPrestamo guarda la solicitud automática con Estatus 3 (aprobada).
         ''' Sometidas = 0: Someter Solicitud las guarda así y Manejar Solicitudes las lista.
         ''' </remarks>
         Public Enum estadoDeSolicitud
@@ -264,8 +264,8 @@ Namespace Global.coreTypes
 
         ''' <summary>De quién son las garantías que edita frmGarantiaPro.</summary>
         ''' <remarks>
-        ''' LoanControl.9 pasa 0 para las del cliente (producto) y 1 para las del garante;
-        ''' LoanControl.17 pasa 2 para las del segundo codeudor.
+        ''' LoanControl.TerminosYGarantias pasa 0 para las del cliente (producto) y 1 para las del garante;
+        ''' LoanControl.Desembolsos pasa 2 para las del segundo codeudor.
         ''' </remarks>
         Public Enum tipoDePerfil
             producto = 0

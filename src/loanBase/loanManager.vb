@@ -25,7 +25,7 @@ Namespace Global.loanBase
         Public spSegurosPagosTA As New segurosDSTableAdapters.spSegurosPagosTableAdapter
 #End Region
 
-        ''' <summary>Los saldos del último préstamo calculado (LoanControl.14 lo lee).</summary>
+        ''' <summary>Los saldos del último préstamo calculado (LoanControl.Saldos lo lee).</summary>
         Public oSaldos As Saldos = Nothing
         ''' <summary>El tipo de préstamo elegido en frmTipoDePrestamos.</summary>
         Public spTiposDePrestamoRow As prestamosDS.spTiposDePrestamosRow = Nothing
@@ -50,7 +50,7 @@ Namespace Global.loanBase
         ''' </summary>
         ''' <remarks>
         ''' 8 Trimestral, 9 Semestral y 10 Anual siguen a Bimestral en el menú Forma De Pago
-        ''' (LoanControl.4.Designer); FrecuenciaDePagos no les da nombre todavía.
+        ''' (LoanControl.ResumenDeSaldos.Designer); FrecuenciaDePagos no les da nombre todavía.
         ''' </remarks>
         Public Function diasPorCuota(frecuencia As Integer) As Integer
             Select Case frecuencia
