@@ -357,7 +357,7 @@ Partial Public Class LoanControl
         Try
             If Not prestamoComenzado OrElse PTent.aContract Is Nothing OrElse cbxTipoDePrestamo.SelectedIndex < 0 Then Exit Sub
             If TypeOf cbxTipoDePrestamo.SelectedItem Is coreTech.TipoDePrestamos Then
-                PTent.aContract.PrestamoRow.TipoDePrestamo = CShort(CType(cbxTipoDePrestamo.SelectedItem, coreTech.TipoDePrestamos).tipoDePrestamoID)
+                PTent.aContract.PrestamoRow.TipoDePrestamo = CType(cbxTipoDePrestamo.SelectedItem, coreTech.TipoDePrestamos).tipoDePrestamoID
             Else
                 PTent.aContract.PrestamoRow.TipoDePrestamo = CShort(cbxTipoDePrestamo.SelectedIndex)
             End If
@@ -397,7 +397,7 @@ Partial Public Class LoanControl
     Private Sub lnkSeguros_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkSeguros.LinkClicked
         Try
             If Not prestamoComenzado Then Exit Sub
-            Dim oSeguro As segurosDS.spSegurosRow = pedirSeguro(PTent.aContract.curSeguroRow, CInt(PTent.aContract.PrestamoRow.CantidadDeCuotas))
+            Dim oSeguro As segurosDS.spSegurosRow = pedirSeguro(PTent.aContract.curSeguroRow, PTent.aContract.PrestamoRow.CantidadDeCuotas)
             If oSeguro Is Nothing Then Exit Sub
             PTent.aContract.curSeguroRow = oSeguro
             txtSeguros.Text = FormatCurrency(oSeguro.MontoCosto, oConfig.decimalPlaces)

@@ -61,7 +61,7 @@ Partial Public Class LoanControl
         End If
         PTent.aContract.curClienteRow = individualfrm.curClienteRow
         PTent.aContract.isClienteActivated = True
-        Dim IDPrincipal As String = PTent.oLoans.spIDCardsTA.spIDCardPrimaria(PTent.aContract.ClienteRow.ClienteID, CType(Entidades.Clientes, Byte), CType(0, Byte))
+        Dim IDPrincipal As String = PTent.oLoans.spIDCardsTA.spIDCardPrimaria(PTent.aContract.ClienteRow.ClienteID, Entidades.Clientes, IDCards.cedula)
         GarantiaClienteBox.Text = "Garantías de: " & individualfrm.individualName & If(IDPrincipal = Nothing, "", " ID Principal: " & IDPrincipal)
         prestamoBox.Text = curConf.curConsumidor & ": " & individualfrm.individualName
         fillGarantia(PTent.aContract.ClienteRow.ClienteID, garantiaList, False)

@@ -6,7 +6,7 @@ Imports CoreBase
 Imports coreTypes.MdlEnumerations
 
 ''' <summary>
-''' Los eventos de la ventana de acceso que el primer código no atiende: empresas, servidor,
+''' Los eventos de la ventana de acceso: empresas, servidor,
 ''' usuarios, recuperación de credenciales por correo, ayuda, licencia y compras, botones y
 ''' temporizadores.
 ''' </summary>
@@ -188,7 +188,7 @@ Partial Public Class frmLogin
             If IsNothing(oDataBase) OrElse IsNothing(oDataBase.oConfig.InstalacionID) Then loadConnections()
             Dim oAdministradores As PresTentDS.spUsuariosDataTable = oDataBase.spUsuariosTA.spUsuario(txtUserName.Text.Trim)
             If oAdministradores.Count = 0 OrElse oAdministradores(0).Clave <> txtPassWord.Text OrElse
-                oDataBase.spEmpleadosTA.spEmpleadoID(oAdministradores(0).EmpleadoID)(0).Cargo <> 1 Then
+                oDataBase.spEmpleadosTA.spEmpleadoID(oAdministradores(0).EmpleadoID)(0).Cargo <> coreTypes.RecursoRol.Gerente Then
                 debugg.handleMessage("Para agregar usuarios, ingrese arriba el usuario y la clave de un administrador.")
                 Exit Sub
             End If

@@ -5,7 +5,7 @@ Imports Debug
 Imports CoreBase
 
 ''' <summary>
-''' Los menús de la ventana principal que ningún método del primer código atiende, los botones
+''' Varios menús de la ventana principal, los botones
 ''' de la pestaña Inicio y los relojes de la ventana.
 ''' </summary>
 Partial Public Class frmPresTent
@@ -715,7 +715,7 @@ Partial Public Class frmPresTent
             End If
             Dim oSolicitudes As New CoreDB.prestamosDS.spSolicitudesDataTable
             Dim oSolicitud As CoreDB.prestamosDS.spSolicitudesRow = oSolicitudes.NewspSolicitudesRow
-            oSolicitud.SolicitudID = CInt(oLoans.processIndex(IndexesID.SolicitudID, oConfig.curEmpleadoID, 1, 2))
+            oSolicitud.SolicitudID = CInt(oLoans.processIndex(IndexesID.SolicitudID, oConfig.curEmpleadoID, 1, IDtype.operativeID))
             oSolicitud.clienteID = CInt(oLista.individualID)
             oSolicitud.Monto = CDec(monto)
             oSolicitud.SolicitudCliente = oLista.individualName
@@ -980,7 +980,7 @@ Partial Public Class frmPresTent
             If oClave.operacioCancelada Then Exit Sub
             Dim oUsuario As CoreDB.PresTentDS.spUsuariosRow = oDataBase.spUsuariosTA.spUsuario(usuario).FirstOrDefault()
             Dim oEmpleado = If(oUsuario Is Nothing, Nothing, oLoans.retrieveEmpleadoRow(oUsuario.EmpleadoID))
-            If oUsuario Is Nothing OrElse oUsuario.Clave <> oClave.txtMonto.Text OrElse oEmpleado Is Nothing OrElse oEmpleado.Cargo <> 1 Then
+            If oUsuario Is Nothing OrElse oUsuario.Clave <> oClave.txtMonto.Text OrElse oEmpleado Is Nothing OrElse oEmpleado.Cargo <> RecursoRol.Gerente Then
                 debugg.handleMessage("El usuario y la clave no son de un administrador.")
                 Exit Sub
             End If

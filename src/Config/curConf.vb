@@ -836,12 +836,12 @@ Namespace Global.Config
 
         ''' <summary>Sólo los dígitos del texto.</summary>
         Public Shared Function toDigits(texto As String) As String
-            Return New String(CStr(texto).Where(Function(c) Char.IsDigit(c)).ToArray())
+            Return New String(texto.Where(Function(c) Char.IsDigit(c)).ToArray())
         End Function
 
         ''' <summary>Un nombre como "cuotaPagadaPorMora" en palabras: "Cuota pagada por mora".</summary>
         Public Shared Function toPhrase(nombre As String) As String
-            Dim frase As String = Text.RegularExpressions.Regex.Replace(CStr(nombre).Replace("_", " "), "(?<=[a-záéíóúñ])(?=[A-ZÁÉÍÓÚÑ])", " ").ToLower.Trim
+            Dim frase As String = Text.RegularExpressions.Regex.Replace(nombre.Replace("_", " "), "(?<=[a-záéíóúñ])(?=[A-ZÁÉÍÓÚÑ])", " ").ToLower.Trim
             If frase = "" Then Return frase
             Return Char.ToUpper(frase(0)) & frase.Substring(1)
         End Function
@@ -912,7 +912,7 @@ Namespace Global.Config
 
         ''' <summary>Quita los espacios sobrantes del texto; con enMayusculas lo pone en mayúsculas.</summary>
         Public Shared Sub smoothString(ByRef texto As String, enMayusculas As Boolean)
-            texto = Text.RegularExpressions.Regex.Replace(CStr(texto).Trim, "\s+", " ")
+            texto = Text.RegularExpressions.Regex.Replace(texto.Trim, "\s+", " ")
             If enMayusculas Then texto = texto.ToUpper
         End Sub
 

@@ -32,7 +32,7 @@ Namespace Global.CoreDB
 
         ''' <summary>Un texto sin los caracteres que no caben en un nombre de archivo o carpeta.</summary>
         Public Shared Function nombreDeArchivo(texto As String) As String
-            Dim limpio As String = CStr(texto)
+            Dim limpio As String = texto
             For Each c As Char In IO.Path.GetInvalidFileNameChars().Concat({"\"c, "/"c, ":"c, "*"c, "?"c, """"c, "<"c, ">"c, "|"c})
                 limpio = limpio.Replace(c, "-"c)
             Next

@@ -104,7 +104,7 @@ Namespace Global.CoreDB
                 guardarParametro(ParametrosSistemaEnum.spPresTentEmpresaCorreo, txtCorreo.Text.Trim)
                 guardarParametro(ParametrosSistemaEnum.spPresTentEmpresaWebSite, txtWebSite.Text.Trim)
                 If nuevaEmpresa Then
-                    Dim empleadoID As Integer = oDataBase.spEmpleadosTA.InsertEmpleado(txtNombre.Text.Trim, txtApellido.Text.Trim, 1, 1, txtCorreo.Text.Trim)
+                    Dim empleadoID As Integer = oDataBase.spEmpleadosTA.InsertEmpleado(txtNombre.Text.Trim, txtApellido.Text.Trim, coreTypes.RecursoRol.Gerente, 1, txtCorreo.Text.Trim)
                     oDataBase.spUsuariosTA.Insert(txtUsuario.Text.Trim, txtClave.Text, empleadoID, txtCorreo.Text.Trim)
                 End If
                 Config.curConf.updatedInfo = True

@@ -88,11 +88,11 @@ Namespace Global.DocPortes
         ''' <summary>Imprime en la libreta corriente de la cuenta la línea de la última transacción y la cuenta como impresa.</summary>
         Public Sub procesarMicroLibreta(oComprobante As Comprobante)
             Try
-                Dim oLibreta As CuentasDS.spLibretasRow = oLoans.spLibretasTA.spLibretasCuentaIDEstado(oComprobante.CuentaID, 1).FirstOrDefault
+                Dim oLibreta As CuentasDS.spLibretasRow = oLoans.spLibretasTA.spLibretasCuentaIDEstado(oComprobante.CuentaID, estadoDeItem.Current).FirstOrDefault
                 If oLibreta Is Nothing Then Throw New Exception("La cuenta " & oComprobante.CuentaID & " no tiene libreta corriente.")
                 Dim linea As Integer = oLibreta.LineaReciente + 1
                 Dim monto As String = moneda(oComprobante.inMontoTrans, oComprobante.curMoneda)
-                Dim texto As String = linea.ToString.PadLeft(3) & "  " & CStr(oComprobante.fechaCorta).PadRight(12) &
+                Dim texto As String = linea.ToString.PadLeft(3) & "  " & oComprobante.fechaCorta.PadRight(12) &
                                       Format(oComprobante.transNumber, Config.curConf.transaccionIDFormat).PadRight(12) &
                                       If(oComprobante.esRetiro, "".PadRight(16) & monto.PadLeft(16), monto.PadLeft(16) & "".PadRight(16)) &
                                       moneda(oComprobante.inBalance, oComprobante.curMoneda).PadLeft(18)
@@ -111,7 +111,7 @@ Namespace Global.DocPortes
             Try
                 Dim oCuenta As CuentasDS.spCuentasRow = oLoans.spCuentasTA.spCuentaID(oComprobante.CuentaID).FindByCuentaID(oComprobante.CuentaID)
                 If oCuenta Is Nothing Then Throw New Exception("No se encuentra la cuenta " & oComprobante.CuentaID & ".")
-                Dim oLibretas As CuentasDS.spLibretasDataTable = oLoans.spLibretasTA.spLibretasCuentaIDEstado(oComprobante.CuentaID, 1)
+                Dim oLibretas As CuentasDS.spLibretasDataTable = oLoans.spLibretasTA.spLibretasCuentaIDEstado(oComprobante.CuentaID, estadoDeItem.Current)
                 Dim oLibreta As CuentasDS.spLibretasRow
                 If oLibretas.Count > 0 Then
                     oLibreta = oLibretas(0)

@@ -130,8 +130,7 @@ Namespace Global.ProBase
             Dim oAbonos As cobrosDS.spAbonosDataTable = spAbonosTA.spAbonosPrestamoIDEstadoRows(estados.vigente, prestamoID)
 
             For Each oCargo As prestamosDS.spPagosViewRow In oCargos.Where(Function(c) c.Estado <> estadoSaldado)
-                Dim pagoID As Long = oCargo.PagoID
-                Dim abonado As Decimal = oAbonos.Where(Function(a) a.CuotaID = pagoID).Sum(Function(a) a.Abono)
+                Dim abonado As Decimal = oAbonos.Where(Function(a) a.CuotaID = oCargo.PagoID).Sum(Function(a) a.Abono)
                 Dim pendiente As Decimal = oCargo.Monto - oCargo.Descuento - abonado
                 If pendiente <= 0 Then Continue For
 
@@ -184,13 +183,13 @@ Namespace Global.ProBase
                 Case TipoDeCobro.Cuota : Return "Cuota"
                 Case TipoDeCobro.Mora : Return "Mora"
                 Case TipoDeCobro.Gasto : Return "Gasto"
-                Case Else : Return CStr([Enum].GetName(GetType(TipoDeCobro), tipo))
+                Case Else : Return [Enum].GetName(GetType(TipoDeCobro), tipo)
             End Select
         End Function
 
         Private Function nombreDeEmpleado(empleadoID As Integer) As String
             If empleadoID = 0 Then Return ""
-            Return CStr(spEmpleadosTA.spEmpleadoNombre(empleadoID))
+            Return spEmpleadosTA.spEmpleadoNombre(empleadoID)
         End Function
 
         ' La primera dirección de la entidad: la de residencia si la hay.
@@ -210,7 +209,7 @@ Namespace Global.ProBase
                 marcadores("[" & prefijo & "Nacionalidad]") = oCliente.PaisNacimiento
                 marcadores("[" & prefijo & "Profesion]") = oCliente.Profesion
             End If
-            marcadores("[" & prefijo & "Cedula]") = CStr(spIDCardsTA.spIDCardPrimaria(clienteID, Entidades.Clientes, IDCards.cedula))
+            marcadores("[" & prefijo & "Cedula]") = spIDCardsTA.spIDCardPrimaria(clienteID, Entidades.Clientes, IDCards.cedula)
             marcadores("[" & prefijo & "Direccion]") = direccionDe(clienteID, Entidades.Clientes)
             marcadores("[" & prefijo & "Telefono]") = retrieveWhatsAPPphoneNumber(clienteID)
         End Sub
@@ -545,8 +544,7 @@ Namespace Global.ProBase
 
                 cargos.AppendLine("Cargo        No.  Fecha        Monto            Abonado          Estado")
                 For Each oCargo As prestamosDS.spPagosViewRow In oCargos
-                    Dim pagoID As Long = oCargo.PagoID
-                    Dim abonado As Decimal = oAbonos.Where(Function(a) a.CuotaID = pagoID).Sum(Function(a) a.Abono)
+                    Dim abonado As Decimal = oAbonos.Where(Function(a) a.CuotaID = oCargo.PagoID).Sum(Function(a) a.Abono)
                     cargos.AppendLine(nombreDeCobro(oCargo.TipoDeCuota).PadRight(13) & oCargo.Numero.ToString.PadRight(5) &
                                       Config.curConf.shortFecha(oCargo.Fecha).PadRight(13) & moneda(oCargo.Monto - oCargo.Descuento, oRow.Moneda).PadRight(17) &
                                       moneda(abonado, oRow.Moneda).PadRight(17) & If(oCargo.Estado = estadoSaldado, "Saldado", "Pendiente"))
@@ -586,7 +584,7 @@ Namespace Global.ProBase
                     totalPrestado += oRow.MontoAprobado
                     totalBalance += oSaldo.balance
                     totalAtrasado += oSaldo.montoAtrasado
-                    lineas.AppendLine(oRow.PrestamoID.PadRight(16) & CStr(spClientesTA.spClienteRetrieveNombre(oRow.ClienteID)).PadRight(32) &
+                    lineas.AppendLine(oRow.PrestamoID.PadRight(16) & spClientesTA.spClienteRetrieveNombre(oRow.ClienteID).PadRight(32) &
                                       moneda(oRow.MontoAprobado, oRow.Moneda).PadRight(17) & moneda(oSaldo.balance, oRow.Moneda).PadRight(17) &
                                       moneda(oSaldo.montoAtrasado, oRow.Moneda).PadRight(17) & oSaldo.cuotasAtrasadas)
                 Next
@@ -861,8 +859,8 @@ Namespace Global.ProBase
                 Dim mensaje As String = "Saludos " & spClientesTA.spClienteRetrieveNombre(oRow.ClienteID) & ", de " & empresa & ". " &
                     plantilla.Replace("[PrestamoID]", oRow.PrestamoID).
                               Replace("[CuotasAtrasadas]", CStr(oSaldos.cuotasAtrasadas)).
-                              Replace("[TotalAtrasado]", moneda(CDec(oSaldos.totalAtrasado), oRow.Moneda)).
-                              Replace("[Balance]", moneda(CDec(oSaldos.curBalance), oRow.Moneda)).
+                              Replace("[TotalAtrasado]", moneda(oSaldos.totalAtrasado, oRow.Moneda)).
+                              Replace("[Balance]", moneda(oSaldos.curBalance, oRow.Moneda)).
                               Replace("[MontoProximaCuota]", moneda(oSaldo.montoProximaCuota, oRow.Moneda)).
                               Replace("[ProximoVencimiento]", If(oSaldo.proximoVencimiento = Date.MinValue, "-", Config.curConf.shortFecha(oSaldo.proximoVencimiento)))
                 Dim salida As String = DocPortes.BuzonDeSalida.enviar("WhatsApp", telefono, mensaje)
@@ -877,7 +875,7 @@ Namespace Global.ProBase
         ' La carpeta de las copias: <datos>\Copias Digitales\<carpeta del llamador>\<tipo de copia>.
         Private Function carpetaDeCopias(carpeta As String, tipo As DigitalFilesTypes) As String
             Dim partes As New List(Of String) From {"Copias Digitales"}
-            partes.AddRange(CStr(carpeta).Split({"\"c, "/"c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(p) p.Trim).Where(Function(p) p <> ""))
+            partes.AddRange(carpeta.Split({"\"c, "/"c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(p) p.Trim).Where(Function(p) p <> ""))
             partes.Add([Enum].GetName(GetType(DigitalFilesTypes), tipo))
             Return IOBase.carpetaDeDatos(partes.ToArray)
         End Function
@@ -923,7 +921,7 @@ Namespace Global.ProBase
         Public Sub cargarDigitalCopia(id As Object, tipo As DigitalFilesTypes, entidad As Entidades, empleadoID As Integer)
             Try
                 Dim carpeta As String = CStr(id)
-                If entidad = Entidades.Clientes Then carpeta = CStr(spClientesTA.spClienteRetrieveNombre(CInt(id)))
+                If entidad = Entidades.Clientes Then carpeta = spClientesTA.spClienteRetrieveNombre(CInt(id))
                 guardarArchivosElegidos(id, carpeta, tipo, empleadoID)
             Catch ex As Exception
                 debugg.debugLog(ex, True, Nothing)

@@ -1337,18 +1337,18 @@ Namespace Global.ProBase
 
         Private Function nombreDeEtapa(etapa As Integer) As String
             Select Case etapa
-                Case 0 : Return "Inactivo"
-                Case 1 : Return "Activo"
-                Case 2 : Return "Saldado"
-                Case 3 : Return "Terminado"
-                Case 4 : Return "Legal"
-                Case 5 : Return "Ventanilla de cobranza"
-                Case 6 : Return "Perdonado"
-                Case 7 : Return "Deuda saldada"
-                Case 8 : Return "Por legalizar"
-                Case 9 : Return "Demanda por legalizar"
-                Case 10 : Return "Suspendido"
-                Case 11 : Return "Retirado"
+                Case etapaDePrestamo._Inactivo : Return "Inactivo"
+                Case etapaDePrestamo.Activo : Return "Activo"
+                Case etapaDePrestamo.Saldado : Return "Saldado"
+                Case etapaDePrestamo.prestamoTerminado : Return "Terminado"
+                Case etapaDePrestamo.Legal : Return "Legal"
+                Case etapaDePrestamo.ventanillaDeCobranza : Return "Ventanilla de cobranza"
+                Case etapaDePrestamo.Perdonado : Return "Perdonado"
+                Case etapaDePrestamo.Deuda_Saldada : Return "Deuda saldada"
+                Case etapaDePrestamo.Por_Legalizar : Return "Por legalizar"
+                Case etapaDePrestamo.DemandaPorlegalizar : Return "Demanda por legalizar"
+                Case etapaDePrestamo.Suspendido : Return "Suspendido"
+                Case etapaDePrestamo.retirado : Return "Retirado"
                 Case Else : Return CStr(etapa)
             End Select
         End Function

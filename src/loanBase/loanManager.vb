@@ -306,8 +306,8 @@ Namespace Global.loanBase
                 If saldosDelPrestamo Is Nothing Then saldosDelPrestamo = New Saldos()
                 oSaldos = saldosDelPrestamo
 
-                oPagos = spPagosViewTA.spPagosViewPrestamoIDNotEstados(prestamoRow.PrestamoID, 5, 8)
-                oAbonos = spAbonosTA.spAbonosPrestamoIDEstadoRows(1, prestamoRow.PrestamoID)
+                oPagos = spPagosViewTA.spPagosViewPrestamoIDNotEstados(prestamoRow.PrestamoID, ProBase.loanDocuments.cargoDesactivado, ProBase.loanDocuments.cargoEliminado)
+                oAbonos = spAbonosTA.spAbonosPrestamoIDEstadoRows(estados.vigente, prestamoRow.PrestamoID)
                 For Each oAbono As cobrosDS.spAbonosRow In oAbonos
                     If oAbono.TipoDeMovimiento = TipoDeMovimiento.tipoDeCuota Then
                         If abonado.ContainsKey(oAbono.CuotaID) Then

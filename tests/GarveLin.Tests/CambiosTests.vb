@@ -26,7 +26,7 @@ Public Class CambiosTests
         Dim oCuotas As New prestamosDS.spCuotasDataTable
         For n As Integer = 1 To 6
             Dim c As prestamosDS.spCuotasRow = oCuotas.NewspCuotasRow()
-            c.PrestamoID = prestamoID : c.Numero = n : c.TipoDeCuota = 4
+            c.PrestamoID = prestamoID : c.Numero = n : c.TipoDeCuota = TipoDeCuota.Cuota
             c.Fecha = hoy.AddMonths(n - 1) : c.FechaInicio = c.Fecha.AddMonths(-1)
             c.Monto = 1100 : c.Principal = 1000 : c.Interes = 100
             oCuotas.AddspCuotasRow(c)

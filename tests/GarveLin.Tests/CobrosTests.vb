@@ -37,7 +37,7 @@ Public Class CobrosTests
         Dim oCuotas As New prestamosDS.spCuotasDataTable
         For n As Integer = 1 To 12
             Dim c As prestamosDS.spCuotasRow = oCuotas.NewspCuotasRow()
-            c.PrestamoID = prestamoID : c.Numero = n : c.TipoDeCuota = 4
+            c.PrestamoID = prestamoID : c.Numero = n : c.TipoDeCuota = TipoDeCuota.Cuota
             c.Fecha = If(n = 1, hoy.AddDays(-30), hoy.AddMonths(n - 1)) : c.FechaInicio = c.Fecha.AddMonths(-1)
             c.Monto = 1100 : c.Principal = 1000 : c.Interes = 100
             oCuotas.AddspCuotasRow(c)

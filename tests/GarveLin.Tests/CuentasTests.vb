@@ -23,7 +23,7 @@ Public Class CuentasTests
                        Assert.Equal(cotitular, oFila.CoTituladoID)
                        Assert.Equal(0.055D, oFila.Tasa)
                        Assert.Equal(CInt(TipoDeCuenta.Ahorros), oFila.TipoDeCuenta)
-                       Assert.Equal(CShort(estadoDeCuenta.pendiente), CShort(oFila.Estado))
+                       Assert.Equal(CShort(estadoDeCuenta.pendiente), oFila.Estado)
                        Assert.True(oFila.IsTipoDePlazoNull)
                        Assert.Equal(0, PTent.oLoans.spCuentasCertificadoDepositosTA.spCertificadoDeDepositosCuentaID(cuentaID).Count)
                        Assert.Equal(cuentaID, oCuentas.ListCuentas.Items(0).Text)
@@ -42,7 +42,7 @@ Public Class CuentasTests
                            oCuentas.EditarToolStripMenuItem.PerformClick()
                        End Using
                        Assert.Equal("5.5", tasa)
-                       Assert.Equal(CShort(estadoDeCuenta.estado_Congelado), CShort(PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0).Estado))
+                       Assert.Equal(CShort(estadoDeCuenta.estado_Congelado), PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0).Estado)
                    End Sub)
     End Sub
 
@@ -53,7 +53,7 @@ Public Class CuentasTests
 
                        transaccion(oCuentas, oCuentas.lnkDepositos, "500")
                        Assert.Equal(500D, PTent.oLoans.spTransaccionesTA.spCuentaIDBalance(cuentaID, estadoDeItem.Current))
-                       Assert.Equal(CShort(estadoDeCuenta.vigente), CShort(PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0).Estado))
+                       Assert.Equal(CShort(estadoDeCuenta.vigente), PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0).Estado)
 
                        ' El enlace de retiros abre un retiro.
                        transaccion(oCuentas, oCuentas.lnkRetiros, "200")
@@ -86,7 +86,7 @@ Public Class CuentasTests
                                oCuentas.ActualizarToolStripMenuItem.PerformClick()
                            End Using
                        Next
-                       Assert.Equal(2, PTent.oLoans.spLibretasTA.spLibretasCuentaIDEstado(cuentaID, 1)(0).LineaReciente)
+                       Assert.Equal(2, PTent.oLoans.spLibretasTA.spLibretasCuentaIDEstado(cuentaID, estadoDeItem.Current)(0).LineaReciente)
                        Dim linea = Function(n As Integer) IO.File.ReadAllText(IO.Directory.GetFiles(CoreDB.IOBase.carpetaDeDatos("Libretas"), "Libreta " & cuentaID & " * linea " & n & ".txt").Single())
                        ' El depósito en la primera columna de montos, el retiro en la segunda.
                        Assert.Contains("RD$500.00".PadLeft(16) & Space(16), linea(1))
@@ -117,7 +117,7 @@ Public Class CuentasTests
                            oCuentas.AnularTransacciónToolStripMenuItem.PerformClick()
                        End Using
 
-                       Assert.Equal(CShort(TransaccionesEstado.Anulado), CShort(PTent.oLoans.spTransaccionesTA.spTransaccionID(transID)(0).Estado))
+                       Assert.Equal(CShort(TransaccionesEstado.Anulado), PTent.oLoans.spTransaccionesTA.spTransaccionID(transID)(0).Estado)
                        Assert.Equal(500D, PTent.oLoans.spTransaccionesTA.spCuentaIDBalance(cuentaID, estadoDeItem.Current))
                        Assert.Equal(1, oCuentas.ListTransacciones.Items.Count)
                        ' La entrada de diario contraria: la cuenta del cliente al débito.
@@ -147,7 +147,7 @@ Public Class CuentasTests
                        Using confirmar()
                            oCuentas.CongelarCuentaToolStripMenuItem.PerformClick()
                        End Using
-                       Assert.Equal(CShort(estadoDeCuenta.estado_Congelado), CShort(PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0).Estado))
+                       Assert.Equal(CShort(estadoDeCuenta.estado_Congelado), PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0).Estado)
 
                        ' Cada filtro lista sólo las cuentas de su estado.
                        Using Prueba.contestar(Function(f) False)
@@ -169,7 +169,7 @@ Public Class CuentasTests
                            pulsar(oCuentas.lnkDepositos)
                        End Using
                        Assert.Contains(Prueba.mensajes, Function(m) m.Contains("DEMO"))
-                       Assert.Equal(CShort(estadoDeCuenta.estado_Congelado), CShort(PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0).Estado))
+                       Assert.Equal(CShort(estadoDeCuenta.estado_Congelado), PTent.oLoans.spCuentasTA.spCuentaID(cuentaID)(0).Estado)
                        Assert.Contains("no se le puede agregar transacciones", PTent.statusText.Text)
                    End Sub)
     End Sub

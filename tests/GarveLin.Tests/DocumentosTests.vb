@@ -29,21 +29,20 @@ Public Class DocumentosTests
         p.MontoPrestamo = 12000 : p.MontoAprobado = 12000 : p.MontoPorPagos = 1100 : p.MontoEstimadoAlTermino = 13200
         p.CantidadDeCuotas = 12 : p.Interes = 2 : p.Termino = 12 : p.FrecuenciaDePagos = FrecuenciaDePagos.Mensual
         p.Fecha = New Date(2024, 3, 5) : p.FechaInicioDeIncurrimiento = p.Fecha
-        p.Estado = estadoDePrestamo.atrasado : p.Etapa = 1 : p.EmpleadoID = 1 : p.DirectorID = 1
+        p.Estado = estadoDePrestamo.atrasado : p.Etapa = etapaDePrestamo.Activo : p.EmpleadoID = 1 : p.DirectorID = 1
         oPrestamos.AddspPrestamosRow(p)
         oLoans.spPrestamosTA.Update(p)
         Dim oCuotas As New prestamosDS.spCuotasDataTable
         For n As Integer = 1 To 12
             Dim c As prestamosDS.spCuotasRow = oCuotas.NewspCuotasRow()
-            c.PrestamoID = prestamoID : c.Numero = n : c.TipoDeCuota = 4
+            c.PrestamoID = prestamoID : c.Numero = n : c.TipoDeCuota = TipoDeCuota.Cuota
             c.Fecha = p.Fecha.AddMonths(n) : c.FechaInicio = c.Fecha.AddMonths(-1)
             c.Monto = 1100 : c.Principal = 1000 : c.Interes = 100
             oCuotas.AddspCuotasRow(c)
         Next
         oLoans.spCuotasTA.Update(oCuotas)
 
-        Dim lc As GarveLin.LoanControl = PTent.ManageLoan
-        Prueba.mostrarPrestamos(lc, clienteID)
+        Prueba.mostrarPrestamos(PTent.ManageLoan, clienteID)
         Return PTent
     End Function
 
@@ -234,7 +233,7 @@ Public Class DocumentosTests
                                (PTent.oLoans.spSegurosPagosTA.spSegurosPagosPrestamoID(prestamoID)(0).SeguroPagoID, 50D, TipoDeCobro.Seguro, "R-2")}
                 Dim oAbono As cobrosDS.spAbonosRow = oAbonos.NewspAbonosRow()
                 oAbono.CuotaID = abono.Item1 : oAbono.PrestamoID = prestamoID : oAbono.Abono = abono.Item2 : oAbono.TipoDeAbono = abono.Item3
-                oAbono.Estado = 1 : oAbono.Recibo = abono.Item4
+                oAbono.Estado = estados.vigente : oAbono.Recibo = abono.Item4
                 oAbonos.AddspAbonosRow(oAbono)
             Next
             PTent.oLoans.spAbonosTA.Update(oAbonos)

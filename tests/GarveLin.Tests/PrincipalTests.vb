@@ -298,7 +298,7 @@ Public Class PrincipalTests
                        oLoans.spPrestamosTA.Update(p)
                        Dim oCuotas As New prestamosDS.spCuotasDataTable
                        Dim c As prestamosDS.spCuotasRow = oCuotas.NewspCuotasRow()
-                       c.PrestamoID = p.PrestamoID : c.Numero = 1 : c.TipoDeCuota = 4 : c.Fecha = oLoans.currentDate : c.FechaInicio = p.Fecha : c.Monto = 1000 : c.Principal = 1000
+                       c.PrestamoID = p.PrestamoID : c.Numero = 1 : c.TipoDeCuota = coreTypes.TipoDeCuota.Cuota : c.Fecha = oLoans.currentDate : c.FechaInicio = p.Fecha : c.Monto = 1000 : c.Principal = 1000
                        oCuotas.AddspCuotasRow(c)
                        oLoans.spCuotasTA.Update(oCuotas)
                        Dim pagos As String = IO.Path.Combine(curConf.dataDir, "pagos.csv"), garantias As String = IO.Path.Combine(curConf.dataDir, "garantias.csv")

@@ -221,11 +221,11 @@ Public Class ReportesTests
             oCuenta.FechaCreada = hoy.AddDays(-10)
             oCuentas.Rows.Add(oCuenta)
             oLoans.spCuentasTA.Update(oCuentas)
-            oLoans.spTransaccionesTA.spInsertarTransaccion("A-1", 500D, False, 0, 0, hoy.AddDays(-3), curConf.curEmpleadoID, 1)
-            oLoans.spTransaccionesTA.spInsertarTransaccion("A-1", 120D, True, 0, 0, hoy.AddDays(-1), curConf.curEmpleadoID, 1)
+            oLoans.spTransaccionesTA.spInsertarTransaccion("A-1", 500D, False, 0, 0, hoy.AddDays(-3), curConf.curEmpleadoID, coreTypes.TransaccionesEstado.Vigente)
+            oLoans.spTransaccionesTA.spInsertarTransaccion("A-1", 120D, True, 0, 0, hoy.AddDays(-1), curConf.curEmpleadoID, coreTypes.TransaccionesEstado.Vigente)
             ' Un depósito anulado y uno de mañana no cuentan en el balance de hoy.
-            oLoans.spTransaccionesTA.spInsertarTransaccion("A-1", 999D, False, 0, 0, hoy.AddDays(-2), curConf.curEmpleadoID, 2)
-            oLoans.spTransaccionesTA.spInsertarTransaccion("A-1", 50D, False, 0, 0, hoy.AddDays(1), curConf.curEmpleadoID, 1)
+            oLoans.spTransaccionesTA.spInsertarTransaccion("A-1", 999D, False, 0, 0, hoy.AddDays(-2), curConf.curEmpleadoID, coreTypes.TransaccionesEstado.Anulado)
+            oLoans.spTransaccionesTA.spInsertarTransaccion("A-1", 50D, False, 0, 0, hoy.AddDays(1), curConf.curEmpleadoID, coreTypes.TransaccionesEstado.Vigente)
 
             Using aceptarTodo()
                 oPT.BalancesCorrietnesToolStripMenuItem.PerformClick()
