@@ -51,8 +51,8 @@ Partial Public Class DepositsControl
         Dim currDIRowCoT As spDireccionesRow = Nothing
         Dim currAddressGTLN As String = Nothing
         Dim currDIRowGTLN As spDireccionesRow = Nothing
-        Dim cLOTHer As String = Nothing
-        Dim cLOTHerG As String = Nothing
+        Dim tratamientoDelTitular As String = Nothing
+        Dim tituloDelTitular As String = Nothing
         Dim cGenero As String = Nothing
         Dim prevCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
 
@@ -172,16 +172,16 @@ Partial Public Class DepositsControl
 
             ' Any gender value other than femenino or masculino is treated as a legal entity.
             If oLoans.spClienteRow.Genero = Generos.femenino Then
-                cLOTHer = "la señora"
-                cLOTHerG = "La Titular"
+                tratamientoDelTitular = "la señora"
+                tituloDelTitular = "La Titular"
                 cGenero = "Femenino"
             ElseIf oLoans.spClienteRow.Genero = Generos.masculino Then
-                cLOTHer = "el señor"
-                cLOTHerG = "El Titular"
+                tratamientoDelTitular = "el señor"
+                tituloDelTitular = "El Titular"
                 cGenero = "Masculino"
             Else
-                cLOTHer = "la entidad"
-                cLOTHerG = "La Titular"
+                tratamientoDelTitular = "la entidad"
+                tituloDelTitular = "La Titular"
                 cGenero = "No Aplica"
 
             End If
@@ -595,7 +595,7 @@ Partial Public Class DepositsControl
 
                 .Execute(FindText:="titularTitle", MatchCase:=True, MatchWholeWord:=True, MatchWildcards:=False, _
                         MatchSoundsLike:=False, MatchAllWordForms:=False, Forward:=True, Wrap:=wordWrap.wdFindContinue, _
-                        ReplaceWith:=cLOTHer, _
+                        ReplaceWith:=tratamientoDelTitular, _
                         Replace:=WdReplace.wdReplaceOne)
 
                 .Execute(FindText:="titularNombre", MatchCase:=True, MatchWholeWord:=True, MatchWildcards:=False, _
@@ -928,16 +928,16 @@ Partial Public Class DepositsControl
                                             curCuentaRow.CoTituladoID).FindByClienteID(curCuentaRow.CoTituladoID)
 
                     If oLoans.spClienteRow.Genero = Generos.femenino Then
-                        cLOTHer = "la señora"
-                        cLOTHerG = "La Titular"
+                        tratamientoDelTitular = "la señora"
+                        tituloDelTitular = "La Titular"
                         cGenero = "Femenino"
                     ElseIf oLoans.spClienteRow.Genero = Generos.masculino Then
-                        cLOTHer = "el señor"
-                        cLOTHerG = "El Titular"
+                        tratamientoDelTitular = "el señor"
+                        tituloDelTitular = "El Titular"
                         cGenero = "Masculino"
                     Else
-                        cLOTHer = "la entidad"
-                        cLOTHerG = "La Titular"
+                        tratamientoDelTitular = "la entidad"
+                        tituloDelTitular = "La Titular"
                         cGenero = "No Aplica"
 
                     End If
@@ -1001,7 +1001,7 @@ Partial Public Class DepositsControl
                     ' Spelled as in the clause deleted above when there is no co-holder.
                     .Execute(FindText:="cotitularTitle", MatchCase:=True, MatchWholeWord:=True, MatchWildcards:=False, _
                         MatchSoundsLike:=False, MatchAllWordForms:=False, Forward:=True, Wrap:=wordWrap.wdFindContinue, _
-                        ReplaceWith:=cLOTHer, _
+                        ReplaceWith:=tratamientoDelTitular, _
                         Replace:=WdReplace.wdReplaceOne)
 
                     .Execute(FindText:="cotitularNombre", MatchCase:=True, MatchWholeWord:=True, MatchWildcards:=False, _

@@ -12,7 +12,7 @@ Partial Public Class LoanControl
 #Region "Garantías Control"
     Private Sub VerImágenesDeGarantíasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VerImágenesDeGarantíasToolStripMenuItem.Click
         Dim a_row As prestamosDS.spPrestamosRow = Nothing
-        Dim tmpGID As Integer = 0
+        Dim segundoCodeudorID As Integer = 0
         Try
 
             If Not ListPrestamos.FocusedItem Is Nothing Then
@@ -27,13 +27,13 @@ Partial Public Class LoanControl
                 ' A null GID, a GID that is not an integer, and a GID with no matching client all
                 ' show the same message.
                 If Not a_row.IsPrestamoGIDNull Then
-                    If Integer.TryParse(a_row.PrestamoGID, tmpGID) Then
+                    If Integer.TryParse(a_row.PrestamoGID, segundoCodeudorID) Then
                         ' The client must exist before its name is looked up, because that name
                         ' becomes the folder of the files.
-                        If PTent.oLoans.spClienteIDCount(tmpGID) > 0 Then
+                        If PTent.oLoans.spClienteIDCount(segundoCodeudorID) > 0 Then
                             ' Photos and documents of collateral share the client's Garantías
                             ' subfolder and are told apart only by DigitalFilesTypes.
-                            PTent.oLoans.descargarDigitalCopia(tmpGID, PTent.oLoans.spClientesTA.spClienteRetrieveNombre(tmpGID) & "\Garantías", Entidades.Clientes, DigitalFilesTypes.GarantíaFotos)
+                            PTent.oLoans.descargarDigitalCopia(segundoCodeudorID, PTent.oLoans.spClientesTA.spClienteRetrieveNombre(segundoCodeudorID) & "\Garantías", Entidades.Clientes, DigitalFilesTypes.GarantíaFotos)
                         Else
                             Debug.handleMessage("El Préstamo " & ListPrestamos.FocusedItem.Text & " no tiene un segundo Co-Deudor.")
                         End If
@@ -55,7 +55,7 @@ Partial Public Class LoanControl
     End Sub
     Private Sub VerDocumentosDeGarantíasToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles VerDocumentosDeGarantíasToolStripMenuItem2.Click
         Dim a_row As prestamosDS.spPrestamosRow = Nothing
-        Dim tmpGID As Integer = 0
+        Dim segundoCodeudorID As Integer = 0
         Try
 
             If Not ListPrestamos.FocusedItem Is Nothing Then
@@ -65,9 +65,9 @@ Partial Public Class LoanControl
                 End If
                 a_row = curPrestamosTable.FindByPrestamoID(ListPrestamos.FocusedItem.Text)
                 If Not a_row.IsPrestamoGIDNull Then
-                    If Integer.TryParse(a_row.PrestamoGID, tmpGID) Then
-                        If PTent.oLoans.spClienteIDCount(tmpGID) > 0 Then
-                            PTent.oLoans.descargarDigitalCopia(tmpGID, PTent.oLoans.spClientesTA.spClienteRetrieveNombre(tmpGID) & "\Garantías", Entidades.Clientes, DigitalFilesTypes.GarantíaDocumento)
+                    If Integer.TryParse(a_row.PrestamoGID, segundoCodeudorID) Then
+                        If PTent.oLoans.spClienteIDCount(segundoCodeudorID) > 0 Then
+                            PTent.oLoans.descargarDigitalCopia(segundoCodeudorID, PTent.oLoans.spClientesTA.spClienteRetrieveNombre(segundoCodeudorID) & "\Garantías", Entidades.Clientes, DigitalFilesTypes.GarantíaDocumento)
                         Else
                             Debug.handleMessage("El Préstamo " & ListPrestamos.FocusedItem.Text & " no tiene un segundo Co-Deudor.")
                         End If
@@ -90,7 +90,7 @@ Partial Public Class LoanControl
 
     Private Sub VerCopiaDeSolicitudToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles VerCopiaDeSolicitudToolStripMenuItem2.Click
         Dim a_row As prestamosDS.spPrestamosRow = Nothing
-        Dim tmpGID As Integer = 0
+        Dim segundoCodeudorID As Integer = 0
         Try
 
             If Not ListPrestamos.FocusedItem Is Nothing Then
@@ -100,8 +100,8 @@ Partial Public Class LoanControl
                 End If
                 a_row = curPrestamosTable.FindByPrestamoID(ListPrestamos.FocusedItem.Text)
                 If Not a_row.IsPrestamoGIDNull Then
-                    If Integer.TryParse(a_row.PrestamoGID, tmpGID) Then
-                        If PTent.oLoans.spClienteIDCount(tmpGID) > 0 Then
+                    If Integer.TryParse(a_row.PrestamoGID, segundoCodeudorID) Then
+                        If PTent.oLoans.spClienteIDCount(segundoCodeudorID) > 0 Then
                             ' The application form is keyed by SolicitudID, yet it still opens
                             ' only when the loan's PrestamoGID parses and matches an existing
                             ' client.
@@ -128,7 +128,7 @@ Partial Public Class LoanControl
 
     Private Sub VerCopiaDeDocumentoToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles VerCopiaDeDocumentoToolStripMenuItem1.Click
         Dim a_row As prestamosDS.spPrestamosRow = Nothing
-        Dim tmpGID As Integer = 0
+        Dim segundoCodeudorID As Integer = 0
         Try
 
             If Not ListPrestamos.FocusedItem Is Nothing Then
@@ -138,11 +138,11 @@ Partial Public Class LoanControl
                 End If
                 a_row = curPrestamosTable.FindByPrestamoID(ListPrestamos.FocusedItem.Text)
                 If Not a_row.IsPrestamoGIDNull Then
-                    If Integer.TryParse(a_row.PrestamoGID, tmpGID) Then
-                        If PTent.oLoans.spClienteIDCount(tmpGID) > 0 Then
+                    If Integer.TryParse(a_row.PrestamoGID, segundoCodeudorID) Then
+                        If PTent.oLoans.spClienteIDCount(segundoCodeudorID) > 0 Then
                             ' ID copies are stored in the client's folder itself, not in the
                             ' Garantías subfolder.
-                            PTent.oLoans.descargarDigitalCopia(tmpGID, PTent.oLoans.spClientesTA.spClienteRetrieveNombre(tmpGID), Entidades.Clientes, DigitalFilesTypes.CopiaDeDocumento)
+                            PTent.oLoans.descargarDigitalCopia(segundoCodeudorID, PTent.oLoans.spClientesTA.spClienteRetrieveNombre(segundoCodeudorID), Entidades.Clientes, DigitalFilesTypes.CopiaDeDocumento)
                         Else
                             Debug.handleMessage("El Préstamo " & ListPrestamos.FocusedItem.Text & " no tiene un segundo Co-Deudor.")
                         End If
@@ -165,7 +165,7 @@ Partial Public Class LoanControl
 
     Private Sub AgregarDocumentoToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles AgregarDocumentoToolStripMenuItem1.Click
         Dim a_row As prestamosDS.spPrestamosRow = Nothing
-        Dim tmpGID As Integer = 0
+        Dim segundoCodeudorID As Integer = 0
         Try
 
             If Not ListPrestamos.FocusedItem Is Nothing Then
@@ -175,11 +175,11 @@ Partial Public Class LoanControl
                 End If
                 a_row = curPrestamosTable.FindByPrestamoID(ListPrestamos.FocusedItem.Text)
                 If Not a_row.IsPrestamoGIDNull Then
-                    If Integer.TryParse(a_row.PrestamoGID, tmpGID) Then
-                        If PTent.oLoans.spClienteIDCount(tmpGID) > 0 Then
+                    If Integer.TryParse(a_row.PrestamoGID, segundoCodeudorID) Then
+                        If PTent.oLoans.spClienteIDCount(segundoCodeudorID) > 0 Then
                             ' The success message appears only if cargarDigitalCopia returns
                             ' without throwing.
-                            PTent.oLoans.cargarDigitalCopia(tmpGID, DigitalFilesTypes.CopiaDeDocumento, Entidades.Clientes, PTent.oConfig.curEmpleadoID)
+                            PTent.oLoans.cargarDigitalCopia(segundoCodeudorID, DigitalFilesTypes.CopiaDeDocumento, Entidades.Clientes, PTent.oConfig.curEmpleadoID)
                             Debug.handleMessage("Copia de documento ha sido agregado satisfactoriamente.")
                         Else
                             Debug.handleMessage("El Préstamo " & ListPrestamos.FocusedItem.Text & " no tiene un segundo Co-Deudor.")

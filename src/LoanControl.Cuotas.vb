@@ -141,10 +141,10 @@ Partial Public Class LoanControl
             Dim gastosTestFirstCuota As Int16 = -1
             Dim impuestosGastosCobrado As Decimal = 0
             Dim morasIndex As Int16 = 0
-            Dim PClist() As Decimal = {}
+            Dim montosDeImpuestos() As Decimal = {}
             Dim PCImpuestoIDlist() As Integer = {}
             Dim PCRecibolist() As String = {}
-            Dim Cuentas1 As Int16 = 0
+            Dim indiceDeImpuesto As Int16 = 0
             Dim cuotasCount As Int16 = 0
             Dim curTipoImpuesto As Integer = 0 'Para saber que tipo de impuesto es y asignarlo a su respectivo punto
             Dim PCPagadolist() As Decimal = {}
@@ -157,18 +157,18 @@ Partial Public Class LoanControl
             ' together.
             For Each curImpuestoRow In curImpuestosAll
                 PTent.oLoans.spPagosViewRow = curImpuestoRow
-                Array.Resize(PClist, Cuentas1 + 1)
-                PClist.SetValue(PTent.oLoans.spPagosViewRow.Monto, Cuentas1)
-                Array.Resize(PCImpuestoIDlist, Cuentas1 + 1)
-                PCImpuestoIDlist.SetValue(PTent.oLoans.spPagosViewRow.Tipo, Cuentas1)
+                Array.Resize(montosDeImpuestos, indiceDeImpuesto + 1)
+                montosDeImpuestos.SetValue(PTent.oLoans.spPagosViewRow.Monto, indiceDeImpuesto)
+                Array.Resize(PCImpuestoIDlist, indiceDeImpuesto + 1)
+                PCImpuestoIDlist.SetValue(PTent.oLoans.spPagosViewRow.Tipo, indiceDeImpuesto)
                 If PTent.oLoans.spPagosViewRow.Estado = Procesado Then
-                    Array.Resize(PCPagadolist, Cuentas1 + 1)
-                    PCPagadolist.SetValue(PTent.oLoans.spPagosViewRow.Monto, Cuentas1)
+                    Array.Resize(PCPagadolist, indiceDeImpuesto + 1)
+                    PCPagadolist.SetValue(PTent.oLoans.spPagosViewRow.Monto, indiceDeImpuesto)
                 Else
-                    Array.Resize(PCPagadolist, Cuentas1 + 1)
-                    PCPagadolist.SetValue(Decimal.Parse(CStr(0)), Cuentas1)
+                    Array.Resize(PCPagadolist, indiceDeImpuesto + 1)
+                    PCPagadolist.SetValue(Decimal.Parse(CStr(0)), indiceDeImpuesto)
                 End If
-                Cuentas1 += 1
+                indiceDeImpuesto += 1
                 ' The tax column stays hidden unless at least one tax row exists.
                 listCuotaImpuesto.Width = 70
             Next
@@ -182,7 +182,7 @@ Partial Public Class LoanControl
 
                 ' The length guard means positions past the last tax entry keep the previous
                 ' curTipoImpuesto.
-                If PClist.Length > cuotasCuenta1 Then curTipoImpuesto = Integer.Parse(CStr(PCImpuestoIDlist.GetValue(cuotasCuenta1)))
+                If montosDeImpuestos.Length > cuotasCuenta1 Then curTipoImpuesto = Integer.Parse(CStr(PCImpuestoIDlist.GetValue(cuotasCuenta1)))
 
                 curTipoDeCobro = PTent.oLoans.spPagosViewRow.TipoDeCuota
 
@@ -326,11 +326,11 @@ Partial Public Class LoanControl
                         impuestosGastosCobrado = 0
                         curImpuestoCuota = 0
 
-                        ' Gastos take tax entries from PClist in order, so the Nth gasto row pairs
+                        ' Gastos take tax entries from montosDeImpuestos in order, so the Nth gasto row pairs
                         ' with the Nth tax row of the table, whatever its Tipo. A processed tax
                         ' also counts in impuestosGastosCobrado; an unprocessed one adds 0.
-                        If Not PClist.Length < cuotasCount + 1 Then
-                            curImpuestoCuota = Decimal.Parse(CStr(PClist.GetValue(cuotasCount)))
+                        If Not montosDeImpuestos.Length < cuotasCount + 1 Then
+                            curImpuestoCuota = Decimal.Parse(CStr(montosDeImpuestos.GetValue(cuotasCount)))
                             impuestosGastosCobrado = Decimal.Parse(CStr(PCPagadolist.GetValue(cuotasCount)))
                             cuotasCount += 1
                         End If
@@ -343,7 +343,7 @@ Partial Public Class LoanControl
                             ListCuotas.Items(ListViewCounting).SubItems.Add(FormatCurrency(curGastosAbono, oConfig.decimalPlaces))   'Here goes the current abono of the gasto
                         End If
 
-                        If Not PClist.Length < cuotasCount Then
+                        If Not montosDeImpuestos.Length < cuotasCount Then
                             ListCuotas.Items(ListViewCounting).SubItems.Add(FormatCurrency(curImpuestoCuota, oConfig.decimalPlaces))
                         Else
                             ListCuotas.Items(ListViewCounting).SubItems.Add(FormatCurrency(0, oConfig.decimalPlaces))
@@ -571,9 +571,9 @@ Partial Public Class LoanControl
 
                     Case TipoDeCobro.Mora
 
-                        If PClist.Length > PTent.oLoans.spPagosViewRow.Numero - 1 Then
+                        If montosDeImpuestos.Length > PTent.oLoans.spPagosViewRow.Numero - 1 Then
                             If curTipoImpuesto = 18 Then
-                                curImpuestoCuota = Decimal.Parse(CStr(PClist.GetValue(PTent.oLoans.spPagosViewRow.Numero - 1)))
+                                curImpuestoCuota = Decimal.Parse(CStr(montosDeImpuestos.GetValue(PTent.oLoans.spPagosViewRow.Numero - 1)))
                                 ListCuotas.Items(ListViewCounting).SubItems.Add(FormatCurrency(curImpuestoCuota, oConfig.decimalPlaces))
                             End If
                         End If
@@ -713,9 +713,9 @@ Partial Public Class LoanControl
                                 segurosIndex = PTent.oLoans.spPagosViewRow.Numero - 1 + contadorLForSeguro
                             End If
 
-                            If PClist.Length > segurosIndex Then
+                            If montosDeImpuestos.Length > segurosIndex Then
                                 If curTipoImpuesto = 19 Then
-                                    curImpuestoCuota = Decimal.Parse(CStr(PClist.GetValue(segurosIndex)))
+                                    curImpuestoCuota = Decimal.Parse(CStr(montosDeImpuestos.GetValue(segurosIndex)))
                                     ListCuotas.Items(ListViewCounting).SubItems.Add(FormatCurrency(curImpuestoCuota, oConfig.decimalPlaces))
                                 End If
                             End If

@@ -87,13 +87,13 @@ Partial Public Class LoanControl
 
         Dim strAnotaciones As String = Nothing
         Dim strPrestamoID As String = Nothing
-        Dim lngClienteID As Integer = Nothing
-        Dim strCertificadeGAR As String = Nothing
+        Dim clienteID As Integer = Nothing
+        Dim notaConEmpleado As String = Nothing
 
         Try
             strPrestamoID = ListPrestamos.FocusedItem.Text
             curPrestamoRow = curPrestamosTable.FindByPrestamoID(strPrestamoID)
-            lngClienteID = curPrestamoRow.ClienteID
+            clienteID = curPrestamoRow.ClienteID
 
             ' Answering No leaves the loan, its pending items and its notes untouched.
             If MsgBox("¿Está seguro de retirar el Préstamo " & curPrestamoRow.PrestamoID & "? ", vbYesNo) = vbYes Then
@@ -110,17 +110,17 @@ Partial Public Class LoanControl
 
                 ' The note saved to the loan adds the current employee's name. The dialog text
                 ' below does not include it.
-                strCertificadeGAR = strAnotaciones & " por " & PTent.oLoans.spEmpleadosTA.spEmpleadoNombre(PTent.oConfig.curEmpleadoID)
+                notaConEmpleado = strAnotaciones & " por " & PTent.oLoans.spEmpleadosTA.spEmpleadoNombre(PTent.oConfig.curEmpleadoID)
 
 
-                PTent.oLoans.guardarAnotaciones(strCertificadeGAR, strPrestamoID, 0, lngClienteID, PTent.oLoans.currentTime, False, coreTypes.tipoDeSeguimientos.General, False, Nothing, Nothing, True)
+                PTent.oLoans.guardarAnotaciones(notaConEmpleado, strPrestamoID, 0, clienteID, PTent.oLoans.currentTime, False, coreTypes.tipoDeSeguimientos.General, False, Nothing, Nothing, True)
 
                 ' The dialog text ends in " debido a " so the user completes the reason for the
                 ' retirement before saving.
                 strAnotaciones = strAnotaciones & " debido a "
 
                 Dim newNote As New CoreBase.frmAnotaciones
-                newNote.notasMode(strPrestamoID, lngClienteID, PTent.oConfig.curEmpleadoID, coreTypes.tipoDeSeguimientos.General, PTent)
+                newNote.notasMode(strPrestamoID, clienteID, PTent.oConfig.curEmpleadoID, coreTypes.tipoDeSeguimientos.General, PTent)
                 newNote.txtNotas.Text = strAnotaciones
                 newNote.ShowDialog()
 

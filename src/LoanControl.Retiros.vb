@@ -41,9 +41,9 @@ Partial Public Class LoanControl
 
     Private Sub RetirarComoPerdidoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RetirarComoPerdidoToolStripMenuItem.Click
         Dim oNota As String
-        Dim estadoantsPre As String = Nothing
-        Dim estadoactsPre As String = Nothing
-        Dim tmpStr As String = Nothing
+        Dim estadoAnterior As String = Nothing
+        Dim estadoNuevo As String = Nothing
+        Dim notaConEmpleado As String = Nothing
         Dim prestamoID As String = Nothing
         Dim clienteID As Integer = 0
 
@@ -60,19 +60,19 @@ Partial Public Class LoanControl
                 ' The old state must be read before modificarEstado so the note records the state
                 ' the loan had before the change. Enum.GetName returns Nothing for an Estado value
                 ' the enum does not define.
-                estadoantsPre = Config.curConf.toPhrase([Enum].GetName(GetType(coreTypes.estadoDePrestamo), curPrestamoRow.Estado))
+                estadoAnterior = Config.curConf.toPhrase([Enum].GetName(GetType(coreTypes.estadoDePrestamo), curPrestamoRow.Estado))
                 ' Retiring without renewal also moves the loan to the finished stage.
                 PTent.oLoans.modificarEstado(curPrestamosTable.FindByPrestamoID(curPrestamoRow.PrestamoID), coreTypes.estadoDePrestamo.sinRenovacion, coreTypes.etapaDePrestamo.prestamoTerminado)
-                estadoactsPre = Config.curConf.toPhrase(coreTypes.estadoDePrestamo.sinRenovacion.ToString)
+                estadoNuevo = Config.curConf.toPhrase(coreTypes.estadoDePrestamo.sinRenovacion.ToString)
 
                 ''meter notas
-                oNota = "El estado del Préstamo " & prestamoID & " ha sido cambiado desde " & estadoantsPre & " a " & estadoactsPre
+                oNota = "El estado del Préstamo " & prestamoID & " ha sido cambiado desde " & estadoAnterior & " a " & estadoNuevo
                 ' The saved note ends with the current employee's name. For example: "...cambiado
                 ' desde <old> a <new> por <name>".
-                tmpStr = oNota & " por " & PTent.oLoans.spEmpleadosTA.spEmpleadoNombre(PTent.oConfig.curEmpleadoID)
+                notaConEmpleado = oNota & " por " & PTent.oLoans.spEmpleadosTA.spEmpleadoNombre(PTent.oConfig.curEmpleadoID)
                 ' This note is saved straight away. The dialog below adds a second, staff-written
                 ' note.
-                PTent.oLoans.guardarAnotaciones(tmpStr, prestamoID, 0, clienteID, PTent.oLoans.currentTime, False, Nothing, False, Nothing, Nothing, True)
+                PTent.oLoans.guardarAnotaciones(notaConEmpleado, prestamoID, 0, clienteID, PTent.oLoans.currentTime, False, Nothing, False, Nothing, Nothing, True)
 
                 ' oNota does not carry the employee suffix. It ends with "debido a " so staff only
                 ' have to type the reason.
@@ -90,9 +90,9 @@ Partial Public Class LoanControl
 
     Private Sub RetirarPerdiendoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RetirarPerdiendoToolStripMenuItem.Click
         Dim oNota As String
-        Dim estadoantsPre As String = Nothing
-        Dim estadoactsPre As String = Nothing
-        Dim tmpStr As String = Nothing
+        Dim estadoAnterior As String = Nothing
+        Dim estadoNuevo As String = Nothing
+        Dim notaConEmpleado As String = Nothing
         Dim prestamoID As String = Nothing
         Dim clienteID As Integer = 0
 
@@ -104,16 +104,16 @@ Partial Public Class LoanControl
             ' Uses the same confirmation text as the other two retirement options, so the prompt
             ' does not name the target state.
             If MsgBox("¿Está seguro de retirar el Préstamo " & curPrestamoRow.PrestamoID & "? ", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                estadoantsPre = Config.curConf.toPhrase([Enum].GetName(GetType(coreTypes.estadoDePrestamo), curPrestamoRow.Estado))
+                estadoAnterior = Config.curConf.toPhrase([Enum].GetName(GetType(coreTypes.estadoDePrestamo), curPrestamoRow.Estado))
 
                 ' Marking the loan as lost also moves it to the finished stage.
                 PTent.oLoans.modificarEstado(curPrestamosTable.FindByPrestamoID(curPrestamoRow.PrestamoID), coreTypes.estadoDePrestamo.Perdido, coreTypes.etapaDePrestamo.prestamoTerminado)
-                estadoactsPre = Config.curConf.toPhrase(coreTypes.estadoDePrestamo.Perdido.ToString)
+                estadoNuevo = Config.curConf.toPhrase(coreTypes.estadoDePrestamo.Perdido.ToString)
 
                 ''meter notas
-                oNota = "El estado del Préstamo " & prestamoID & " ha sido cambiado desde " & estadoantsPre & " a " & estadoactsPre
-                tmpStr = oNota & " por " & PTent.oLoans.spEmpleadosTA.spEmpleadoNombre(PTent.oConfig.curEmpleadoID)
-                PTent.oLoans.guardarAnotaciones(tmpStr, prestamoID, 0, clienteID, PTent.oLoans.currentTime, False, Nothing, False, Nothing, Nothing, True)
+                oNota = "El estado del Préstamo " & prestamoID & " ha sido cambiado desde " & estadoAnterior & " a " & estadoNuevo
+                notaConEmpleado = oNota & " por " & PTent.oLoans.spEmpleadosTA.spEmpleadoNombre(PTent.oConfig.curEmpleadoID)
+                PTent.oLoans.guardarAnotaciones(notaConEmpleado, prestamoID, 0, clienteID, PTent.oLoans.currentTime, False, Nothing, False, Nothing, Nothing, True)
 
                 oNota &= " debido a "
                 Dim seguimientosForm As New CoreBase.frmAnotaciones
@@ -128,9 +128,9 @@ Partial Public Class LoanControl
 
     Private Sub RetirarPorBancaRotaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RetirarPorBancaRotaToolStripMenuItem.Click
         Dim oNota As String
-        Dim estadoantsPre As String = Nothing
-        Dim estadoactsPre As String = Nothing
-        Dim tmpStr As String = Nothing
+        Dim estadoAnterior As String = Nothing
+        Dim estadoNuevo As String = Nothing
+        Dim notaConEmpleado As String = Nothing
         Dim prestamoID As String = Nothing
         Dim clienteID As Integer = 0
 
@@ -140,16 +140,16 @@ Partial Public Class LoanControl
             clienteID = curPrestamoRow.ClienteID
 
             If MsgBox("¿Está seguro de retirar el Préstamo " & curPrestamoRow.PrestamoID & "? ", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                estadoantsPre = Config.curConf.toPhrase([Enum].GetName(GetType(coreTypes.estadoDePrestamo), curPrestamoRow.Estado))
+                estadoAnterior = Config.curConf.toPhrase([Enum].GetName(GetType(coreTypes.estadoDePrestamo), curPrestamoRow.Estado))
 
                 ' Marking the loan as bankrupt also moves it to the finished stage.
                 PTent.oLoans.modificarEstado(curPrestamosTable.FindByPrestamoID(curPrestamoRow.PrestamoID), coreTypes.estadoDePrestamo.quebrado, coreTypes.etapaDePrestamo.prestamoTerminado)
-                estadoactsPre = Config.curConf.toPhrase(coreTypes.estadoDePrestamo.quebrado.ToString)
+                estadoNuevo = Config.curConf.toPhrase(coreTypes.estadoDePrestamo.quebrado.ToString)
 
                 ''meter notas
-                oNota = "El estado del Préstamo " & prestamoID & " ha sido cambiado desde " & estadoantsPre & " a " & estadoactsPre
-                tmpStr = oNota & " por " & PTent.oLoans.spEmpleadosTA.spEmpleadoNombre(PTent.oConfig.curEmpleadoID)
-                PTent.oLoans.guardarAnotaciones(tmpStr, prestamoID, 0, clienteID, PTent.oLoans.currentTime, False, Nothing, False, Nothing, Nothing, True)
+                oNota = "El estado del Préstamo " & prestamoID & " ha sido cambiado desde " & estadoAnterior & " a " & estadoNuevo
+                notaConEmpleado = oNota & " por " & PTent.oLoans.spEmpleadosTA.spEmpleadoNombre(PTent.oConfig.curEmpleadoID)
+                PTent.oLoans.guardarAnotaciones(notaConEmpleado, prestamoID, 0, clienteID, PTent.oLoans.currentTime, False, Nothing, False, Nothing, Nothing, True)
 
                 oNota &= " debido a "
                 Dim seguimientosForm As New CoreBase.frmAnotaciones
@@ -164,9 +164,9 @@ Partial Public Class LoanControl
 
     Private Sub RefinanciarManualmenteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RefinanciarManualmenteToolStripMenuItem.Click
         Dim oNota As String
-        Dim estadoantsPre As String = Nothing
-        Dim estadoactsPre As String = Nothing
-        Dim tmpStr As String = Nothing
+        Dim estadoAnterior As String = Nothing
+        Dim estadoNuevo As String = Nothing
+        Dim notaConEmpleado As String = Nothing
         Dim prestamoID As String = Nothing
         Dim clienteID As Integer = 0
 
@@ -178,7 +178,7 @@ Partial Public Class LoanControl
             ' From here on the steps run in order: pending items are deactivated, the state is
             ' changed, a note is logged, and the reason dialog opens.
             If MsgBox("¿Está seguro de retirar el Préstamo " & prestamoID & " para refinanciamiento manual?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                estadoantsPre = Config.curConf.toPhrase([Enum].GetName(GetType(coreTypes.estadoDePrestamo), curPrestamoRow.Estado))
+                estadoAnterior = Config.curConf.toPhrase([Enum].GetName(GetType(coreTypes.estadoDePrestamo), curPrestamoRow.Estado))
                 ' Only the manual refinancing and renegotiation paths deactivate pending items,
                 ' and they do it before the state changes.
                 PTent.oLoans.desactivarPendientes(prestamoID)
@@ -186,12 +186,12 @@ Partial Public Class LoanControl
                 ' Unlike the retirement options, this sends the loan to the collection-window
                 ' stage rather than the finished stage.
                 PTent.oLoans.modificarEstado(curPrestamosTable.FindByPrestamoID(prestamoID), coreTypes.estadoDePrestamo.Refinanciado, coreTypes.etapaDePrestamo.ventanillaDeCobranza)
-                estadoactsPre = Config.curConf.toPhrase(coreTypes.estadoDePrestamo.Refinanciado.ToString)
+                estadoNuevo = Config.curConf.toPhrase(coreTypes.estadoDePrestamo.Refinanciado.ToString)
 
                 ''meter notas
-                oNota = "El estado del Préstamo " & prestamoID & " ha sido cambiado desde " & estadoantsPre & " a " & estadoactsPre
-                tmpStr = oNota & " por " & PTent.oLoans.spEmpleadosTA.spEmpleadoNombre(PTent.oConfig.curEmpleadoID)
-                PTent.oLoans.guardarAnotaciones(tmpStr, prestamoID, 0, clienteID, PTent.oLoans.currentTime, False, Nothing, False, Nothing, Nothing, True)
+                oNota = "El estado del Préstamo " & prestamoID & " ha sido cambiado desde " & estadoAnterior & " a " & estadoNuevo
+                notaConEmpleado = oNota & " por " & PTent.oLoans.spEmpleadosTA.spEmpleadoNombre(PTent.oConfig.curEmpleadoID)
+                PTent.oLoans.guardarAnotaciones(notaConEmpleado, prestamoID, 0, clienteID, PTent.oLoans.currentTime, False, Nothing, False, Nothing, Nothing, True)
 
                 oNota &= " debido a "
                 Dim seguimientosForm As New CoreBase.frmAnotaciones
@@ -206,9 +206,9 @@ Partial Public Class LoanControl
 
     Private Sub RenegociarManualmenteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RenegociarManualmenteToolStripMenuItem.Click
         Dim oNota As String
-        Dim estadoantsPre As String = Nothing
-        Dim estadoactsPre As String = Nothing
-        Dim tmpStr As String = Nothing
+        Dim estadoAnterior As String = Nothing
+        Dim estadoNuevo As String = Nothing
+        Dim notaConEmpleado As String = Nothing
         Dim prestamoID As String = Nothing
         Dim clienteID As Integer = 0
 
@@ -218,18 +218,18 @@ Partial Public Class LoanControl
             clienteID = curPrestamoRow.ClienteID
 
             If MsgBox("¿Está seguro de retirar el Préstamo " & prestamoID & " para renegociación manual?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                estadoantsPre = Config.curConf.toPhrase([Enum].GetName(GetType(coreTypes.estadoDePrestamo), curPrestamoRow.Estado))
+                estadoAnterior = Config.curConf.toPhrase([Enum].GetName(GetType(coreTypes.estadoDePrestamo), curPrestamoRow.Estado))
                 ' Pending items are deactivated before the state change, as in manual refinancing.
                 PTent.oLoans.desactivarPendientes(prestamoID)
 
                 ' The loan goes back to the collection-window stage, not the finished stage.
                 PTent.oLoans.modificarEstado(curPrestamosTable.FindByPrestamoID(prestamoID), coreTypes.estadoDePrestamo.renegociado, coreTypes.etapaDePrestamo.ventanillaDeCobranza)
-                estadoactsPre = Config.curConf.toPhrase(coreTypes.estadoDePrestamo.renegociado.ToString)
+                estadoNuevo = Config.curConf.toPhrase(coreTypes.estadoDePrestamo.renegociado.ToString)
 
                 ''meter notas
-                oNota = "El estado del Préstamo " & prestamoID & " ha sido cambiado desde " & estadoantsPre & " a " & estadoactsPre
-                tmpStr = oNota & " por " & PTent.oLoans.spEmpleadosTA.spEmpleadoNombre(PTent.oConfig.curEmpleadoID)
-                PTent.oLoans.guardarAnotaciones(tmpStr, prestamoID, 0, clienteID, PTent.oLoans.currentTime, False, Nothing, False, Nothing, Nothing, True)
+                oNota = "El estado del Préstamo " & prestamoID & " ha sido cambiado desde " & estadoAnterior & " a " & estadoNuevo
+                notaConEmpleado = oNota & " por " & PTent.oLoans.spEmpleadosTA.spEmpleadoNombre(PTent.oConfig.curEmpleadoID)
+                PTent.oLoans.guardarAnotaciones(notaConEmpleado, prestamoID, 0, clienteID, PTent.oLoans.currentTime, False, Nothing, False, Nothing, Nothing, True)
 
                 oNota &= " debido a "
                 Dim seguimientosForm As New CoreBase.frmAnotaciones
