@@ -4,7 +4,7 @@ Imports coreTypes
 Imports Debug
 
 ''' <summary>
-''' Los menús de cuotas, moras y cambios al préstamo que ningún código atendía: agregar cuotas,
+''' Los menús de cuotas, moras y cambios al préstamo: agregar cuotas,
 ''' cambiar la fecha, los pagos, el término o el monto de una cuota, refinanciar, eliminar
 ''' moras, las fechas cortas o largas de la lista de cuotas y la exportación de las
 ''' cuotas a un archivo CSV.

@@ -3,7 +3,7 @@ Imports coreTypes
 Imports Debug
 
 ''' <summary>
-''' Los menús de documentos del préstamo que ningún código atendía: los documentos personalizados
+''' Los menús de documentos del préstamo: los documentos personalizados
 ''' (actos, contratos y documentos de la ranura que el usuario fija), las copias digitales de
 ''' contratos y documentos del préstamo, del cliente y del co-deudor, el informe de cobros, la oferta
 ''' de saldo, la certificación de descuento y la alerta de atraso por WhatsApp.

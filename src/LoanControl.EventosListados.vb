@@ -4,8 +4,8 @@ Imports coreTypes
 Imports Debug
 
 ''' <summary>
-''' Los eventos de la lista de préstamos que ningún archivo atendía: el menú de la lista, las
-''' formas de pago que faltaban, % Cobrado, Sin Saldar, Empatados y Estados de los contratos cargados, Acto En Proceso, "Apartar Este"
+''' Los eventos de la lista de préstamos: el menú de la lista, las
+''' formas de pago, % Cobrado, Sin Saldar, Empatados y Estados de los contratos cargados, Acto En Proceso, "Apartar Este"
 ''' por método de cálculo y tipo de contrato, y la asignación de abogado y alguacil.
 ''' </summary>
 Partial Public Class LoanControl

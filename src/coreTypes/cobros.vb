@@ -54,7 +54,7 @@ Namespace Global.coreTypes
 
         ''' <summary>Tipo de impuesto de un préstamo o de una fila de impuesto (spPagosView.Tipo).</summary>
         ''' <remarks>
-        ''' Impuesto = 0 viene del archivo original. LoanControl.Cuotas compara el tipo con 18 (impuesto
+        ''' Impuesto vale 0. LoanControl.Cuotas compara el tipo con 18 (impuesto
         ''' sobre la mora) y 19 (sobre el seguro) y empieza con 255 (desconocido).
         ''' </remarks>
         Public Enum tipoDeImpuesto
@@ -92,7 +92,7 @@ Namespace Global.coreTypes
         ''' <summary>Importes que muestra cada línea de la lista de préstamos (parámetro EstilosDeImportesEnListadosDePrestamos).</summary>
         ''' <remarks>
         ''' LoanControl.Contactos guarda 5 y 6 al elegir PrestadoCapitalCobradoCostoCobrado y
-        ''' PrestadoPendienteAtrasado90PromedioCp180. Ninguno = 0 viene del archivo original; es el
+        ''' PrestadoPendienteAtrasado90PromedioCp180. Ninguno = 0 es el
         ''' estilo por omisión (curEstiloDeImporteEnLinea = Nothing), TOTALPRESTADO.
         ''' </remarks>
         Public Enum OpcionesEnLineaDeImportes

@@ -4,7 +4,7 @@ Namespace Global.coreTypes
 
         ''' <summary>Criterio con que se apartan (filtran) los préstamos o las cuentas de una lista.</summary>
         ''' <remarks>
-        ''' Todas = 0 viene del archivo original. buscarPorEstatus = 9 porque los botones de estado
+        ''' Todas vale 0. buscarPorEstatus = 9 porque los botones de estado
         ''' de LoanControl.DocumentosLegales pasan el literal 9 a prestamosEstatus, donde
         ''' LoanControl.Desgloses pasa apartaciones.buscarPorEstatus. [Nothing] (escrito
         ''' apartaciones.nothing en DepositsControl.Listados) y Ninguna significan "sin consulta".
@@ -202,7 +202,7 @@ Namespace Global.coreTypes
 
         ''' <summary>Qué se busca y qué vista se abre al buscar un préstamo.</summary>
         ''' <remarks>
-        ''' porClienteID, porPrestamoID y porTitulo (0 a 2) vienen del archivo original. Cliente,
+        ''' porClienteID, porPrestamoID y porTitulo valen 0 a 2. Cliente,
         ''' Codeudor y Codeudor2do (menú Tipo De Deudor) los atiende también buscarPrestamo.
         ''' </remarks>
         Public Enum tipoDeBusqueda
