@@ -192,9 +192,6 @@ Partial Public Class LoanControl
             addNota.txtNotas.Text = mniBody.Replace("<br>", vbNewLine)
             addNota.ShowDialog()
 
-            'Remover de la lista
-            removeFromPrestamoList(curPrestamoRow)
-
         Catch ex As Exception
             debugLog(ex, True, Nothing)
             If Not desembolsado Then Exit Sub
@@ -217,6 +214,9 @@ Partial Public Class LoanControl
         Catch ex As Exception
             debugLog(ex, curConf.displayMessages, Nothing)
         End Try
+
+        'Remover de la lista
+        removeFromPrestamoList(curPrestamoRow)
 
     End Sub
 

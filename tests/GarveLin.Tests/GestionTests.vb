@@ -138,6 +138,7 @@ Public Class GestionTests
             Assert.Equal(12L, CLng(consultar("SELECT count(*) FROM spCuotas WHERE PrestamoID = @p0", prestamoID)))
             Assert.Equal(1L, CLng(consultar("SELECT count(*) FROM spSolicitudes")))
 
+            oPres.oLoans.changeParametro(Parametros.Contabilidad_Cuenta_Desembolsos, 101)
             enfocarSometido(oLC, prestamoID)
             Using Prueba.contestar(Function(oForm) False)
                 oLC.AprobarYDesembolsarToolStripMenuItem.PerformClick()
@@ -148,6 +149,8 @@ Public Class GestionTests
             ' El diario: préstamo por cobrar al débito y caja al crédito.
             Assert.Equal(12000D, CDec(consultar("SELECT Debito FROM spEntradasDeDiario WHERE Origen = 'spPrestamos' AND CuentaContable = @p0", "Préstamo " & prestamoID)))
             Assert.Equal(12000D, CDec(consultar("SELECT Credito FROM spEntradasDeDiario WHERE Origen = 'spPrestamos' AND CuentaContable = 'Caja' AND Referencia = @p0", prestamoID)))
+            ' Y la contabilidad carga el desembolso a su cuenta.
+            Assert.Contains(";101;0;12000.00;", IO.File.ReadAllLines(IO.Path.Combine(curConf.dataDir, "Contabilidad", "diario.csv")).Last())
         Finally
             cerrar(oPres)
         End Try
