@@ -376,11 +376,10 @@ Partial Public Class LoanControl
                     CalendarNuevoPago.Top = PTent.getcurPoint.Y
                     CalendarNuevoPago.Left = PTent.getcurPoint.X
                     ' The calendar title is set before the dialog opens and cleared after it
-                    ' closes, including when the operation is cancelled.
+                    ' closes; a cancelled calendar clears it itself.
                     PTent.oConfig.calendarTopText = "Desde "
                     CalendarNuevoPago.ShowDialog()
                     If CalendarNuevoPago.operacionCancelada Then
-                        PTent.oConfig.calendarTopText = ""
                         handleMessage("La operación ha sido cancelada")
                         Exit Sub
                     End If
