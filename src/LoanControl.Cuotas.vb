@@ -319,6 +319,7 @@ Partial Public Class LoanControl
                         Else
                             ListCuotas.Items(ListViewCounting).SubItems.Add("Ninguno")
                             curPendiente += PTent.oLoans.spPagosViewRow.Monto
+                            curPendiente -= curGastosAbono
                             curPagado += curGastosAbono
                             curPendienteCuota += 1
                         End If
@@ -574,7 +575,7 @@ Partial Public Class LoanControl
                         If montosDeImpuestos.Length > PTent.oLoans.spPagosViewRow.Numero - 1 Then
                             If curTipoImpuesto = 18 Then
                                 curImpuestoCuota = Decimal.Parse(CStr(montosDeImpuestos.GetValue(PTent.oLoans.spPagosViewRow.Numero - 1)))
-                                ListCuotas.Items(ListViewCounting).SubItems.Add(FormatCurrency(curImpuestoCuota, oConfig.decimalPlaces))
+                                ListCuotas.Items(PTent.oLoans.spPagosViewRow.Numero - 1).SubItems(listCuotaImpuesto.Index).Text = FormatCurrency(curImpuestoCuota, oConfig.decimalPlaces)
                             End If
                         End If
 
@@ -613,7 +614,7 @@ Partial Public Class LoanControl
 
                         ' Mora rows are grouped by installment number into curMorasView. When the
                         ' number changes, the finished view is stored in oMorasViews at the
-                        ' previous number and a new one begins. Mora rows for one installment must
+                        ' previous number (9999 at the last installment's) and a new one begins. Mora rows for one installment must
                         ' therefore be consecutive, or a later group replaces the earlier one in
                         ' the same slot.
                         If curMoraCuotaIDActual = -1 Then
@@ -622,7 +623,7 @@ Partial Public Class LoanControl
 
                         If curMoraCuotaIDActual <> PTent.oLoans.spPagosViewRow.Numero Then
                             If Not IsNothing(curMorasView) Then
-                                oMorasViews.SetValue(curMorasView, curMoraCuotaIDActual)
+                                oMorasViews.SetValue(curMorasView, If(curMoraCuotaIDActual = 9999, curPrestamoCuotas.CantidadDeCuotas, curMoraCuotaIDActual))
                                 curMorasView = New cuotasView
                             End If
                             curMoraCuotaIDActual = PTent.oLoans.spPagosViewRow.Numero
@@ -633,7 +634,7 @@ Partial Public Class LoanControl
                         End If
 
                         ' A processed mora counts as collected less its discount. An unpaid one counts only
-                        ' its looked-up abono as collected, while its full amount goes to pending.
+                        ' its looked-up abono as collected, and the rest of its amount goes to pending.
                         If PTent.oLoans.spPagosViewRow.Estado = Procesado Then
 
                             curAbonoCuota = oConfig.toDecimal(ListCuotas.Items(morasIndex).SubItems(listCuotaCobrado.Index).Text, False, False)
@@ -667,6 +668,7 @@ Partial Public Class LoanControl
                             ' Unlike gastos and cuotas, every unpaid mora gets its own abono
                             ' lookup, with no two-row limit.
                             curGastosAbono = CDec(PTent.oLoans.spAbonosTA.spAbonosCuotaIDMonto(PTent.oLoans.spPagosViewRow.PagoID, 1, 5, 251, 251))
+                            curPendiente -= curGastosAbono
 
                             curAbonoCuota = oConfig.toDecimal(ListCuotas.Items(morasIndex).SubItems(listCuotaCobrado.Index).Text, False, False)
                             ListCuotas.Items(morasIndex).SubItems(listCuotaCobrado.Index).Text = FormatCurrency(curAbonoCuota + curGastosAbono, oConfig.decimalPlaces)
@@ -716,7 +718,7 @@ Partial Public Class LoanControl
                             If montosDeImpuestos.Length > segurosIndex Then
                                 If curTipoImpuesto = 19 Then
                                     curImpuestoCuota = Decimal.Parse(CStr(montosDeImpuestos.GetValue(segurosIndex)))
-                                    ListCuotas.Items(ListViewCounting).SubItems.Add(FormatCurrency(curImpuestoCuota, oConfig.decimalPlaces))
+                                    ListCuotas.Items(segurosIndex).SubItems(listCuotaImpuesto.Index).Text = FormatCurrency(curImpuestoCuota, oConfig.decimalPlaces)
                                 End If
                             End If
 
@@ -1009,7 +1011,7 @@ Partial Public Class LoanControl
             ' Try keeps a failure from skipping saldos and the summary.
             Try
                 If Not IsNothing(curMorasView) Then
-                    oMorasViews.SetValue(curMorasView, curMoraCuotaIDActual)
+                    oMorasViews.SetValue(curMorasView, If(curMoraCuotaIDActual = 9999, curPrestamoCuotas.CantidadDeCuotas, curMoraCuotaIDActual))
                 End If
             Catch ex As Exception
                 debugg.debugLog(ex, displayMessages, Nothing)

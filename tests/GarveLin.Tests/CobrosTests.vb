@@ -198,6 +198,55 @@ Public Class CobrosTests
     End Sub
 
     <Fact>
+    Public Sub UnGastoAbonadoYLosCargosSobreMoraSeguroYUltimaCuotaSeMuestranEnLaLista()
+        Dim PTent As GarveLin.frmPresTent = prepararPrestamo()
+        Try
+            Dim lc As GarveLin.LoanControl = PTent.ManageLoan
+            ' Lo abonado a la mora y después al gasto sale de lo pendiente, sin contarse dos veces:
+            ' 50.00 a la mora de 110; luego 60 a la mora, 50 al seguro y 100 al gasto de 200.
+            cobrar(PTent, "50")
+            Assert.Contains("Pendiente = " & FormatCurrency(13510) & " ", lc.cuotasBox.Text)
+            cobrar(PTent, "210")
+            Assert.Contains("Pendiente = " & FormatCurrency(13300) & " ", lc.cuotasBox.Text)
+
+            ' Un impuesto sobre el seguro de la cuota 1, y después sobre su mora: la lista se
+            ' llena entera y la cuota 1 lo muestra en su IVA.
+            Dim oImpuestos As New cobrosDS.spImpuestosDataTable
+            Dim oImpuesto As cobrosDS.spImpuestosRow = oImpuestos.NewspImpuestosRow()
+            oImpuesto.PrestamoID = prestamoID : oImpuesto.Numero = 1 : oImpuesto.TipoDeCuota = TipoDeCobro.Impuestos
+            oImpuesto.Tipo = tipoDeImpuesto.ImpuestoSobreSeguro : oImpuesto.Fecha = PTent.oLoans.currentDate : oImpuesto.Monto = 5
+            oImpuestos.AddspImpuestosRow(oImpuesto)
+            Dim oImpuestosTA As New cobrosDSTableAdapters.spImpuestosTableAdapter()
+            oImpuestosTA.Update(oImpuestos)
+            For Each tipo As tipoDeImpuesto In {tipoDeImpuesto.ImpuestoSobreSeguro, tipoDeImpuesto.ImpuestoSobreMora}
+                oImpuesto = oImpuestosTA.spImpuestosPrestamoID(prestamoID)(0)
+                oImpuesto.Tipo = tipo
+                oImpuestosTA.Update(oImpuesto)
+                Using Prueba.contestar(Function(oForm) False)
+                    lc.distributeCuotas(prestamo(PTent))
+                End Using
+                Assert.Equal(FormatCurrency(5), celda(PTent, 0, lc.listCuotaImpuesto))
+            Next
+
+            ' Una mora marcada 9999 va a la última cuota, también en su desglose.
+            Dim oMoras As New cobrosDS.spMorasDataTable
+            Dim oMora As cobrosDS.spMorasRow = oMoras.NewspMorasRow()
+            oMora.PrestamoID = prestamoID : oMora.Numero = 9999 : oMora.TipoDeCuota = TipoDeCobro.Mora
+            oMora.Fecha = PTent.oLoans.currentDate : oMora.Monto = 30
+            oMoras.AddspMorasRow(oMora)
+            Dim oMorasTA As New cobrosDSTableAdapters.spMorasTableAdapter()
+            oMorasTA.Update(oMoras)
+            Using Prueba.contestar(Function(oForm) False)
+                lc.distributeCuotas(prestamo(PTent))
+            End Using
+            Assert.Equal(FormatCurrency(30), celda(PTent, 11, lc.listCuotaMoras))
+            Assert.Equal(oMorasTA.spMorasPrestamoID(prestamoID).Single(Function(m) m.Numero = 9999).MoraID, lc.oMorasViews(12).moraCuotaID)
+        Finally
+            PTent.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AgregarCuotasAlargaLasCuotasYSeExportanEnCSV()
         Dim PTent As GarveLin.frmPresTent = prepararPrestamo()
         Try
