@@ -998,6 +998,7 @@ Partial Public Class LoanControl
                             curItem.SubItems(listCuotaTotal.Index).Text = FormatCurrency(PTent.oLoans.spPagosViewRow.Monto, oConfig.decimalPlaces)
                             ' Insert rather than Add places this row above all installment rows.
                             ListCuotas.Items.Insert(segurosIndex, curItem)
+                            ListViewCounting += 1
                             If developingMachine Then debugg.handleMessage("PTent.oLoans.spPagosViewRow.Numero " & PTent.oLoans.spPagosViewRow.Numero & "   segurosIndex " & segurosIndex & "  cuotasCurIndex  " & cuotasCurIndex, "distributeCuotas", developingMachine, developingMachine)
 
                         End If

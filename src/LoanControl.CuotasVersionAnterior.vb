@@ -159,33 +159,33 @@ Partial Public Class LoanControl
                         tipoOtroCobro = PTent.oLoans.spPagosViewRow.Tipo
                         Select Case tipoOtroCobro
                             Case TipoDeCobro.Cuota
-                                ' This edits the installment row at index Numero - 1. The taxes,
+                                ' This edits the installment row at index Numero - 1 + sumSeguros. The taxes,
                                 ' amount and total cells gain this row's Monto, and the collected
                                 ' cell gains it only when Estado is 4.
-                                totalImpuesto = toDecimal(ListCuotas.Items.Item(PTent.oLoans.spPagosViewRow.Numero - 1).SubItems(listCuotaImpuesto.Index).Text)
+                                totalImpuesto = toDecimal(ListCuotas.Items.Item(PTent.oLoans.spPagosViewRow.Numero - 1 + sumSeguros).SubItems(listCuotaImpuesto.Index).Text)
                                 montoImpuesto = totalImpuesto + PTent.oLoans.spPagosViewRow.Monto
-                                ListCuotas.Items(PTent.oLoans.spPagosViewRow.Numero - 1).SubItems(listCuotaImpuesto.Index).Text = FormatCurrency(
+                                ListCuotas.Items(PTent.oLoans.spPagosViewRow.Numero - 1 + sumSeguros).SubItems(listCuotaImpuesto.Index).Text = FormatCurrency(
                                     montoImpuesto, decimalPlaces)
                                 totalPagado = CDec(ListCuotas.Items.Item(
-                                        PTent.oLoans.spPagosViewRow.Numero - 1).
+                                        PTent.oLoans.spPagosViewRow.Numero - 1 + sumSeguros).
                                         SubItems(listCuotaMonto.Index).Text)
                                 totalPagado = totalPagado + PTent.oLoans.spPagosViewRow.Monto
-                                ListCuotas.Items(PTent.oLoans.spPagosViewRow.Numero - 1).SubItems(listCuotaMonto.Index).Text = FormatCurrency(
+                                ListCuotas.Items(PTent.oLoans.spPagosViewRow.Numero - 1 + sumSeguros).SubItems(listCuotaMonto.Index).Text = FormatCurrency(
                                     totalPagado, decimalPlaces)
                                 If PTent.oLoans.spPagosViewRow.Estado = 4 Then
                                     montoCobradoTotal = CDec(ListCuotas.Items.Item(
-                                            PTent.oLoans.spPagosViewRow.Numero - 1).
+                                            PTent.oLoans.spPagosViewRow.Numero - 1 + sumSeguros).
                                             SubItems(listCuotaCobrado.Index).Text)
                                     montoCobradoTotal = montoCobradoTotal + PTent.oLoans.spPagosViewRow.Monto
-                                    ListCuotas.Items(PTent.oLoans.spPagosViewRow.Numero - 1).SubItems(listCuotaCobrado.Index).Text = FormatCurrency(
+                                    ListCuotas.Items(PTent.oLoans.spPagosViewRow.Numero - 1 + sumSeguros).SubItems(listCuotaCobrado.Index).Text = FormatCurrency(
                                         montoCobradoTotal, decimalPlaces)
                                 End If
 
                                 montoTotal = CDec(ListCuotas.Items.Item(
-                                        PTent.oLoans.spPagosViewRow.Numero - 1).
+                                        PTent.oLoans.spPagosViewRow.Numero - 1 + sumSeguros).
                                         SubItems(listCuotaTotal.Index).Text)
                                 montoTotal = montoTotal + PTent.oLoans.spPagosViewRow.Monto
-                                ListCuotas.Items(PTent.oLoans.spPagosViewRow.Numero - 1).SubItems(listCuotaTotal.Index).Text = FormatCurrency(
+                                ListCuotas.Items(PTent.oLoans.spPagosViewRow.Numero - 1 + sumSeguros).SubItems(listCuotaTotal.Index).Text = FormatCurrency(
                                     montoTotal, decimalPlaces)
                             ' OtroCobro rows of these types are accepted and leave the list
                             ' unchanged.
@@ -564,13 +564,13 @@ Partial Public Class LoanControl
                         lastPago = 0
                         abonoACosto = 0
                         morasMonto = toDecimal(ListCuotas.Items.Item(
-                                PTent.oLoans.spPagosViewRow.Numero - 1).
+                                PTent.oLoans.spPagosViewRow.Numero - 1 + sumSeguros).
                                 SubItems(listCuotaMoras.Index).Text)
                         descuentoMora = toDecimal(ListCuotas.Items.Item(
-                                PTent.oLoans.spPagosViewRow.Numero - 1).
+                                PTent.oLoans.spPagosViewRow.Numero - 1 + sumSeguros).
                                 SubItems(listCuotaImpuesto.Index).Text)
                         montoTotal = toDecimal(ListCuotas.Items.Item(
-                                PTent.oLoans.spPagosViewRow.Numero - 1).
+                                PTent.oLoans.spPagosViewRow.Numero - 1 + sumSeguros).
                                 SubItems(listCuotaTotal.Index).Text)
                         ' morasMonto starts from what the installment's moras cell already shows,
                         ' so several late-charge rows on one installment add up. Example: a cell
@@ -581,7 +581,7 @@ Partial Public Class LoanControl
                         ' The installment's row is coloured red for any late charge whose Estado
                         ' is neither 0 nor 4, even if that row was green before.
                         If PTent.oLoans.spPagosViewRow.Estado <> 0 And Not PTent.oLoans.spPagosViewRow.Estado = 4 Then
-                            ListCuotas.Items(PTent.oLoans.spPagosViewRow.Numero - 1).ForeColor = Drawing.Color.Red
+                            ListCuotas.Items(PTent.oLoans.spPagosViewRow.Numero - 1 + sumSeguros).ForeColor = Drawing.Color.Red
                         End If
                         ' Discounts on late charges go both into the per-installment view and into
                         ' descuentosMoratorios, which decides the status line.
@@ -611,7 +611,7 @@ Partial Public Class LoanControl
 
                         If PTent.oLoans.spPagosViewRow.Estado = 4 Then
                             montoCobradoTotal = toDecimal(ListCuotas.Items.Item(
-                                PTent.oLoans.spPagosViewRow.Numero - 1).
+                                PTent.oLoans.spPagosViewRow.Numero - 1 + sumSeguros).
                                 SubItems(listCuotaCobrado.Index).Text)
                             curMorasView.moraCuotaID = PTent.oLoans.spPagosViewRow.PagoID
                             curMorasView.cuotaAbono = curMorasView.cuotaAbono + abonoACosto
@@ -632,7 +632,7 @@ Partial Public Class LoanControl
                             montoCobradoTotal = montoCobradoTotal + PTent.oLoans.spPagosViewRow.Monto
                             cuotasPagadas = cuotasPagadas + PTent.oLoans.spPagosViewRow.Monto
                             montoMorasPago = montoMorasPago + PTent.oLoans.spPagosViewRow.Monto
-                            ListCuotas.Items(PTent.oLoans.spPagosViewRow.Numero - 1).SubItems(listCuotaCobrado.Index).Text = FormatCurrency(montoCobradoTotal, decimalPlaces)
+                            ListCuotas.Items(PTent.oLoans.spPagosViewRow.Numero - 1 + sumSeguros).SubItems(listCuotaCobrado.Index).Text = FormatCurrency(montoCobradoTotal, decimalPlaces)
                         Else
 
                             'suppose va hacer impuesto o interes vencido
@@ -642,9 +642,9 @@ Partial Public Class LoanControl
                             abonoACosto = PTent.oLoans.spAbonosTA.spAbonosCuotaIDMonto(PTent.oLoans.spPagosViewRow.PagoID, TipoDeMovimiento.tipoDeCuota,
                                     5, 251, 251)
                             montoCobradoTotal = toDecimal(ListCuotas.Items.Item(
-                                PTent.oLoans.spPagosViewRow.Numero - 1).
+                                PTent.oLoans.spPagosViewRow.Numero - 1 + sumSeguros).
                                 SubItems(listCuotaCobrado.Index).Text)
-                            ListCuotas.Items(PTent.oLoans.spPagosViewRow.Numero - 1).SubItems(listCuotaCobrado.Index).Text =
+                            ListCuotas.Items(PTent.oLoans.spPagosViewRow.Numero - 1 + sumSeguros).SubItems(listCuotaCobrado.Index).Text =
                            FormatCurrency(montoCobradoTotal + abonoACosto, decimalPlaces)
 
                             curMorasView.moraCuotaID = PTent.oLoans.spPagosViewRow.PagoID
@@ -668,8 +668,8 @@ Partial Public Class LoanControl
 
                         impuestoMora = 0
 
-                        ListCuotas.Items(PTent.oLoans.spPagosViewRow.Numero - 1).SubItems(listCuotaMoras.Index).Text = FormatCurrency(morasMonto, decimalPlaces) ' monto moratorio de la deuda
-                        ListCuotas.Items(PTent.oLoans.spPagosViewRow.Numero - 1).SubItems(listCuotaTotal.Index).Text = FormatCurrency(montoTotal, decimalPlaces)
+                        ListCuotas.Items(PTent.oLoans.spPagosViewRow.Numero - 1 + sumSeguros).SubItems(listCuotaMoras.Index).Text = FormatCurrency(morasMonto, decimalPlaces) ' monto moratorio de la deuda
+                        ListCuotas.Items(PTent.oLoans.spPagosViewRow.Numero - 1 + sumSeguros).SubItems(listCuotaTotal.Index).Text = FormatCurrency(montoTotal, decimalPlaces)
 
                     Case TipoDeCobro.Seguro
 
@@ -965,8 +965,9 @@ Partial Public Class LoanControl
                             ' The Numero-0 insurance row is built in full and only then inserted
                             ' at index 0. This moves every row already in the list down by one, so
                             ' from here on an installment's row index is Numero rather than Numero
-                            ' - 1. Only the insurance branch adjusts for this, through sumSeguros.
+                            ' - 1. The insurance, late-charge and other-charge branches add sumSeguros.
                             ListCuotas.Items.Insert(segurosIndex, listviewSeguros)
+                            cc += 1
                             If developingMachine Then debugg.handleMessage("PTent.oLoans.spPagosViewRow.Numero " & PTent.oLoans.spPagosViewRow.Numero & "   segurosIndex " & segurosIndex & "  cuotasCurIndex  " & cuotasCurIndex, "distributeCuotas", developingMachine, developingMachine)
                         End If
                 End Select
