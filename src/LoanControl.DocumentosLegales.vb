@@ -563,6 +563,7 @@ Partial Public Class LoanControl
                 PTent.oLoans.spPrestamosRow.ItemArray = curPrestamoRow.ItemArray
                 selectedPrestamosTable.AddspPrestamosRow(PTent.oLoans.spPrestamosRow)
             Next
+            oFormAssign = New frmAssign(PTent, selectedPrestamosTable)
             oFormAssign.Owner = PTent
             oFormAssign.ShowDialog()
             updatePrestamoList(selectedPrestamosTable)
