@@ -374,6 +374,7 @@ Partial Public Class frmPresTent
                                 abonoAFecha += oLoans.spAbonosRow.Abono
                                 abonosCount += 1
                                 AbonosFound = True
+                                hayAbonos = True
                             End If
                         Next
                     End If
@@ -425,6 +426,7 @@ Partial Public Class frmPresTent
 
                         hayAbonoDias = True
                         AbonosFound = True
+                        hayAbonos = True
 
                         msg += ControlChars.NewLine & "Hasta la fecha se ha cobrado " _
                                 & FormatCurrency(ManageLoan.curMorasView.abonosAMoras, oConfig.decimalPlaces) _
@@ -442,6 +444,7 @@ Partial Public Class frmPresTent
 
                         hayAbonoDias = True
                         AbonosFound = True
+                        hayAbonos = True
 
                         msg += ControlChars.NewLine & "Hasta la fecha se ha cobrado " _
                                 & FormatCurrency(ManageLoan.curSegurosView.cuotaAbono, oConfig.decimalPlaces) _
