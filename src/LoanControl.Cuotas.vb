@@ -614,9 +614,9 @@ Partial Public Class LoanControl
 
                         ' Mora rows are grouped by installment number into curMorasView. When the
                         ' number changes, the finished view is stored in oMorasViews at the
-                        ' previous number (9999 at the last installment's) and a new one begins. Mora rows for one installment must
-                        ' therefore be consecutive, or a later group replaces the earlier one in
-                        ' the same slot.
+                        ' previous number (9999 at the last installment's) and a new one begins.
+                        ' Mora rows for one installment must therefore be consecutive, or a later
+                        ' group replaces the earlier one in the same slot.
                         If curMoraCuotaIDActual = -1 Then
                             curMoraCuotaIDActual = PTent.oLoans.spPagosViewRow.Numero
                         End If

@@ -159,9 +159,9 @@ Partial Public Class LoanControl
                         tipoOtroCobro = PTent.oLoans.spPagosViewRow.Tipo
                         Select Case tipoOtroCobro
                             Case TipoDeCobro.Cuota
-                                ' This edits the installment row at index Numero - 1 + sumSeguros. The taxes,
-                                ' amount and total cells gain this row's Monto, and the collected
-                                ' cell gains it only when Estado is 4.
+                                ' This edits the installment row at index Numero - 1 + sumSeguros.
+                                ' The taxes, amount and total cells gain this row's Monto, and the
+                                ' collected cell gains it only when Estado is 4.
                                 totalImpuesto = toDecimal(ListCuotas.Items.Item(PTent.oLoans.spPagosViewRow.Numero - 1 + sumSeguros).SubItems(listCuotaImpuesto.Index).Text)
                                 montoImpuesto = totalImpuesto + PTent.oLoans.spPagosViewRow.Monto
                                 ListCuotas.Items(PTent.oLoans.spPagosViewRow.Numero - 1 + sumSeguros).SubItems(listCuotaImpuesto.Index).Text = FormatCurrency(
@@ -965,7 +965,8 @@ Partial Public Class LoanControl
                             ' The Numero-0 insurance row is built in full and only then inserted
                             ' at index 0. This moves every row already in the list down by one, so
                             ' from here on an installment's row index is Numero rather than Numero
-                            ' - 1. The insurance, late-charge and other-charge branches add sumSeguros.
+                            ' - 1. The insurance, late-charge and other-charge branches add
+                            ' sumSeguros.
                             ListCuotas.Items.Insert(segurosIndex, listviewSeguros)
                             cc += 1
                             If developingMachine Then debugg.handleMessage("PTent.oLoans.spPagosViewRow.Numero " & PTent.oLoans.spPagosViewRow.Numero & "   segurosIndex " & segurosIndex & "  cuotasCurIndex  " & cuotasCurIndex, "distributeCuotas", developingMachine, developingMachine)
